@@ -206,7 +206,7 @@ Public Class clsGPXHeader
     Private m_Indent As String = "    "
 
     Private m_PrintHeaderType As clsTypePrintedHeader
-    WriteOnly Property PrintHeader() As clsTypePrintedHeader
+    WriteOnly Property PrintHeader() As clsTypePrintedHeader Implements IControlLookUp.PrintHeader
         Set(ByVal value As clsTypePrintedHeader)
             m_PrintHeaderType = value
         End Set
@@ -225,7 +225,7 @@ Public Class clsGPXHeader
     Private Sub IControlLookUp_Clear() Implements IControlLookUp.Clear
         m_HeaderFields.Clear()
     End Sub
-    Public Sub Render(ByVal sender As Object, ByVal e As PrintPageEventArgs, ByVal Canvas As IGraphicsObject)
+    Public Sub Render(ByVal sender As Object, ByVal e As PrintPageEventArgs, ByVal Canvas As IGraphicsObject) Implements IControlLookUp.Render
         If Not m_PrintHeaderType Is Nothing Then m_PrintHeaderType.PrintHeader(sender, e, Me, Canvas)
         ' Unless it's explicitly made clear that the print should end, it continues until
         'all the columns in the sample file have been exhausted.
@@ -248,7 +248,7 @@ Public Class clsGPXHeader
     ''' <param name="Root"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function ExportXMLRecord(ByVal Indent As String, ByVal Root As String) As String
+    Public Function ExportXMLRecord(ByVal Indent As String, ByVal Root As String) As String Implements IControlLookUp.ExportXMLRecord
 
         Dim MyDictionaryItem As DictionaryEntry
         Dim MyIndent As String = Indent & vbTab

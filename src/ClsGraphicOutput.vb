@@ -56,11 +56,11 @@ Public Class clsGraphicOutput
         Dim PenCircle As System.Drawing.Pen
         If Fill Then
             Dim MyFillCircle As New System.Drawing.SolidBrush(Me.m_BrushColor)
-            Me.m_OutputTo.FillPie(MyFillCircle, x1, y1, x2 - x1, y2 - y1, Angle1, Angle2)
+            Me.m_OutputTo.FillPie(MyFillCircle, CSng(x1), CSng(y1), CSng(x2 - x1), CSng(y2 - y1), CSng(Angle1), CSng(Angle2))
             MyFillCircle.Dispose()
         End If
         PenCircle = New System.Drawing.Pen(Me.m_PenColor, Me.m_LineWidth / Me.m_DPIx)
-        Me.m_OutputTo.DrawArc(PenCircle, x1, y1, x2 - x1, y2 - y1, Angle1, Angle2)
+        Me.m_OutputTo.DrawArc(PenCircle, CSng(x1), CSng(y1), CSng(x2 - x1), CSng(y2 - y1), CSng(Angle1), CSng(Angle2))
         PenCircle.Dispose()
     End Sub
 
@@ -83,7 +83,7 @@ Public Class clsGraphicOutput
         myPen.DashStyle = Drawing2D.DashStyle.Custom
         Dim LineFactor As Double = factor * CSng(Math.Pow(Me.m_LineWidth, 3))
         myPen.DashPattern = Me.MyDashPatern(Me.m_LineStyle, LineFactor)
-        Me.m_OutputTo.DrawLine(myPen, x1, y1, x2, y2)
+        Me.m_OutputTo.DrawLine(myPen, CSng(x1), CSng(y1), CSng(x2), CSng(y2))
         myPen.Dispose()
     End Sub
 
@@ -132,7 +132,7 @@ Public Class clsGraphicOutput
 
     Public Sub PSet(ByVal x1 As Double, ByVal y1 As Double) Implements IGraphicsObject.PSet
         Dim FillDot As New System.Drawing.SolidBrush(Me.m_PenColor)
-        Me.m_OutputTo.FillEllipse(FillDot, x1, y1, 0.02, 0.02)
+        Me.m_OutputTo.FillEllipse(FillDot, CSng(x1), CSng(y1), 0.02F, 0.02F)
         FillDot.Dispose()
     End Sub
 
@@ -140,11 +140,11 @@ Public Class clsGraphicOutput
     Public Sub Rectangle(ByVal x1 As Double, ByVal y1 As Double, ByVal x2 As Double, ByVal y2 As Double, ByVal Fill As Boolean) Implements IGraphicsObject.Rectangle
         If Fill Then
             Dim FillRect As New System.Drawing.SolidBrush(Me.m_BrushColor)
-            Me.m_OutputTo.FillRectangle(FillRect, x1, y1, x2 - x1, y2 - y1)
+            Me.m_OutputTo.FillRectangle(FillRect, CSng(x1), CSng(y1), CSng(x2 - x1), CSng(y2 - y1))
             FillRect.Dispose()
         Else
             Dim PenRect As New System.Drawing.Pen(Me.m_PenColor, Me.m_LineWidth / 100)
-            Me.m_OutputTo.DrawRectangle(PenRect, x1, y1, x2 - x1, y2 - y1)
+            Me.m_OutputTo.DrawRectangle(PenRect, CSng(x1), CSng(y1), CSng(x2 - x1), CSng(y2 - y1))
             PenRect.Dispose()
         End If
     End Sub
@@ -198,7 +198,7 @@ Public Class clsGraphicOutput
     End Sub
 
 
-    Public Sub Polygon(ByVal ptsArray() As System.Drawing.PointF, ByVal Fill As Boolean)
+    Public Sub Polygon(ByVal ptsArray() As System.Drawing.PointF, ByVal Fill As Boolean) Implements IGraphicsObject.Polygon
         Dim LineFactor As Single = CSng(Me.m_Scale) / 100
         Dim myBrush As New System.Drawing.Drawing2D.HatchBrush(Me.m_HatchStyle, Me.m_PenColor, System.Drawing.Color.FromArgb(0, 255, 255, 255))
         Dim myPen As New System.Drawing.Pen(Me.m_PenColor, Me.m_LineWidth / 100)
@@ -213,7 +213,7 @@ Public Class clsGraphicOutput
         myPen.Dispose()
     End Sub
 
-    Public Sub Curve(ByVal ptsarray() As System.Drawing.PointF)
+    Public Sub Curve(ByVal ptsarray() As System.Drawing.PointF) Implements IGraphicsObject.Curve
         Dim LineFactor As Single = CSng(Me.m_Scale) / 100
         Dim myPen As New Pen(Me.m_PenColor, (Me.m_LineWidth + 1) / 100)
         myPen.DashStyle = Drawing2D.DashStyle.Custom
@@ -292,14 +292,14 @@ Public Class clsGraphicOutput
     End Function
 
 
-    Public Sub SetClippingRegion(ByVal x1 As Double, ByVal y1 As Double, ByVal Width As Double, ByVal Height As Double)
+    Public Sub SetClippingRegion(ByVal x1 As Double, ByVal y1 As Double, ByVal Width As Double, ByVal Height As Double) Implements IGraphicsObject.SetClippingRegion
         Dim Cliper As New RectangleF(x1, y1, Width, Height)
 
         Dim MyRegion As New Region(Cliper)
         Me.m_OutputTo.Clip = MyRegion
     End Sub
 
-    Public Sub ClearRegion()
+    Public Sub ClearRegion() Implements IGraphicsObject.ClearRegion
         Me.m_OutputTo.ResetClip()
     End Sub
 
@@ -351,7 +351,7 @@ Public Class clsGraphicOutput
 
 
     Public Sub DrawImage(ByVal BaseImage As System.Drawing.Bitmap, ByVal x As Double, ByVal y As Double, ByVal Width As Double, ByVal Height As Double) Implements IGraphicsObject.DrawImage
-        Me.m_OutputTo.DrawImage(BaseImage, x, y, Width, Height)
+        Me.m_OutputTo.DrawImage(BaseImage, CSng(x), CSng(y), CSng(Width), CSng(Height))
     End Sub
     Public Sub FillRegion(ByVal rgn As System.Drawing.Region, ByVal FillColor As System.Drawing.Color, ByVal Transparancy As Double) Implements IGraphicsObject.FillRegion
         Dim Alpha As Double = Transparancy / 100

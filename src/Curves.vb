@@ -94,11 +94,7 @@ End Class
         End Set
     End Property
 
-    ''' <summary>
-    ''' This is the default member, so curve(depth) returns whether the depth exists, not the
-    ''' stored value. Use Item to read the value.
-    ''' </summary>
-    Default Public ReadOnly Property ContainsDepth(ByVal depth As Double) As Boolean
+    Public ReadOnly Property ContainsDepth(ByVal depth As Double) As Boolean
         Get
             Return m_Data.ContainsKey(Key(depth))
         End Get
@@ -297,7 +293,7 @@ End Class
         m_Scaling = Nothing
     End Sub
 
-    Public Property Item(ByVal Depth As Double) As Object
+    Default Public Property Item(ByVal Depth As Double) As Object
         Get
             If m_Data.ContainsKey(Key(Depth)) Then
                 Return m_Data(Key(Depth))
@@ -818,7 +814,7 @@ End Class
         End Get
     End Property
 
-    Public Property Item(ByVal key As Integer) As Object
+    Public Property Item(ByVal key As Integer) As Object Implements IAggregates.Item
         Get
             If m_AllCurves.ContainsKey(key) = True Then
                 Return m_AllCurves(key)
@@ -831,7 +827,7 @@ End Class
         End Set
     End Property
 
-    Public Property Item(ByVal key As String) As Object
+    Public Property Item(ByVal key As String) As Object Implements IAggregates.Item
         Get
             If m_AllCurves.ContainsKey(key) = True Then
                 Return m_AllCurves(key)

@@ -28,7 +28,6 @@ Partial Public Class Form1
     Private Deleg As New LabelToText(AddressOf GenericLabelDoubleClick)
 
 
-    Private Property Updater As New clsMessages
 
     Private RulerEnable As Boolean = False
 

@@ -233,22 +233,22 @@ Partial Public Class Form1
     Private Sub SetVerySmallfont()
         ' The base size is scaled by m_UnitRatio, so 8 at a ratio of 1.5 gives 12 pt. A ratio of
         ' zero or less makes a non-positive size, and the Font constructor throws on that.
-        CurrentFont = New Font(Me.CurrentFont.Name, 8 * m_UnitRatio, Me.CurrentFont.Style)
+        CurrentFont = New Font(Me.CurrentFont.Name, CSng(8 * m_UnitRatio), Me.CurrentFont.Style)
         ReInitTextBoxes()
     End Sub
 
     Private Sub SetSmallFont()
-        CurrentFont = New Font(Me.CurrentFont.Name, 10 * m_UnitRatio, Me.CurrentFont.Style)
+        CurrentFont = New Font(Me.CurrentFont.Name, CSng(10 * m_UnitRatio), Me.CurrentFont.Style)
         ReInitTextBoxes()
     End Sub
 
     Private Sub SetMediumFont()
-        CurrentFont = New Font(Me.CurrentFont.Name, 12 * m_UnitRatio, Me.CurrentFont.Style)
+        CurrentFont = New Font(Me.CurrentFont.Name, CSng(12 * m_UnitRatio), Me.CurrentFont.Style)
         ReInitTextBoxes()
     End Sub
 
     Private Sub SetLargeFont()
-        CurrentFont = New Font(Me.CurrentFont.Name, 14 * m_UnitRatio, Me.CurrentFont.Style)
+        CurrentFont = New Font(Me.CurrentFont.Name, CSng(14 * m_UnitRatio), Me.CurrentFont.Style)
         ReInitTextBoxes()
 
     End Sub

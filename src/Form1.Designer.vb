@@ -1243,8 +1243,10 @@ Partial Class Form1
         '
         'WitsPortInterface
         '
-        Me.WitsPortInterface.DiscardNull = True
-        Me.WitsPortInterface.ReceivedBytesThreshold = 10
+        If Type.GetType("Mono.Runtime") Is Nothing Then ' Mono's SerialPort does not implement these two
+            Me.WitsPortInterface.DiscardNull = True
+            Me.WitsPortInterface.ReceivedBytesThreshold = 10
+        End If
         '
         'lblStatus
         '

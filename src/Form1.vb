@@ -129,7 +129,7 @@ Partial Public Class Form1
     ''' Declared WithEvents, so any Handles clause on Updater follows whatever instance is assigned
     ''' here; assigning a new object moves the handlers to it and assigning Nothing detaches them.
     ''' </summary>
-    Dim WithEvents Updater As clsMessages
+    Dim WithEvents Updater As New clsMessages
 
     ''' <summary>
     ''' Point is a structure, so both ends start at (0, 0) before the first ruler draw.

@@ -519,7 +519,7 @@ Module ModExportLAS
                     ' The +0.001 stops a value like 100.9999 from truncating down a unit. Example:
                     ' step 1.0 and Depth 101.0 give 100.501, key 100. Both half-step rows 101.5
                     ' and 102.0 read key 101.
-                    If LASLithoData.IsData(Fix(Depth - (0.5 * CurveDataSize) + 0.001)) = True Then
+                    If LASLithoData.ContainsDepth(Fix(Depth - (0.5 * CurveDataSize) + 0.001)) = True Then
                         Dta = LASLithoData.Item(Fix(Depth - (0.5 * CurveDataSize) + 0.001))
                     Else
                         Dta = New clsLithoData

@@ -589,7 +589,7 @@ Module ModExportWITSML120
         'iterate thru all lithologies for specific depth
         For YCoordinate = StartDepth To EndDepth Step Stepsize
             ' Depths without a lithology record produce no interval at all.
-            If m_WITSML120Lithology.Defined(YCoordinate) Then
+            If m_WITSML120Lithology.ContainsDepth(YCoordinate) Then
                 'there is data-> do action
                 'get the lithoData object
                 LithoRecord = DirectCast(m_WITSML120Lithology.Item(YCoordinate), clsLithoData)

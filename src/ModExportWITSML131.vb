@@ -214,7 +214,7 @@ Module ModExportWITSML131
 		
 		With m_WITSML131File
 			.AppendLine(Indent & "<logCurveInfo uid=" & tq & "lci-" & CurveCount.ToString & tq & ">")
-			.Append(clsCurveInfo.AsString(Indent))
+			.Append(clsCurveInfo.CurveRecord131(Indent))
 			.AppendLine(Indent & "</logCurveInfo>")
 		End With
 	End Sub
@@ -369,7 +369,7 @@ Module ModExportWITSML131
 		For Depth = StartDepth To EndDepth Step Stepsize
 			' A lithology curve must have been found by InitTextAndLithoTracks, because it is read
 			' at every step.
-			If m_WITSML131Lithology.HasData(Depth) Then
+			If m_WITSML131Lithology.ContainsDepth(Depth) Then
 				Record = m_WITSML131Lithology.Item(Depth)
 				' Each sample is split into an upper half (UL 0) and a lower half (UL 1). With
 				' Depth 1000 and step 5, that gives 1000.00 to 1002.50 and 1002.50 to 1005.00. The

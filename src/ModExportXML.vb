@@ -522,8 +522,8 @@ Module ModExportXML
         ' This steps by the full well step, not the sub-step used for curves, so there is at most
         ' one record per well step. The same loop-direction rule as for the curve rows applies.
         For Temp = MaxWellDepth To MinWellDepth Step WellStepSize
-            ' Depths where Data(Temp) evaluates to False, including Nothing, are skipped.
-            If Data(Temp) Then
+            ' Depths the curve does not hold are skipped.
+            If Data.ContainsDepth(Temp) Then
                 Litho = Data(Temp)
                 OutputLithoRecord(Indent & Indent, Temp, Litho, txtData)
             End If

@@ -708,7 +708,7 @@ Module ModImportGPNet_XML
             aRow = TableDepthRange(n)
             n += 1
             thisDepth = ParseDepth(aRow("DEPTH_DEPTH").ToString)
-            If DepthCurve(thisDepth) = True Then
+            If DepthCurve.ContainsDepth(thisDepth) Then
                 aDepthHolder = DepthCurve.Item(thisDepth)
                 sField = aRow("DEPTH_FIELD").ToString.Trim
                 Value = aRow("DEPTH_VALUE").ToString.Trim

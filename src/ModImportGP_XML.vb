@@ -218,7 +218,7 @@ Module ModImportGP_XML
                 Dim DRow As DataRow = DepthTable.Rows.Item(row)
                 row += 1
                 Dim Depth As Double = ParseDepth(DRow("DEPTH_DEPTH").ToString)
-                If DepthCurve(Depth) Then
+                If DepthCurve.ContainsDepth(Depth) Then
                     Dim ThisDepthItem As clsDepthData = DirectCast(DepthCurve(Depth), clsDepthData)
                     Dim attribute As String = DRow("DEPTH_FIELD").ToString.Trim
                     Dim Value As String = DRow("DEPTH_VALUE").ToString.Trim
@@ -262,7 +262,7 @@ Module ModImportGP_XML
                 Dim DRow As DataRow = WellTable.Rows.Item(row)
                 row += 1
                 Dim Depth As Double = ParseDepth(DRow.Item("Depth").ToString)
-                If WellCurve(Depth) Then
+                If WellCurve.ContainsDepth(Depth) Then
                     Dim ThisDepthItem As clsLithoData = DirectCast(WellCurve(Depth), clsLithoData)
                     With ThisDepthItem
                         ' Empty or non-numeric codes become 0, which every lookup maps to "". A
@@ -451,7 +451,7 @@ Module ModImportGP_XML
                     row += 1
                     Depth = ParseDepth(DRow.Item(RootName & "_DEPTH").ToString)
                     Dim Value As Double = ParseValue(DRow.Item(RootName & "_VALUE").ToString)
-                    If NumberedCurve(Depth) Then
+                    If NumberedCurve.ContainsDepth(Depth) Then
                         NumberedCurve.Item(Depth) = Value
                     End If
                 End While

@@ -66,9 +66,8 @@ Module ModRenderDataRoutines
         ' Depth advances by inc while y advances by dy, so the two must describe the same step. A
         ' negative inc only runs when FromDepth >= EndDepth.
         For dbldepth = FromDepth To EndDepth Step inc
-            ' The default indexer acts as a presence test for the depth before Item fetches the
-            ' point.
-            If DataToRender(dbldepth) Then
+            ' ContainsDepth tests for the depth before Item fetches the point.
+            If DataToRender.ContainsDepth(dbldepth) Then
                 objDataPoint = DataToRender.Item(dbldepth)
                 If objDataPoint IsNot Nothing Then objDataPoint.RenderLitho(objgraphics, TempY, dy, DataToRender.Track)
             End If
@@ -124,7 +123,7 @@ Module ModRenderDataRoutines
         If DepthStep = 0 Then DepthStep = 1
         For dbldepth = FromDepth To EndDepth Step inc
             Label = ""
-            If DataToRender(dbldepth) Then
+            If DataToRender.ContainsDepth(dbldepth) Then
                 objDataPoint = DataToRender.Item(dbldepth)
                 Label = objDataPoint.Item("Depth_FRM")
                 If objDataPoint IsNot Nothing Then objDataPoint.RenderDepth(objgraphics, TempY, dy, DataToRender.Track)

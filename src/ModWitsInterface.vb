@@ -142,7 +142,7 @@ Module ModWitsInterface
             If WitsRecord.LagDepth > 0 Then
 
                 ' Only depths already on the curve are written. No new rows are added.
-                If GAS.Exists(FixDepth(WitsRecord.LagDepth, Stepsize)) Then
+                If GAS.ContainsDepth(FixDepth(WitsRecord.LagDepth, Stepsize)) Then
                     tempy = WitsRecord.Gas
 
                     If tempy < -150 Then tempy = -999.25
@@ -156,7 +156,7 @@ Module ModWitsInterface
             'Assigns ROP data at a specific depth
             If WitsRecord.HoleDepth > 0 Then
 
-                If ROP.Exists(FixDepth(WitsRecord.HoleDepth, Stepsize)) Then
+                If ROP.ContainsDepth(FixDepth(WitsRecord.HoleDepth, Stepsize)) Then
                     tempy = WitsRecord.Rop
 
                     If tempy < 0 Then tempy = -999.25

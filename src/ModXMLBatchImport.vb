@@ -616,7 +616,7 @@ Module ModXMLBatchImport
 
             Depth = ParseDepth(WellRow("Depth").ToString)
 
-            If WellCurve(Depth) Then
+            If WellCurve.ContainsDepth(Depth) Then
 
                 LI = CType(WellCurve.Item(Depth), clsLithoData)
 
@@ -678,7 +678,7 @@ Module ModXMLBatchImport
 
             Depth = ParseDepth(DepthRow("DEPTH_DEPTH").ToString)
 
-            If DepthCurve(Depth) Then
+            If DepthCurve.ContainsDepth(Depth) Then
 
                 DI = CType(DepthCurve.Item(Depth), clsDepthData)
                 Field = DepthRow("DEPTH_FIELD").ToString.Trim

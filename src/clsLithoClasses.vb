@@ -168,14 +168,14 @@ End Class
     Public Sub New()
         m_LithoData = New Hashtable(20)
     End Sub
-    Public Sub Add(ByVal key As String, ByVal value As Object)
+    Public Sub Add(ByVal key As String, ByVal value As Object) Implements IAggregates.Add
         ' Add throws on a duplicate key. The Item setters add or replace.
         m_LithoData.Add(key, value)
     End Sub
-    Public Sub Clear()
+    Public Sub Clear() Implements IAggregates.Clear
         m_LithoData.Clear()
     End Sub
-    Public ReadOnly Property Count() As Integer
+    Public ReadOnly Property Count() As Integer Implements IAggregates.Count
         Get
             Return m_LithoData.Count
 
@@ -184,7 +184,7 @@ End Class
     ''' <summary>
     ''' Integer and string keys are separate, so 1 and "1" are different entries.
     ''' </summary>
-    Default Public Property Item(ByVal key As Integer) As Object
+    Default Public Property Item(ByVal key As Integer) As Object Implements IAggregates.Item
         Get
             If m_LithoData.ContainsKey(key) Then
                 Return m_LithoData(key)
@@ -198,7 +198,7 @@ End Class
         End Set
     End Property
     'Access hash table by string key.
-    Default Public Property Item(ByVal key As String) As Object
+    Default Public Property Item(ByVal key As String) As Object Implements IAggregates.Item
         Get
             If m_LithoData.ContainsKey(key) Then
                 Return m_LithoData(key)
@@ -211,13 +211,13 @@ End Class
         End Set
     End Property
 
-    Public Sub Remove(ByVal key As Integer)
+    Public Sub Remove(ByVal key As Integer) Implements IAggregates.Remove
         If m_LithoData.ContainsKey(key) Then
             m_LithoData.Remove(key)
         End If
 
     End Sub
-    Public Sub Remove(ByVal key As String)
+    Public Sub Remove(ByVal key As String) Implements IAggregates.Remove
         If m_LithoData.ContainsKey(key) Then
             m_LithoData.Remove(key)
         End If
@@ -297,7 +297,7 @@ End Class
 
             ' Accessories are placed at y + dy, the bottom of the interval.
             DefAccsNET(objgraphics, UAcc1, UAcc2, UAcc3, LAcc1, LAcc2, _
-                LAcc3, Track.GridColumn(4), y + dy, dy)
+                LAcc3, Track.GridColumn(4), y + dy, dy, objgraphics.RenderInColor)
         End If
     End Sub
 

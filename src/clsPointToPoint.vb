@@ -137,7 +137,7 @@
         Annotations.Clear()
 
     End Sub
-    Public Function GetCurveRegion() As Region
+    Public Function GetCurveRegion() As Region Implements IPlotType.GetCurveRegion
         Return CurveRegion
     End Function
 

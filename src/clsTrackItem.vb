@@ -45,7 +45,7 @@ Public Class clsTrackItem
         Return m_Status
     End Function
 
-    Default Public Property DataValues(ByVal Index As Integer) As String
+    Public Property DataValues(ByVal Index As Integer) As String
         Get
             ' Until RenderData has run, this array is not allocated, so the indexer needs at least
             ' one prior render.
@@ -231,21 +231,21 @@ Public Class clsTrackItem
 
 #Region " Dictionary Members "
 
-    Public Sub Add(ByVal key As String, ByVal value As Object)
+    Public Sub Add(ByVal key As String, ByVal value As Object) Implements IAggregates.Add
         m_Objects.Add(key, value)
     End Sub
 
-    Public Sub Clear()
+    Public Sub Clear() Implements IAggregates.Clear
         m_Objects.Clear()
     End Sub
 
-    Public ReadOnly Property Count() As Integer
+    Public ReadOnly Property Count() As Integer Implements IAggregates.Count
         Get
             Return m_Objects.Count
         End Get
     End Property
 
-    Public Overloads Property Item(ByVal key As Integer) As Object
+    Default Public Overloads Property Item(ByVal key As Integer) As Object Implements IAggregates.Item
         Get
             ' An Integer key is a different Hashtable key from the same digits as a String, so
             ' Item(0) and Item("0") are separate entries.
@@ -260,7 +260,7 @@ Public Class clsTrackItem
         End Set
     End Property
 
-    Public Overloads Property Item(ByVal key As String) As Object
+    Default Public Overloads Property Item(ByVal key As String) As Object Implements IAggregates.Item
         Get
             If m_Objects.ContainsKey(key) Then
                 Return m_Objects.Item(key)
@@ -273,13 +273,13 @@ Public Class clsTrackItem
         End Set
     End Property
 
-    Public Sub Remove(ByVal key As Integer)
+    Public Sub Remove(ByVal key As Integer) Implements IAggregates.Remove
         If m_Objects.ContainsKey(key) Then
             m_Objects.Remove(key)
         End If
     End Sub
 
-    Public Sub Remove(ByVal key As String)
+    Public Sub Remove(ByVal key As String) Implements IAggregates.Remove
         If m_Objects.ContainsKey(key) Then
             m_Objects.Remove(key)
         End If
@@ -301,7 +301,7 @@ Public Class clsTrackItem
 
     Public ReadOnly Property GridColumn(ByVal Column As Integer) As Double
         Get
-            Return m_Grid.Column(Column)
+            Return m_Grid.GridColumn(Column)
         End Get
     End Property
 
@@ -374,11 +374,11 @@ Public Class clsTrackItem
 
 #Region " GUI events "
 
-    Public Sub MouseDblClick(ByVal sender As System.Windows.Forms.PictureBox, ByVal e As System.EventArgs)
+    Public Sub MouseDblClick(ByVal sender As System.Windows.Forms.PictureBox, ByVal e As System.EventArgs) Implements IGUIEvents.MouseDblClick
         'do nothing
     End Sub
 
-    Public Sub MouseDown(ByVal x As Double, ByVal y As Double, ByVal SelectedItems As clsAllSelectedItems)
+    Public Sub MouseDown(ByVal x As Double, ByVal y As Double, ByVal SelectedItems As clsAllSelectedItems) Implements IGUIEvents.MouseDown
         DataCurveMouseDown(x, y, SelectedItems)
     End Sub
 
@@ -395,11 +395,11 @@ Public Class clsTrackItem
     End Sub
 
 
-    Public Sub MouseUp(ByVal sender As System.Windows.Forms.PictureBox, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Public Sub MouseUp(ByVal sender As System.Windows.Forms.PictureBox, ByVal e As System.Windows.Forms.MouseEventArgs) Implements IGUIEvents.MouseUp
         'do nothing
     End Sub
 
-    Public Sub Paint(ByVal sender As System.Windows.Forms.PictureBox, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Public Sub Paint(ByVal sender As System.Windows.Forms.PictureBox, ByVal e As System.Windows.Forms.PaintEventArgs) Implements IGUIEvents.Paint
         'do nothing
     End Sub
 
@@ -422,7 +422,7 @@ Public Class clsTrackItem
         MinDepth = DMin
     End Sub
 
-    Public Sub MouseMove(ByVal x As Double, ByVal y As Double, ByVal SelectedItems As clsAllSelectedItems)
+    Public Sub MouseMove(ByVal x As Double, ByVal y As Double, ByVal SelectedItems As clsAllSelectedItems) Implements IGUIEvents.MouseMove
         DataCurveMouseMove(x, y, SelectedItems)
     End Sub
 

@@ -110,7 +110,7 @@ Public Class clsTrackObject
     ''' column. The Last*Rendered values end as the deepest reached by any track, or -99999 when no
     ''' track is drawn.
     ''' </summary>
-    Public Sub Render(ByVal objgraphics As IGraphicsObject, ByVal y As Double) Implements PelleDex.IAggregates.Render
+    Public Sub Render(ByVal objgraphics As IGraphicsObject, ByVal y As Double)
 
         Dim PrevY As Double
         Dim PrevD As Double
@@ -177,10 +177,10 @@ Public Class clsTrackObject
     Public Sub Paint(ByVal sender As System.Windows.Forms.PictureBox, ByVal e As System.Windows.Forms.PaintEventArgs) Implements PelleDex.IGUIEvents.Paint
         TrackPaint(sender, e)
     End Sub
-    Public Sub Paint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs, ByVal Canvas As PelleDex.IGraphicsObject) Implements PelleDex.IGUIEvents.Paint
+    Public Sub Paint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs, ByVal Canvas As PelleDex.IGraphicsObject)
         TrackPrint(sender, e, Canvas)
     End Sub
-    Public Sub Paint(ByRef Out As System.Drawing.Bitmap) Implements PelleDex.IGUIEvents.Paint
+    Public Sub Paint(ByRef Out As System.Drawing.Bitmap)
         TrackWeb(Out)
     End Sub
 

@@ -70,7 +70,7 @@ Option Strict On
         End Set
     End Property
 
-    Default Public Property Item(ByVal key As String) As Object
+    Default Public Property Item(ByVal key As String) As Object Implements IAggregates.Item
         Get
             If key Is Nothing Then Return Nothing
             ' A missing key returns Nothing, the same as a stored Nothing set through the indexer.

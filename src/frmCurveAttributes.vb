@@ -1,0 +1,5 @@
+'SKELETON: to be replaced
+Public Class frmCurveAttributes
+    Inherits System.Windows.Forms.Form
+    Public DataCurve As clsDataCurve
+End Class
