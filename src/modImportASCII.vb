@@ -456,7 +456,7 @@ Module ModImportASCII
 
                 Try
                     RR1 = WordDoc.Tables(2).Cell(3, 1).Range
-                    RR2 = WordDoc.Tables(2).Cell(EndOfFile - 3, 8).Range
+                    RR2 = WordDoc.Tables(2).Cell(EndOfFile + 2, 8).Range
                     XRange = WordDoc.Range(RR1.Start, RR2.End)
                     XRange.Select()
                     XRange.Paste()
@@ -467,7 +467,7 @@ Module ModImportASCII
 
 
                     RR1 = WordDoc.Tables(2).Rows(3).Range()
-                    RR2 = WordDoc.Tables(2).Rows(EndOfFile).Range()
+                    RR2 = WordDoc.Tables(2).Rows(EndOfFile + 2).Range()
                     AllRange = WordDoc.Range(RR1.Start, RR2.End)
 
 

@@ -1,0 +1,21 @@
+Imports PelleDex.FormationWizard
+
+Public Class FormationTests
+    <Fact>
+    Public Sub TypedFormationsAreMatchedAgainstFrmsTxt()
+        ' The runner shadow-copies the program, so frms.txt shipped beside it is copied along.
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "frms.txt"), IO.Path.Combine(PelleDex.My.MyProject.Application.Info.DirectoryPath, "frms.txt"), True)
+        ReadFormationsFile()
+        Dim Answers As New List(Of String)
+        For Each Typed As String In {"CRDM", "Cardum", "Belly River", "xyz"}
+            FindFormationMatch2(Typed)
+            Answers.Add(PelleDex.My.MyProject.Forms.frmFormationWizard.lblResult.Text)
+        Next
+        PelleDex.My.MyProject.Forms.frmFormationWizard = Nothing
+        ' An unknown name matches no character of any formation, so the shortest name is offered.
+        Assert.Equal({"Solution=Cardium Formation",
+                      "Suggested solution=Cardium Formation abbrev=CRDM",
+                      "Suggested solution=Belly River Group abbrev=BLRV",
+                      "Suggested solution=Mannville Group abbrev=MNVL"}, Answers.ToArray)
+    End Sub
+End Class
