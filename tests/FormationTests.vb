@@ -3,8 +3,6 @@ Imports PelleDex.FormationWizard
 Public Class FormationTests
     <Fact>
     Public Sub TypedFormationsAreMatchedAgainstFrmsTxt()
-        ' The runner shadow-copies the program, so frms.txt shipped beside it is copied along.
-        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "frms.txt"), IO.Path.Combine(PelleDex.My.MyProject.Application.Info.DirectoryPath, "frms.txt"), True)
         ReadFormationsFile()
         Dim Answers As New List(Of String)
         For Each Typed As String In {"CRDM", "Cardum", "Belly River", "xyz"}
