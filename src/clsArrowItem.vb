@@ -172,4 +172,54 @@ Public Class clsArrowItem
         y = CSng(Radius * Math.Sin(PointAngle + Theta))
     End Sub
 
+    ''' <summary>
+    ''' Draws the arrow from its start to its end with its head at the end, the head being
+    ''' ArrowHeight pen widths long and ArrowWidth pen widths wide as in the frmArrowProperties
+    ''' preview. The track is drawn from StartDepth at StartY, Inc high per StepSize of depth, and
+    ''' an edge of 0 is the track's left margin, 1 its right. The shaft rectangle becomes Rgn, the
+    ''' region ModArrowEntry picks arrows by.
+    ''' </summary>
+    Public Sub DrawArrow(ByVal gr As System.Drawing.Graphics, ByVal StartDepth As Double, ByVal LeftMargin As Double, ByVal TrackWidth As Double, ByVal StepSize As Double, ByVal Inc As Double, ByVal StartY As Double)
+        Dim i As Integer
+        Dim PenWidth As Double = m_ArrowThick / 100
+        Dim ArrowPen As New Pen(m_ArrowColor, CSng(PenWidth))
+        Dim Shaft As New Drawing2D.GraphicsPath
+        Dim Head(2) As PointF
+        Dim Angle As Double
+
+        m_StartPoint = New PointF(CSng(LeftMargin + m_EdgeStart * TrackWidth), CSng(StartY + (m_StartDepth - StartDepth) / StepSize * Inc))
+        m_EndPoint = New PointF(CSng(LeftMargin + m_EdgeEnd * TrackWidth), CSng(StartY + (m_EndDepth - StartDepth) / StepSize * Inc))
+        gr.DrawLine(ArrowPen, m_StartPoint, m_EndPoint)
+
+        ' The head is drawn as a triangle rather than a pen cap, because libgdiplus (Mono) draws
+        ' custom caps without the page unit.
+        Angle = Math.Atan2(m_EndPoint.Y - m_StartPoint.Y, m_EndPoint.X - m_StartPoint.X)
+        Head(0) = m_EndPoint
+        Head(1) = New PointF(0, CSng(m_ArrowWidth * PenWidth / 2))
+        Head(2) = New PointF(0, CSng(-m_ArrowWidth * PenWidth / 2))
+        For i = 1 To 2
+            Head(i).X -= CSng(m_ArrowHeight * PenWidth)
+            RotatePoint(Head(i).X, Head(i).Y, Angle)
+            Head(i).X += m_EndPoint.X
+            Head(i).Y += m_EndPoint.Y
+        Next
+        If m_ArrowFill Then
+            Dim HeadBrush As New SolidBrush(m_ArrowColor)
+            gr.FillPolygon(HeadBrush, Head)
+            HeadBrush.Dispose()
+        Else
+            gr.DrawPolygon(ArrowPen, Head)
+        End If
+        ArrowPen.Dispose()
+
+        ' The rectangle is built around the origin, so it is moved to the start point.
+        RotateRectangle(TrackWidth, StepSize, Inc)
+        For i = 0 To 3
+            m_Rect(i).X += m_StartPoint.X
+            m_Rect(i).Y += m_StartPoint.Y
+        Next
+        Shaft.AddPolygon(m_Rect)
+        m_Region = New Region(Shaft)
+    End Sub
+
 End Class

@@ -89,7 +89,7 @@ Public Class frmTrackProperties
                 oGrid = New clsDrawLinear
 
             Case 1 To 5  ' Log
-                ' For log tracks UnitWidth holds the cycle count, taken from the combo index, so
+                ' For log tracks dUnitWidth holds the cycle count, taken from the combo index, so
                 ' items 1 to 5 must stay in cycle order.
                 dUnitWidth = cmbTrackType.SelectedIndex
                 oGrid = New clsDrawLog
@@ -114,7 +114,8 @@ Public Class frmTrackProperties
 
         End Select
         dUnits = dWidth / dUnitWidth
-        m_TrackItem.Item("UnitWidth") = dUnitWidth
+        ' UnitWidth is the width of one unit (one cycle on a log track), as clsDrawLog draws it.
+        m_TrackItem.Item("UnitWidth") = dUnits
         m_TrackItem.Item("TrackID") = txtTrackname.Text
         m_TrackItem.Item("Width") = dWidth
         m_TrackItem.Grid = oGrid
