@@ -663,7 +663,7 @@ End Class
             ' The hit test works by replacing the caller's Graphics clip, and the clip is left
             ' set to the last region tested.
             gr.Clip = reg
-            If gr.IsVisible(CSng(x), CSng(y)) Then
+            If IsPointInRegion(reg, x, y) Then
                 Return True
             End If
         Next

@@ -41,4 +41,15 @@ Module ModDataCurveFunctions
         Return theCurve
     End Function
 
+    ''' <summary>
+    ''' True when (x, y) lies in the region. libgdiplus (Mono) tests a region made from a path on
+    ''' a grid of whole units, which in inches misses the 0.15-inch band of a curve or an arrow, so
+    ''' the region is tested scaled up a hundred times. GDI+ gives the same answer either way.
+    ''' </summary>
+    Public Function IsPointInRegion(ByVal reg As Region, ByVal x As Double, ByVal y As Double) As Boolean
+        Dim Fine As Region = reg.Clone()
+        Fine.Transform(New Drawing2D.Matrix(100, 0, 0, 100, 0, 0))
+        Return Fine.IsVisible(CSng(x * 100), CSng(y * 100))
+    End Function
+
 End Module

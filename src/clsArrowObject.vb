@@ -74,9 +74,9 @@ Public Class clsArrowObject
         For Each ArrowItem In m_ArrowItems
             If Not ArrowItem.Rgn Is Nothing Then
                 gr.Clip = ArrowItem.Rgn
-                ' gr.IsVisible checks if the coordinate (in plot units)
+                ' IsPointInRegion checks if the coordinate (in plot units)
                 ' is in the region.
-                If gr.IsVisible(CSng(x), CSng(y)) = True Then
+                If IsPointInRegion(ArrowItem.Rgn, x, y) = True Then
                     Found = True
                     Exit For
                 End If
