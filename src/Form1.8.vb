@@ -111,7 +111,9 @@ Partial Public Class Form1
             If DoExport(Filenames, "Synopsis") Then
 
                 Try
-                    ModExportSynopsis.ExportSynopsis(FilePath, Header, FilePrefix, SaveDirectory)
+                    ' The synopsis takes the well's folder (it writes ExportData\ there itself) and the
+                    ' chosen folder as its destination.
+                    ModExportSynopsis.ExportSynopsis(My.Computer.FileSystem.GetParentPath(m_LastSavedFileName), Header, FilePrefix, FilePath)
                 Catch ex As Exception
                     ModErrorlog.ErrorEvent(ex)
                     ' A failed write is logged and stops all the formats after it. Formats already

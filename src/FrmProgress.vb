@@ -1,6 +1,7 @@
-'SKELETON: to be replaced
+''' <summary>
+''' Progress of File > Export. Form1 shows it over itself, advances ProgressBar1 (0 to 100) and
+''' lblprogress as each format is written, and hides it when all are done.
+''' </summary>
 Public Class FrmProgress
-    Inherits System.Windows.Forms.Form
-    Friend ProgressBar1 As New ProgressBar
-    Friend lblprogress As New Label
+
 End Class

@@ -545,12 +545,14 @@ Module ModExportGeologDAT
         Dim outstring As String = ""
 
         ' Static locals keep their value between calls for the life of the process. StartAt is
-        ' negative only before the very first call. From then on a line is written only when the
-        ' code changes, and it covers StartAt up to the depth where the new code begins.
+        ' negative only before the very first call, and the run starts afresh at the first depth
+        ' of every export, so a run left open by the last export is not written into this one.
+        ' From then on a line is written only when the code changes, and it covers StartAt up to
+        ' the depth where the new code begins.
         Static StartAt As Double = -1D
         Static CurrentPPor As String
 
-        If StartAt < 0D Then
+        If StartAt < 0D Or StartDepth = m_StartDepth Then
             StartAt = StartDepth
             CurrentPPor = PPor
         End If
@@ -577,7 +579,7 @@ Module ModExportGeologDAT
             RockType = "1220"
         End If
 
-        If StartAt < 0D Then
+        If StartAt < 0D Or StartDepth = m_StartDepth Then
             ' This must be the first one.
             StartAt = StartDepth
             CurrentRockType = RockType
@@ -648,7 +650,7 @@ Module ModExportGeologDAT
         Static StartDepth As Double = -1D
         Static CurrentGrainSize As String
 
-        If StartDepth < 0 Then
+        If StartDepth < 0 Or Depth = m_StartDepth Then
             StartDepth = Depth
             CurrentGrainSize = Grnsz
         End If

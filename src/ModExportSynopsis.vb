@@ -326,10 +326,13 @@ Module ModExportSynopsis
         For i = 0 To 26
             If Not s(i) Is Nothing Then
                 If s(i) <> "" Then
-                    ' Find selects the first match from the start of the text, so each heading's
+                    ' The first match from the start of the text is selected, so each heading's
                     ' first appearance is bolded. "SYNOPSIS" therefore hits the title line, and
-                    ' the PROVINCE entry also bolds its trailing padding.
-                    rtb.Find(s(i))
+                    ' the PROVINCE entry also bolds its trailing padding. Mono's Find returns the
+                    ' match without selecting it, so it is selected here. A heading that is not in
+                    ' the text (MUD TYPE with no mud rows) selects nothing, as Find does.
+                    Dim Found As Integer = rtb.Find(s(i))
+                    If Found >= 0 Then rtb.Select(Found, s(i).Length)
                     rtb.SelectionFont = New System.Drawing.Font(default_font, default_size, System.Drawing.FontStyle.Bold)
                     rtb.DeselectAll()
                 End If

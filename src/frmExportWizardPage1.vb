@@ -1,6 +1,7 @@
 ''' <summary>
 ''' First step of the wizard. The caller reads PressedNext and DatabasesToExport after the form
-''' hides itself.
+''' closes itself. Closing (not hiding) ends ShowDialog without disposing the form, and lets Mono
+''' enable again the forms that ShowDialog disabled; pages 2 and 3 do the same.
 ''' </summary>
 Public Class frmExportWizardPage1
 
@@ -36,12 +37,12 @@ Public Class frmExportWizardPage1
         Next nCurrItem
 
         m_PressedNext = True
-        Me.Hide()
+        Me.Close()
 
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         m_PressedNext = False
-        Me.Hide()
+        Me.Close()
     End Sub
 End Class

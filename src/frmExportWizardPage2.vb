@@ -55,7 +55,7 @@ Public Class frmExportWizardPage2
         ' closed.
         MyUpdater = Nothing
         m_PressedNext = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -74,7 +74,7 @@ Public Class frmExportWizardPage2
         Next nCurrItem
         MyUpdater = Nothing
         m_PressedNext = True
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub InitGui()

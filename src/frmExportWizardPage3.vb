@@ -59,7 +59,7 @@ Public Class frmExportWizardPage3
             Exit Sub
         End If
         m_PressedOK = True
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
@@ -75,6 +75,6 @@ Public Class frmExportWizardPage3
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         m_PressedOK = False
-        Me.Hide()
+        Me.Close()
     End Sub
 End Class
