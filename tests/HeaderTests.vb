@@ -1,0 +1,74 @@
+''' <summary>
+''' Edit > Header: frmWellHeader shows the header by its controls' Tags and writes it back on OK.
+''' </summary>
+Public Class HeaderTests
+    Private Function OpenEditor(ByVal Header As IControlLookUp) As frmWellHeader
+        Dim frm As New frmWellHeader
+        frm.Show()
+        frm.EditHeaderClass = Header
+        Return frm
+    End Function
+
+    <Fact>
+    Public Sub HeaderRoundTripsThroughTheFormAndCancelKeepsIt()
+        Dim Header As IControlLookUp = New clsGPXHeader
+        Header.Add("txtWellName", "Old Well 1-1")
+        Header.Add("txtTDMD1", "1500")
+        Header.Add("cmbWellType", "Oil")
+        Header.Add("dtpSpudDate1", New Date(2020, 5, 17).ToLongDateString)
+        Dim frm As frmWellHeader = OpenEditor(Header)
+        frm.txtWellname.Text = "Typed"
+        frm.btnCancel.PerformClick()
+        Assert.Equal("Old Well 1-1", Header.Item("txtWellName"))
+        Assert.True(frm.IsDisposed)
+
+        frm = OpenEditor(Header)
+        Assert.Equal("Old Well 1-1", frm.txtWellname.Text)
+        Assert.Equal("1500", frm.UsrRegexControl21.Text)
+        Assert.Equal("Oil", frm.cmbWellType.Text)
+        Assert.Equal(New Date(2020, 5, 17), frm.DateTimePicker1.Value.Date)
+
+        frm.txtWellname.Text = "New Well 7-22"
+        frm.txtLicense.Text = "L-4242"
+        frm.UsrRegexControl25.Text = "1010"
+        frm.UsrRegexControl31.Text = "1090"
+        frm.cmbWellType.Text = "Gas"
+        frm.btnOK.PerformClick()
+
+        ' The keys printing and LAS export read.
+        Assert.Equal("New Well 7-22", Header.Item("txtWellName"))
+        Assert.Equal("L-4242", Header.Item("txtLicense"))
+        Assert.Equal("1010", Header.Item("txtDataFrom1"))
+        Assert.Equal("1090", Header.Item("txtDataTo1"))
+        Assert.Equal("Gas", Header.Item("cmbWellType"))
+        Assert.Equal("1500", Header.Item("txtTDMD1"))
+        Assert.Equal(New Date(2020, 5, 17).ToLongDateString, Header.Item("dtpSpudDate1"))
+        ' A picker the user left alone does not put today's date into an empty field.
+        Assert.Equal("", Header.Item("dtpTDDate1"))
+        Assert.True(frm.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub NumberedRecordsAreKeptUnderTheSelectedNumber()
+        Dim Header As IControlLookUp = New clsGPXHeader
+        Header.Add("txtCoreFormation2", "Leduc")
+        Dim frm As frmWellHeader = OpenEditor(Header)
+        frm.txtCoreFormation.Text = "Nisku"
+        frm.UsrRegexControl9.Text = "1020"
+        frm.txtRunCompany.Text = "Wireline Co"
+        frm.cmbCoreNo.SelectedIndex = 1
+        Assert.Equal("Leduc", frm.txtCoreFormation.Text)
+        Assert.Equal("", frm.UsrRegexControl9.Text)
+        frm.UsrRegexControl9.Text = "1050"
+        frm.cmbCoreNo.SelectedIndex = 0
+        Assert.Equal("Nisku", frm.txtCoreFormation.Text)
+        frm.btnOK.PerformClick()
+
+        Assert.Equal("Nisku", Header.Item("txtCoreFormation1"))
+        Assert.Equal("1020", Header.Item("txtCoreFrom1"))
+        Assert.Equal("Leduc", Header.Item("txtCoreFormation2"))
+        Assert.Equal("1050", Header.Item("txtCoreFrom2"))
+        ' Printing reads the wireline company per run, as txtRunCompany1 ... 20.
+        Assert.Equal("Wireline Co", Header.Item("txtRunCompany1"))
+    End Sub
+End Class
