@@ -2,8 +2,8 @@ Option Strict On
 Option Explicit On
 
 ''' <summary>
-''' Both buttons hide the dialog rather than close it, so the caller can still read PressedOK and
-''' NewDepth.
+''' Both buttons close the dialog; a form shown with ShowDialog is not disposed on Close, so the
+''' caller can still read PressedOK and NewDepth.
 ''' </summary>
 Public Class FrmNewDepth
 
@@ -55,12 +55,12 @@ Public Class FrmNewDepth
             Exit Sub
         End If
         m_pressedOK = True
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         m_pressedOK = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub txtNewDepth_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNewDepth.KeyPress

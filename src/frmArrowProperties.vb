@@ -2,7 +2,7 @@ Option Strict On
 Option Explicit On
 
 ''' <summary>
-''' Dialog for editing one arrow annotation. Its buttons hide the form rather than close it, so the
+''' Dialog for editing one arrow annotation. Its buttons close the dialog, which a ShowDialog form survives, so the
 ''' caller can still read PressedOK, PressedDelete and ArrowProperties after ShowDialog returns.
 ''' </summary>
 Public Class frmArrowProperties
@@ -139,19 +139,19 @@ Public Class frmArrowProperties
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         m_PressedOK = True
         m_PressedDelete = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         m_PressedOK = False
         m_PressedDelete = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         m_PressedOK = False
         m_PressedDelete = True
-        Me.Hide()
+        Me.Close()
 
     End Sub
 End Class

@@ -50,12 +50,12 @@ Public Class frmEnterCore
     End Property
 
     ''' <summary>
-    ''' Hiding instead of closing keeps the text boxes alive for the property getters.
+    ''' Closing a ShowDialog form does not dispose it, so the text boxes stay alive for the property getters.
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         If (ValidInput()) Then
             m_pressedOK = True
-            Me.Hide()
+            Me.Close()
         Else
             m_pressedOK = False
             MsgBox(m_Error)
@@ -64,7 +64,7 @@ Public Class frmEnterCore
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         m_pressedOK = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Function ValidInput() As Boolean

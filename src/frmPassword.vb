@@ -2,7 +2,7 @@ Option Strict On
 Option Explicit On
 
 ''' <summary>
-''' Hidden rather than closed, so Password stays readable; ClearPassword empties it before reuse.
+''' Closing a ShowDialog form does not dispose it, so Password stays readable; ClearPassword empties it before reuse.
 ''' </summary>
 Public Class frmPassword
 
@@ -27,11 +27,11 @@ Public Class frmPassword
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         m_PressedOK = True
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         m_PressedOK = False
-        Me.Hide()
+        Me.Close()
     End Sub
 End Class

@@ -144,8 +144,8 @@ Public Class frmPrintOptions
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         InitData()
         m_PressedPrint = True
-        ' Hide keeps the form and its values alive for the caller to read after the dialog closes.
-        Me.Hide()
+        ' Closing a ShowDialog form keeps it and its values alive for the caller to read.
+        Me.Close()
     End Sub
 
     Private Sub InitData()
@@ -184,7 +184,7 @@ Public Class frmPrintOptions
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         m_PressedPrint = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
 

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Dialog that lists file names for the user to pick; the caller reads PressedOK and SelectedFile
-''' after it hides.
+''' after it closes.
 ''' </summary>
 Public Class frmSelectFileToOpen
     Private m_FileCollection As Collection
@@ -42,8 +42,8 @@ Public Class frmSelectFileToOpen
         ' SelectedFile setter changes this value.
         If (Not m_SelectedFile.Trim = "") Then
             m_PressedOK = True
-            ' The form hides instead of closing, so its state stays readable.
-            Me.Hide()
+            ' A ShowDialog form is not disposed on Close, so its state stays readable.
+            Me.Close()
         Else
             MsgBox("Select a file, otherwise press 'cancel'")
         End If
@@ -51,7 +51,7 @@ Public Class frmSelectFileToOpen
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         m_PressedOK = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub lstFiles_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstFiles.MouseUp

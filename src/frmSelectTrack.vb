@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Dialog that lists the tracks able to hold text. The caller reads PressedNext and SelectedTrack
-''' after it hides.
+''' after it closes.
 ''' </summary>
 Public Class frmSelectTrack
     Private m_AllTracks As clsTrackObject
@@ -64,7 +64,7 @@ Public Class frmSelectTrack
         If (lstAllTracks.SelectedIndex > -1) Then
             m_SelectedTrack = lstAllTracks.SelectedItem
             m_PressedNext = True
-            Me.Hide()
+            Me.Close()
         Else
             MsgBox("Please select a track or press 'Cancel'")
         End If
@@ -72,7 +72,7 @@ Public Class frmSelectTrack
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         m_PressedNext = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     ''' <summary>
