@@ -192,7 +192,7 @@ Public Class clsGraphicOutput
         Dim MyFont As System.Drawing.Font = Nothing
         Dim PrintBrush As New System.Drawing.SolidBrush(Me.m_PenColor)
         MyFont = New System.Drawing.Font("times new roman", FontSize)
-        Me.m_OutputTo.DrawString(txt, MyFont, PrintBrush, MyPrintArea)
+        Me.DrawStringInPixels(txt, MyFont, PrintBrush, MyPrintArea, Nothing)
         MyFont.Dispose()
         PrintBrush.Dispose()
     End Sub
@@ -319,10 +319,34 @@ Public Class clsGraphicOutput
         MyStringFormat.Alignment = Me.cnvStringAlignment(just)
         MyStringFormat.LineAlignment = System.Drawing.StringAlignment.Near
         MyStringFormat.Trimming = System.Drawing.StringTrimming.Word
-        Me.m_OutputTo.DrawString(txt, MyFont, PrintBrush, MyPrintArea, MyStringFormat)
+        Me.DrawStringInPixels(txt, MyFont, PrintBrush, MyPrintArea, MyStringFormat)
         PrintBrush.Dispose()
         MyStringFormat.Dispose()
     End Sub
+    ''' <summary>
+    ''' libgdiplus (Mono) puts text drawn in inch page units at the pixel position of the inch
+    ''' values, so such text is drawn in device pixels at the place and size the inches give.
+    ''' </summary>
+    Private Sub DrawStringInPixels(ByVal txt As String, ByVal MyFont As System.Drawing.Font, ByVal PrintBrush As System.Drawing.Brush, ByVal Area As System.Drawing.RectangleF, ByVal Format As System.Drawing.StringFormat)
+        If Me.m_OutputTo.PageUnit <> GraphicsUnit.Inch Then
+            Me.m_OutputTo.DrawString(txt, MyFont, PrintBrush, Area, Format)
+            Return
+        End If
+        Dim Corners() As System.Drawing.PointF = {Area.Location, New System.Drawing.PointF(Area.Right, Area.Bottom), New System.Drawing.PointF(Area.Left, Area.Top + 1)}
+        Me.m_OutputTo.Transform.TransformPoints(Corners)
+        For i As Integer = 0 To 2
+            Corners(i).X *= Me.m_OutputTo.DpiX * Me.m_OutputTo.PageScale
+            Corners(i).Y *= Me.m_OutputTo.DpiY * Me.m_OutputTo.PageScale
+        Next
+        Dim State As System.Drawing.Drawing2D.GraphicsState = Me.m_OutputTo.Save
+        Me.m_OutputTo.ResetTransform()
+        Me.m_OutputTo.PageUnit = GraphicsUnit.Pixel
+        Using PixelFont As New System.Drawing.Font(MyFont.FontFamily, MyFont.SizeInPoints * (Corners(2).Y - Corners(0).Y) / Me.m_OutputTo.DpiY, MyFont.Style, GraphicsUnit.Point)
+            Me.m_OutputTo.DrawString(txt, PixelFont, PrintBrush, New System.Drawing.RectangleF(Corners(0).X, Corners(0).Y, Corners(1).X - Corners(0).X, Corners(1).Y - Corners(0).Y), Format)
+        End Using
+        Me.m_OutputTo.Restore(State)
+    End Sub
+
     Private Function cnvStringAlignment(ByVal txtAlign As System.Windows.Forms.HorizontalAlignment) As System.Drawing.StringAlignment
         Select Case txtAlign
             Case Is = Windows.Forms.HorizontalAlignment.Left
