@@ -382,7 +382,7 @@ Partial Public Class Form1
         AddOwnedWindow(frmExportWizardPage3)
 
         frmExportWizardPage3.FilePrefix = m_LastSavedFileName
-        frmExportWizardPage3.FilePath = BackupDirectory
+        frmExportWizardPage3.FilePath = BackupDirectory & "\"
         frmExportWizardPage3.ShowDialog()
 
         If frmExportWizardPage3.PressedOK = False Then Exit Sub

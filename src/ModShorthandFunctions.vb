@@ -60,7 +60,7 @@ Partial Module ModShorthandFunctions
     ''' Order matters: RemoveDuplicates needs both files loaded. Each call rereads both files and
     ''' rebuilds every table.
     ''' </summary>
-    Private Sub InitForDragon()
+    Friend Sub InitForDragon()
         LoadHomoPhones()
         LoadDictionary()
 
@@ -319,7 +319,7 @@ Partial Module ModShorthandFunctions
 
     Private Sub LoadDictionary()
         Try
-            Dim MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(My.Application.Info.DirectoryPath & "\gp.dic")
+            Dim MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(My.Application.Info.DirectoryPath & "\GP.dic")
             Dim LineArray() As String
             Dim LineError As Microsoft.VisualBasic.FileIO.MalformedLineException
 
@@ -373,6 +373,62 @@ Partial Module ModShorthandFunctions
 
     Private Function ConvertToShorthand(ByVal data As String) As String
         Return CleanUp(data, Dictionary, False)
+    End Function
+
+    ''' <summary>
+    ''' Expands each shorthand key found in the text to its long form, longest key first.
+    ''' </summary>
+    Friend Function ConvertToLongHand(ByVal data As String) As String
+        Return CleanUp(data, Dictionary, True)
+    End Function
+
+    ''' <summary>
+    ''' A word passes when it is a shorthand key or a word of a long form, in any case.
+    ''' </summary>
+    Friend Function IsKnownWord(ByVal Word As String) As Boolean
+        If KnownWords.ContainsKey(Word.ToLower) Then Return True
+        For Each Entry As DictionaryEntry In Dictionary
+            If String.Compare(Entry.Key.ToString.Trim, Word, True) = 0 Then Return True
+        Next
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Dictionary entries at most two edits, and fewer edits than the word has letters, from the
+    ''' word. Nearest first, as "shorthand,longhand" with the shorthand cased as ConvertToShorthand
+    ''' writes it.
+    ''' </summary>
+    Friend Function SuggestShorthand(ByVal Word As String) As String()
+        Dim Found As New List(Of KeyValuePair(Of Integer, String))
+        Dim Distance As Integer
+        For Each Entry As DictionaryEntry In Dictionary
+            Distance = EditDistance(Word.ToLower, Entry.Key.ToString.Trim.ToLower)
+            If Distance <= 2 And Distance < Word.Length Then
+                Found.Add(New KeyValuePair(Of Integer, String)(Distance, ConvertLitho(Entry.Value.ToString.Trim, Entry.Key.ToString.Trim) & "," & Entry.Value.ToString.Trim))
+            End If
+        Next
+        Return Found.OrderBy(Function(f) f.Key).Select(Function(f) f.Value).ToArray
+    End Function
+
+    ''' <summary>
+    ''' Levenshtein distance: the fewest one-character inserts, deletes and changes that turn A into
+    ''' B.
+    ''' </summary>
+    Private Function EditDistance(ByVal A As String, ByVal B As String) As Integer
+        Dim d(A.Length, B.Length) As Integer
+        Dim i, j As Integer
+        For i = 0 To A.Length
+            d(i, 0) = i
+        Next
+        For j = 0 To B.Length
+            d(0, j) = j
+        Next
+        For i = 1 To A.Length
+            For j = 1 To B.Length
+                d(i, j) = Math.Min(Math.Min(d(i - 1, j) + 1, d(i, j - 1) + 1), d(i - 1, j - 1) + If(A(i - 1) = B(j - 1), 0, 1))
+            Next
+        Next
+        Return d(A.Length, B.Length)
     End Function
 
     Private Function CleanUp(ByVal data As String, ByVal DataToUse As SortedList, ByVal Switch As Boolean) As String
@@ -1176,6 +1232,42 @@ Partial Module ModShorthandFunctions
         For col = 0 To row
             FillInLithology(row, ParseData2, StepSize, col)
             GetGPData(ParseData2(1, col))
+        Next
+
+    End Sub
+
+    ''' <summary>
+    ''' Fills the lithology of row col into StartInterval to EndInterval. The half steps (ULitho,
+    ''' LLitho, split as in FillGrainSize) are dealt out in turn to the row + 1 lithologies, so
+    ''' "Sandstone: ... Shale: ..." gives sandstone in the upper and shale in the lower half of each
+    ''' step. Marlstone and limestone take their kind from the text, and a shale range alternates
+    ''' through SplitLitho. A term not in LithoLookup fills nothing.
+    ''' </summary>
+    Private Sub FillInLithology(ByVal row As Integer, ByVal ParseData2(,) As String, ByVal StepSize As Double, ByVal col As Integer)
+        Dim Litho As String = ParseData2(0, col)
+        Dim Desc As String = ParseData2(1, col)
+        Dim LithoCode As String
+        Dim depth As Double
+        Dim landmark1 As Double
+        Dim HalfStep As Integer = 0
+
+        ReasonOutMarlstone(Litho, Desc)
+        ReasonOutLimestone(Litho, Desc)
+
+        For depth = StartInterval To EndInterval Step 0.5 * StepSize
+
+            If HalfStep Mod (row + 1) = col Then
+                LithoCode = FindGPLithoCode(Litho)
+                landmark1 = Fix(depth / StepSize + 0.05) * StepSize
+                If LithoCode <> "" Then
+                    If depth < landmark1 + 0.49 * StepSize Then
+                        AddToDataBase(landmark1, "ULitho", LithoCode)
+                    Else
+                        AddToDataBase(landmark1, "LLitho", LithoCode)
+                    End If
+                End If
+            End If
+            HalfStep = HalfStep + 1
         Next
 
     End Sub

@@ -7,10 +7,6 @@ Partial Class clsArrowItem
     Public Sub DrawArrow(ByVal gr As System.Drawing.Graphics, ByVal StartDepth As Double, ByVal LeftMargin As Double, ByVal TrackWidth As Double, ByVal StepSize As Double, ByVal Inc As Double, ByVal StartY As Double)
     End Sub
 End Class
-Partial Module ModShorthandFunctions
-    Private Sub FillInLithology(ByVal row As Integer, ByVal ParseData2(,) As String, ByVal StepSize As Double, ByVal col As Integer)
-    End Sub
-End Module
 Partial Class frmImportLAS
     Private Sub lstGPVariables_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
     End Sub
