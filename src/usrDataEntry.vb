@@ -87,9 +87,8 @@ Public Class usrDataEntry
 
                 If IsNumeric(Ctrl.Text) And Index > 0 Then
                     ' Box k sits at StartDepth + (k-1)*StepSize/m_Inc. With start 100, step 0.5
-                    ' and m_Inc 2, box 5 is at 101.0. A depth is written only where the curve's
-                    ' current value tests True.
-                    If m_CurveData(Depth + (Index - 1) * m_StepSize / m_Inc) Then
+                    ' and m_Inc 2, box 5 is at 101.0. A depth is written only where the curve has it.
+                    If m_CurveData.ContainsDepth(Depth + (Index - 1) * m_StepSize / m_Inc) Then
                         m_CurveData(Depth + (Index - 1) * m_StepSize / m_Inc) = CDbl(Ctrl.Text)
                     End If
                 End If
@@ -108,7 +107,7 @@ Public Class usrDataEntry
             If TypeOf Ctrl Is TextBox Then
                 Index = Ctrl.Tag
                 If Index > 0 Then
-                    If m_CurveData(Depth + (Index - 1) * m_StepSize / m_Inc) Then Ctrl.Text = TextBoxText(m_CurveData(Depth + (Index - 1) * m_StepSize / m_Inc))
+                    If m_CurveData.ContainsDepth(Depth + (Index - 1) * m_StepSize / m_Inc) Then Ctrl.Text = TextBoxText(m_CurveData(Depth + (Index - 1) * m_StepSize / m_Inc))
                 End If
             End If
         Next
