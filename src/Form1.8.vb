@@ -317,12 +317,6 @@ Partial Public Class Form1
 
         AddToUndo(AllTracks)
 
-        ' Show followed by Visible = False loads the form before its properties are set. It must
-        ' be hidden again because ShowDialog throws on a form that is already visible.
-        frmImportLAS.Show()
-        frmImportLAS.Visible = False
-
-
         frmImportLAS.AllTracks = AllTracks
         frmImportLAS.Updater = Updater
         AddOwnedWindow(frmImportLAS)

@@ -55,9 +55,9 @@ Public Class frmImportLAS
 #Region "GPVariablesWindow"
     
     Private Sub lstGPVariables_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lstGPVariables.DragDrop
-        ' The dropped data is the LAS list's selection; its items are clsDataCurveToField, and
-        ' only their DataCurve goes back.
-        Dim Selection As ListBox.SelectedObjectCollection = CType(e.Data.GetData(lstLASVariables.SelectedItems.GetType), ListBox.SelectedObjectCollection)
+        ' The dropped data is a copy of the LAS list's selection; its items are
+        ' clsDataCurveToField, and only their DataCurve goes back.
+        Dim Selection As ArrayList = CType(e.Data.GetData(GetType(ArrayList)), ArrayList)
         Dim Variable As clsDataCurveToField
         If lstGPVariables.Items.Count = 0 Then
             For Each Variable In Selection
@@ -70,10 +70,16 @@ Public Class frmImportLAS
                 lstGPVariables.Items.Insert(lstGPVariables.SelectedIndex, Variable.DataCurve)
             Next
         End If
+        ' The curves live only in lstGPVariables again, so their rows are emptied and reassigned
+        ' to redraw.
+        For Each Variable In Selection
+            Variable.DataCurve = Nothing
+            lstLASVariables.Items(lstLASVariables.Items.IndexOf(Variable)) = Variable
+        Next
     End Sub
     
     Private Sub lstGPVariables_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lstGPVariables.DragEnter
-        If e.Data.GetDataPresent(lstLASVariables.SelectedItems.GetType) Then e.Effect = DragDropEffects.Move
+        If e.Data.GetDataPresent(GetType(ArrayList)) Then e.Effect = DragDropEffects.Move
     End Sub
     
     Private Sub lstGPVariables_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lstGPVariables.DragOver
@@ -96,20 +102,25 @@ Public Class frmImportLAS
     
     Private Sub lstGPVariables_MouseMove(ByVal sender As Object,
                                          ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstGPVariables.MouseMove
-        If DragMethod = "1to2" Then
+        ' Mono delivers a buttonless MouseMove while a drag runs; it must not start a second one.
+        If DragMethod = "1to2" AndAlso e.Button = MouseButtons.Left Then
             If Not DragBounds.Contains(e.X, e.Y) Then
-                If lstGPVariables.DoDragDrop(lstGPVariables.SelectedItems, DragDropEffects.Move) = DragDropEffects.Move Then
-                    ' Remove only after the target reported Move; SelectedItems shrinks on each
-                    ' removal, so index 0 is taken each time.
-                    Do While lstGPVariables.SelectedItems.Count > 0
-                        lstGPVariables.Items.Remove(lstGPVariables.SelectedItems(0))
-                    Loop
-                End If
+                ' The drop gets a copy of the selection and completes the move itself: under Mono
+                ' the selection follows the pointer during a drag, and DoDragDrop can return
+                ' before the drop has run.
+                lstGPVariables.DoDragDrop(New ArrayList(lstGPVariables.SelectedItems), DragDropEffects.Move)
                 DragMethod = ""
             End If
         End If
     End Sub
     
+    Private Sub lstGPVariables_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        ' A press on a curve arms a drag towards the LAS list.
+        If lstGPVariables.IndexFromPoint(e.Location) = ListBox.NoMatches Then Exit Sub
+        DragMethod = "1to2"
+        DragBounds = New Rectangle(e.X - SystemInformation.DragSize.Width \ 2, e.Y - SystemInformation.DragSize.Height \ 2, SystemInformation.DragSize.Width, SystemInformation.DragSize.Height)
+    End Sub
+
     Private Sub lstGPVariables_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstGPVariables.MouseUp
         DragMethod = ""
     End Sub
@@ -120,7 +131,7 @@ Public Class frmImportLAS
     
     Private Sub lstLASVariables_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lstLASVariables.DragDrop
         Try
-            Dim Selection As ListBox.SelectedObjectCollection = CType(e.Data.GetData(lstGPVariables.SelectedItems.GetType), ListBox.SelectedObjectCollection)
+            Dim Selection As ArrayList = CType(e.Data.GetData(GetType(ArrayList)), ArrayList)
             Dim Curve As clsDataCurve
             Dim CurveToField As clsDataCurveToField
             If Selection Is Nothing Then Exit Sub
@@ -131,6 +142,8 @@ Public Class frmImportLAS
                     CurveToField = CType(lstLASVariables.SelectedItem, clsDataCurveToField)
                     CurveToField.DataCurve = Curve
                     lstLASVariables.Items(lstLASVariables.SelectedIndex) = CurveToField
+                    ' The moved curve leaves lstGPVariables.
+                    lstGPVariables.Items.Remove(Curve)
                 End If
             Next
             lstLASVariables.ClearSelected()
@@ -140,7 +153,7 @@ Public Class frmImportLAS
     End Sub
     
     Private Sub lstLASVariables_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lstLASVariables.DragEnter
-        If e.Data.GetDataPresent(lstGPVariables.SelectedItems.GetType) Then e.Effect = DragDropEffects.Move
+        If e.Data.GetDataPresent(GetType(ArrayList)) Then e.Effect = DragDropEffects.Move
     End Sub
     
     Private Sub lstLASVariables_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lstLASVariables.DragOver
@@ -198,20 +211,24 @@ Public Class frmImportLAS
     End Sub
     
     Private Sub lstLASVariables_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstLASVariables.MouseMove
-        If DragMethod = "2to1" Then
+        ' Mono delivers a buttonless MouseMove while a drag runs; it must not start a second one.
+        If DragMethod = "2to1" AndAlso e.Button = MouseButtons.Left Then
             If Not DragBounds.Contains(e.X, e.Y) Then
-                If lstLASVariables.DoDragDrop(lstLASVariables.SelectedItems, DragDropEffects.Move) = DragDropEffects.Move Then
-                    Dim Variable As clsDataCurveToField = CType(lstLASVariables.SelectedItem, clsDataCurveToField)
-                    ' After a completed move the curve lives only in lstGPVariables again, so the
-                    ' row is emptied and reassigned to redraw.
-                    Variable.DataCurve = Nothing
-                    lstLASVariables.Items(lstLASVariables.SelectedIndex) = Variable
-                End If
+                ' As in lstGPVariables_MouseMove, the drop works on a copy and completes the move.
+                lstLASVariables.DoDragDrop(New ArrayList(lstLASVariables.SelectedItems), DragDropEffects.Move)
                 DragMethod = ""
             End If
         End If
     End Sub
     
+    Private Sub lstLASVariables_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        ' Only a matched row can be dragged back; its curve returns to the curve list.
+        Dim Row As Integer = lstLASVariables.IndexFromPoint(e.Location)
+        If Row = ListBox.NoMatches OrElse CType(lstLASVariables.Items(Row), clsDataCurveToField).DataCurve Is Nothing Then Exit Sub
+        DragMethod = "2to1"
+        DragBounds = New Rectangle(e.X - SystemInformation.DragSize.Width \ 2, e.Y - SystemInformation.DragSize.Height \ 2, SystemInformation.DragSize.Width, SystemInformation.DragSize.Height)
+    End Sub
+
     Private Sub lstLASVariables_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstLASVariables.MouseUp
         DragMethod = ""
     End Sub
@@ -227,8 +244,9 @@ Public Class frmImportLAS
             Try
                 FileContent = My.Computer.FileSystem.ReadAllText(FileName)
                 ' With a limit of 250, the last piece holds the whole remainder of the file, data
-                ' section included. Only CRLF line endings split.
-                FileLines = Split(FileContent, vbCrLf, 250)
+                ' section included. Any line break splits, as in ImportLAS: the program's own LAS
+                ' export ends header lines with the platform's newline and data rows with CRLF.
+                FileLines = New System.Text.RegularExpressions.Regex("\r\n|\n\r|\r|\n").Split(FileContent, 250)
                 InitBrowserWindow()
             Catch Ex As Exception
                 ErrorEvent(Ex)
@@ -250,6 +268,9 @@ Public Class frmImportLAS
         IsLAS20 = False
         IsLAS30 = False
         Delimiter = " "
+        ' -1 marks a file with no ~A data section; it stays so when parsing stops early, and
+        ' Import refuses the file.
+        StartOfData = -1
 
         If LineNumber > MaxLineNumber Then
             Exit Sub
@@ -349,7 +370,7 @@ Public Class frmImportLAS
         Dim Variable As clsDataCurveToField
         Dim i As Integer
 
-        If FileName Is Nothing OrElse FileName.Trim = "" Then
+        If FileName Is Nothing OrElse FileName.Trim = "" OrElse StartOfData = -1 Then
             MsgBox("Error: Please select a file to import.", MsgBoxStyle.Information)
             Exit Sub
         End If

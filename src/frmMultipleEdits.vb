@@ -139,6 +139,8 @@ Public Class frmMultipleEdits
     End Sub
 
     Private Sub ScrlData_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ScrlData.ValueChanged
+        ' Mono raises ValueChanged while InitializeComponent sets Minimum, before any tracks exist.
+        If m_Tracks Is Nothing Then Exit Sub
         UpdateScreen(CDbl(ScrlData.Value / 100))
         UpdateLog()
     End Sub

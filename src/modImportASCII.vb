@@ -149,8 +149,8 @@ Module ModImportASCII
         Dim DepMax As Double
 
 
-        ' Only CRLF ends a line here.
-        Lines = Split(FileContent, vbCrLf)
+        ' Any line break ends a line, as in ImportASCII; the line indexes match frmImportLAS's.
+        Lines = System.Text.RegularExpressions.Regex.Split(FileContent, "\r\n|\n\r|\r|\n")
         EndOfFile = UBound(Lines)
         SliceFactor = 0
         ' StartIndex is a 0-based line index, unlike StartLine in ImportASCII, which is 1-based.

@@ -1,0 +1,52 @@
+Public Class ImportTests
+    <Fact>
+    Public Sub LasFromTheProgramsOwnExportImportsBackWithTheSameValues()
+        Dim Source As clsTrackObject = TestWell.Build(1000, 1020)
+        Dim Header As IControlLookUp = New clsGPXHeader
+        Header.Add("hdrUnit", "meter")
+        Header.Add("hdrWellStepSize", "1")
+        Dim Curves() As clsDataCurve = {TestWell.Curve(Source, "ROP"), TestWell.Curve(Source, "GAS")}
+        For Each Curve As clsDataCurve In Curves
+            ' What Edit > Curve Attributes sets: the unit and "plot the maximum".
+            Curve.CurveAttributes.Item("Unit") = "u"
+            Curve.CurveAttributes.Item("PlotWhich") = 1
+        Next
+        ' The first data row (1000) is the one a CRLF-only split glues to the header under Mono.
+        For Depth As Integer = 1000 To 1005
+            Curves(0)(Depth) = 30.0 + Depth - 1000
+            Curves(1)(Depth) = 10.5 + Depth - 1000
+        Next
+        ModExportLAS.LAS3 = False
+        Dim Las As String = ModExportLAS.CreateLASHeader(Header, Curves, 1) & ModExportLAS.CreateLASData(Header, Curves, 1)
+
+        Dim Target As clsTrackObject = TestWell.Build(1000, 1020)
+        ModImportASCII.ImportLAS({TestWell.Curve(Target, "GAS"), TestWell.Curve(Target, "ROP")}, {3, 2}, Las, " ", New ProgressBar, 0)
+
+        For Depth As Integer = 1000 To 1006
+            Assert.Equal(Curves(0)(Depth), TestWell.Curve(Target, "ROP")(Depth))
+            Assert.Equal(Curves(1)(Depth), TestWell.Curve(Target, "GAS")(Depth))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub AsciiColumnsFillCurvesOnlyAtDepthsTheLogHas()
+        Dim Tracks As clsTrackObject = TestWell.Build(1000, 1020)
+        Dim Gas As clsDataCurve = TestWell.Curve(Tracks, "GAS")
+        Dim Rop As clsDataCurve = TestWell.Curve(Tracks, "ROP")
+        Dim File As String = IO.Path.GetTempFileName
+        ' Header, comma/tab/space columns, a depth rounded to 0.1, a depth outside the log.
+        IO.File.WriteAllText(File, "DEPTH GAS ROP" & vbLf & "1003,5" & vbTab & "50" & vbLf & "1004.04 6 51" & vbLf & "999 7 52" & vbLf)
+        Try
+            ModImportASCII.ImportASCII({Gas, Rop}, {2, 3}, 1, 2, File)
+        Finally
+            IO.File.Delete(File)
+            PelleDex.My.MyProject.Forms.frmImportAscii = Nothing
+        End Try
+        Assert.Equal(5.0, Gas(1003))
+        Assert.Equal(50.0, Rop(1003))
+        Assert.Equal(6.0, Gas(1004))
+        Assert.Equal(51.0, Rop(1004))
+        Assert.Equal(-999.25, Gas(1005))
+        Assert.Null(Gas(999))
+    End Sub
+End Class
