@@ -76,8 +76,9 @@ Module ModErrorlog 'write errors to the logfile 'errorlog.txt' & send it by e-ma
         Dim UserState As String = "GP error state"
 
         EmailBusy = True
-        ' A new client on each call; WithEvents moves the SendCompleted handler to it.
-        EmailSender = New Net.Mail.SmtpClient("mail.lab.example")
+        ' A new client on each call; WithEvents moves the SendCompleted handler to it. The server is
+        ' the SmtpServer setting (PelleDex.exe.config); the port comes from system.net/mailSettings.
+        EmailSender = New Net.Mail.SmtpClient(My.Settings.SmtpServer)
 
         TestMail = New Net.Mail.MailMessage()
 
