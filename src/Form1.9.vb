@@ -226,7 +226,7 @@ Partial Public Class Form1
 
         Curves = AllTracks.AllDataCurves
         Tracks = AllTracks.AllTrackItems
-        OpenGenericFileDialog.Filter = "GXML files (*.gxml)|*.gxml"
+        OpenGenericFileDialog.Filter = "GXML files (*.gxml)|*.gxml;*.GXML"
         OpenGenericFileDialog.FileName = ""
 
 

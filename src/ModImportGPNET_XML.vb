@@ -575,7 +575,7 @@ Module ModImportGPNet_XML
 
                         thisDepth = ParseDepth(aRow(RootName & "_DEPTH").ToString)
                         Dim Value As Double = ParseValue(aRow(RootName & "_VALUE").ToString)
-                        If NumberedCurve(thisDepth) = True Then NumberedCurve(thisDepth) = Value
+                        If NumberedCurve.ContainsDepth(thisDepth) Then NumberedCurve(thisDepth) = Value
                     Loop
                 End If
             End If
@@ -649,12 +649,12 @@ Module ModImportGPNet_XML
                                 NumberedCurve.CurveAttributes.Item(sAttrField) = Val(sAttrValue.Trim)
 
                             Case "PlotType"
-                                ' PlotType maps TRUE to 1 and FALSE to 2. Any other value becomes
-                                ' 1.
+                                ' PlotType maps TRUE to 1 and FALSE to 2, and the GPNETXML export
+                                ' writes the number itself. Any other value becomes 1.
                                 Select Case UCase(sAttrValue)
-                                    Case "TRUE"
+                                    Case "TRUE", "1"
                                         NumberedCurve.CurveAttributes.Item(sAttrField) = 1
-                                    Case "FALSE"
+                                    Case "FALSE", "2"
                                         NumberedCurve.CurveAttributes.Item(sAttrField) = 2
                                     Case Else
                                         NumberedCurve.CurveAttributes.Item(sAttrField) = 1 'failsafe
@@ -767,7 +767,7 @@ Module ModImportGPNet_XML
 
             thisDepth = ParseDepth(aRow("DEPTH").ToString)
 
-            If WellCurve.Item(thisDepth) = True Then
+            If WellCurve.ContainsDepth(thisDepth) Then
                 aLithoHolder = WellCurve.Item(thisDepth)
 
                 ' Ugrnsz, Lgrnsz, UPerPor and LPerPor go through CByte, so values outside 0–255

@@ -733,7 +733,7 @@ Module ModXMLBatchImport
                     Depth = ParseDepth(DataRw(RootName & "_DEPTH").ToString)
                     Value = ParseValue(DataRw(RootName & "_VALUE").ToString)
 
-                    If NumberedCurve(Depth) Then
+                    If NumberedCurve.ContainsDepth(Depth) Then
                         NumberedCurve.Item(Depth) = Value
                     End If
                 Loop
