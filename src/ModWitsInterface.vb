@@ -88,8 +88,9 @@ Module ModWitsInterface
         ' Each poll sends the prompt record before reading what has arrived.
         WitsCommPort.Write(PromptRecord)
 
-        ' ReadExisting does not wait. Partial records are kept in WitsFile for the next poll.
-        WitsFile += WitsCommPort.ReadExisting()
+        ' Only what has arrived is read (Mono's ReadExisting waits when nothing has). Partial
+        ' records are kept in WitsFile for the next poll.
+        If WitsCommPort.BytesToRead > 0 Then WitsFile += WitsCommPort.ReadExisting()
 
         'Parse text into database
         'Searching for the last complete record first
@@ -229,9 +230,9 @@ Module ModWitsInterface
             'examines all matches on collection to make sure data is captured
             For Each MyMatch As Text.RegularExpressions.Match In MatchCollection
                 'Verifies that the match takes place after on already known completed data
-                If MyMatch.Index > LastGoodMatchIndex Then
+                If MyMatch.Index + MyMatch.Length > LastGoodMatchIndex Then
                     'Update the last good match index
-                    LastGoodMatchIndex = MyMatch.Index
+                    LastGoodMatchIndex = MyMatch.Index + MyMatch.Length
                 End If
 
                 'Reads the captured data into the data 

@@ -139,6 +139,7 @@ Public Class frmMultipleEdits
     End Sub
 
     Private Sub ScrlData_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ScrlData.ValueChanged
+        If m_Tracks Is Nothing Then Exit Sub ' Mono raises ValueChanged while InitializeComponent sets Minimum
         UpdateScreen(CDbl(ScrlData.Value / 100))
         UpdateLog()
     End Sub

@@ -71,7 +71,7 @@ Public Class frmSetWitsDataCurves
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         m_PressedOK = False
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel ' not Hide: Mono re-enables the main form only when a dialog closes
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
@@ -84,7 +84,7 @@ Public Class frmSetWitsDataCurves
             ' values.
             m_ROPData = cmbSelectROPCurve.SelectedItem
             m_GASData = cmbSelectGasCurve.SelectedItem
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         Else
             ' PressedOK goes back to False and the form stays open for another try.
             m_PressedOK = False
