@@ -48,7 +48,7 @@ Public Class frmEnterDepthRange
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         If (ValidData()) Then
             m_pressedOK = True
-            Me.Hide()
+            Me.Close()
         Else
             MsgBox(m_Error)
         End If
@@ -56,7 +56,7 @@ Public Class frmEnterDepthRange
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         m_pressedOK = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub ParseDepthInterval()

@@ -2,7 +2,8 @@ Option Strict On
 Option Explicit On
 
 ''' <summary>
-''' Hidden rather than closed, so Password stays readable; ClearPassword empties it before reuse.
+''' Closing a modal form does not dispose it, so Password stays readable; ClearPassword empties
+''' it before reuse.
 ''' </summary>
 Public Class frmPassword
 
@@ -27,11 +28,11 @@ Public Class frmPassword
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         m_PressedOK = True
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         m_PressedOK = False
-        Me.Hide()
+        Me.Close()
     End Sub
 End Class

@@ -89,9 +89,9 @@ Public Class frmTrackProperties
                 oGrid = New clsDrawLinear
 
             Case 1 To 5  ' Log
-                ' For log tracks UnitWidth holds the cycle count, taken from the combo index, so
-                ' items 1 to 5 must stay in cycle order.
-                dUnitWidth = cmbTrackType.SelectedIndex
+                ' For log tracks UnitWidth is the width of one cycle, and the cycle count is the
+                ' combo index, so items 1 to 5 must stay in cycle order.
+                dUnitWidth = dWidth / cmbTrackType.SelectedIndex
                 oGrid = New clsDrawLog
 
             Case 6 'litho

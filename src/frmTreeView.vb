@@ -284,10 +284,6 @@ Public Class frmTreeView
         ' tracks.
         ArrangeColumns()
         'Show track properties window for new track
-        frmTrackProperties.Show()
-        ' ShowDialog throws InvalidOperationException on a form that is already visible, so the
-        ' form is hidden again after Show.
-        frmTrackProperties.Visible = False
         frmTrackProperties.EditNode = aNode
         frmTrackProperties.ShowDialog()
     End Sub
@@ -431,8 +427,6 @@ Public Class frmTreeView
             ' with no readings.
             aData.DataFill(m_MinDepth, m_MaxDepth, 0.1, -999.25)
             'Show data curve properties window for new curve
-            frmCurveAttributes.Show()
-            frmCurveAttributes.Visible = False
             frmCurveAttributes.DataCurve = aData
             frmCurveAttributes.ShowDialog()
         End If
