@@ -18,6 +18,7 @@ Public Class clsGraphicOutput
     Private m_IsColor As Boolean
     Private m_YOffset As Double
     Private m_IsPreview As Boolean
+    Private m_PageBounds As System.Drawing.RectangleF
     Public Sub New(ByRef objGraphics As System.Drawing.Graphics)
         Me.m_OutputTo = objGraphics
         Me.m_DPIx = Me.m_OutputTo.DpiX
@@ -233,7 +234,7 @@ Public Class clsGraphicOutput
 
     Public ReadOnly Property Height() As Double Implements IGraphicsObject.Height
         Get
-            Dim dblHeight As Double = Me.m_OutputTo.VisibleClipBounds.Height
+            Dim dblHeight As Double = Me.VisibleSize.Height
             If Me.m_IsPreview Then
                 dblHeight = dblHeight / 100
             End If
@@ -325,7 +326,8 @@ Public Class clsGraphicOutput
     End Sub
     ''' <summary>
     ''' libgdiplus (Mono) puts text drawn in inch page units at the pixel position of the inch
-    ''' values, so such text is drawn in device pixels at the place and size the inches give.
+    ''' values, so such text is drawn in device pixels at the place and size the inches give. The
+    ''' font is sized in pixels too: libgdiplus sizes a point font at 96 dpi on any device.
     ''' </summary>
     Private Sub DrawStringInPixels(ByVal txt As String, ByVal MyFont As System.Drawing.Font, ByVal PrintBrush As System.Drawing.Brush, ByVal Area As System.Drawing.RectangleF, ByVal Format As System.Drawing.StringFormat)
         If Me.m_OutputTo.PageUnit <> GraphicsUnit.Inch Then
@@ -341,7 +343,7 @@ Public Class clsGraphicOutput
         Dim State As System.Drawing.Drawing2D.GraphicsState = Me.m_OutputTo.Save
         Me.m_OutputTo.ResetTransform()
         Me.m_OutputTo.PageUnit = GraphicsUnit.Pixel
-        Using PixelFont As New System.Drawing.Font(MyFont.FontFamily, MyFont.SizeInPoints * (Corners(2).Y - Corners(0).Y) / Me.m_OutputTo.DpiY, MyFont.Style, GraphicsUnit.Point)
+        Using PixelFont As New System.Drawing.Font(MyFont.FontFamily, MyFont.SizeInPoints * (Corners(2).Y - Corners(0).Y) / 72, MyFont.Style, GraphicsUnit.Pixel)
             Me.m_OutputTo.DrawString(txt, PixelFont, PrintBrush, New System.Drawing.RectangleF(Corners(0).X, Corners(0).Y, Corners(1).X - Corners(0).X, Corners(1).Y - Corners(0).Y), Format)
         End Using
         Me.m_OutputTo.Restore(State)
@@ -396,9 +398,43 @@ Public Class clsGraphicOutput
     End Property
 
 
+    ''' <summary>
+    ''' The page in 1/100 inch, for a printer Graphics with no visible area of its own: libgdiplus
+    ''' (Mono) gives its PostScript printer page no bounds.
+    ''' </summary>
+    Public WriteOnly Property PageBounds() As System.Drawing.RectangleF
+        Set(ByVal Value As System.Drawing.RectangleF)
+            Me.m_PageBounds = Value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' VisibleClipBounds' size in the page unit, as Windows gives it: the clip within the page, in
+    ''' world units. libgdiplus (Mono) leaves out the page unit (the page comes in pixels), so in
+    ''' inch units the page is read in pixels and turned into world inches here.
+    ''' </summary>
+    Private Function VisibleSize() As System.Drawing.SizeF
+        If Me.m_IsPreview Or Me.m_OutputTo.PageUnit <> GraphicsUnit.Inch Then Return Me.m_OutputTo.VisibleClipBounds.Size
+        Dim Clip As System.Drawing.RectangleF = Me.m_OutputTo.ClipBounds
+        Dim State As System.Drawing.Drawing2D.GraphicsState = Me.m_OutputTo.Save
+        Me.m_OutputTo.ResetTransform()
+        Me.m_OutputTo.ResetClip()
+        Me.m_OutputTo.PageUnit = GraphicsUnit.Pixel
+        Dim Pixels As System.Drawing.RectangleF = Me.m_OutputTo.VisibleClipBounds
+        Me.m_OutputTo.Restore(State)
+        Dim Page() As System.Drawing.PointF = {New System.Drawing.PointF(0, 0), New System.Drawing.PointF(Me.m_PageBounds.Width / 100, Me.m_PageBounds.Height / 100)}
+        If Not Pixels.IsEmpty Then Page(1) = New System.Drawing.PointF(Pixels.Width / (Me.m_OutputTo.DpiX * Me.m_OutputTo.PageScale), Pixels.Height / (Me.m_OutputTo.DpiY * Me.m_OutputTo.PageScale))
+        Dim ToWorld As System.Drawing.Drawing2D.Matrix = Me.m_OutputTo.Transform
+        ToWorld.Invert()
+        ToWorld.TransformPoints(Page)
+        Dim Visible As System.Drawing.RectangleF = System.Drawing.RectangleF.FromLTRB(Page(0).X, Page(0).Y, Page(1).X, Page(1).Y)
+        Visible.Intersect(Clip)
+        Return Visible.Size
+    End Function
+
     Public ReadOnly Property Width() As Double Implements IGraphicsObject.Width
         Get
-            Dim myWidth As Double = Me.m_OutputTo.VisibleClipBounds.Width
+            Dim myWidth As Double = Me.VisibleSize.Width
             If Me.m_IsPreview Then
                 myWidth = myWidth / 100
             End If

@@ -24,6 +24,9 @@ Partial Public Class Form1
 		If WellScale = 0 Then WellScale = 240 : Header.Add("hdrWellScale", "240")
 		If WellUnit = "" Then WellUnit = "meter" : Header.Add("hdrUnit", "meter")
 		If Not (MyPrinterSettings IsNot Nothing) Then PrinterSetup(True) : MyPrinterSettings = GPPrinterSettings.PrinterSettings
+		' Mono's print dialog and preview leave a status-dialog controller on the document: a preview
+		' through it prints for real, a print through the preview's prints nothing.
+		GPPrintDocument.PrintController = New StandardPrintController
 		frmPrintOptions.PrintScale = WellScale
 		frmPrintOptions.TrackToPrint = AllTracks
 		frmPrintOptions.ShowDialog()
@@ -111,7 +114,8 @@ Partial Public Class Form1
 		'- 8-Apr-11 /play setting reducing 1-line difference = stops black edge to page.
 		Dim pageHeight As Single = MyPrinterSettings.DefaultPageSettings.PrintableArea.Height
 		Dim pageWidth As Single = MyPrinterSettings.DefaultPageSettings.PrintableArea.Width
-		MyPrinterSettings.DefaultPageSettings.PaperSize = New PaperSize("Custom", CInt(pageWidth), CInt(pageHeight))
+		' Mono gives no printable area; the paper size is kept then.
+		If pageWidth > 0 Then MyPrinterSettings.DefaultPageSettings.PaperSize = New PaperSize("Custom", CInt(pageWidth), CInt(pageHeight))
 
 		lblStatus.Text = "Printing"
 		GPPrintDocument.PrinterSettings = MyPrinterSettings
@@ -128,17 +132,19 @@ Partial Public Class Form1
 		Static WorkingOnHeader As Boolean = True
 		Static PrintingCore As Integer = 1
 		Static imageCount As Integer = 0
+		Static PagePrinted As Bitmap = Nothing
 		Dim HeaderLastY As Double
 		Dim HeaderTransY As Double
 
 		'-draw the page
 		newg = New clsGraphicOutput(e.Graphics)
-
+		CType(newg, clsGraphicOutput).PageBounds = e.PageBounds
 		newg.IsPreview = GPPrintDocument.PrintController.IsPreview
 		'If using tiff then initalise the bitmap
 		newbmp = GetBitmap(newg)
 
-		newg = New clsGraphicOutput(Graphics.FromImage(newbmp))
+		Dim PageGraphics As Graphics = Graphics.FromImage(newbmp)
+		newg = New clsGraphicOutput(PageGraphics)
 		newg.IsPreview = False
 		'-just set all background to white
 		CType(newg, clsGraphicOutput).Clear(Color.White)
@@ -180,8 +186,8 @@ Partial Public Class Form1
 		End If
 		'if not doing tiff then draw the ready made bitmap (newbmp) to the screen
 		If Not CreateTIFFBitmap Then
-			e.Graphics.DrawImage(newbmp, New PointF(0, 0))
-			newbmp.Dispose()
+			' At its size in inches: libgdiplus draws an image given only a point in inch units far too big.
+			e.Graphics.DrawImage(newbmp, 0, 0, newbmp.Width / newbmp.HorizontalResolution, newbmp.Height / newbmp.VerticalResolution)
 		End If
 
 		'if doing tiff then save the bitmap to disk
@@ -200,8 +206,13 @@ Partial Public Class Form1
 			End If
 		End If
 
+		' libgdiplus reads a printed image only when the page ends, after this Sub, and crashes when
+		' the image's Graphics outlives the image: the Graphics goes now, the bitmap on the next page.
+		PageGraphics.Dispose()
+		If PagePrinted IsNot Nothing Then PagePrinted.Dispose()
+		PagePrinted = Nothing
 		If newbmp IsNot Nothing And Not CreateTIFFBitmap Then
-			newbmp.Dispose()
+			PagePrinted = newbmp
 		End If
 	End Sub
 	'-Quickest to print from scratch/ use Tracks

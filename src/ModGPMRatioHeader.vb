@@ -93,7 +93,7 @@ Module ModGPMRatioHeader
             ' Any error while reading or drawing the logo is caught, so the well name below still
             ' prints.
             If My.Computer.FileSystem.FileExists(pathname & "\Contractor\cllogo.bmp") Then
-                ClLogo = New Bitmap(pathname & "\Contractor\cllogo.bmp")
+                ClLogo = New Bitmap(IO.Path.GetFullPath(pathname & "\Contractor\cllogo.bmp"))
 
                 ' The height is fixed at 0.625 and the width follows the aspect ratio. If the
                 ' width exceeds 3.25, it is capped and the height is recomputed. For example, a

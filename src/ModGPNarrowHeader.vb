@@ -206,7 +206,7 @@ Module ModGPNarrowHeader
         ' the rest of the header still prints.
         Try
             If My.Computer.FileSystem.FileExists(BasePath & "\ClientLogos\" & ClientLogo) Then
-                Dim bmp As New Bitmap(BasePath & "\ClientLogos\" & ClientLogo)
+                Dim bmp As New Bitmap(IO.Path.GetFullPath(BasePath & "\ClientLogos\" & ClientLogo))
                 ' Logos are 1 inch tall, with width taken from the image's aspect ratio and capped
                 ' at 3.25 inch. A capped logo gets its height recomputed so it is not stretched.
                 ' Example: 800 × 200 pixels gives 4 inch, so it is drawn 3.25 wide by 0.8125 tall.
@@ -226,7 +226,7 @@ Module ModGPNarrowHeader
 
         Try
             If My.Computer.FileSystem.FileExists(BasePath & "\Contractor\" & ContractorLogo) Then
-                Dim bmp As New Bitmap(BasePath & "\Contractor\" & ContractorLogo)
+                Dim bmp As New Bitmap(IO.Path.GetFullPath(BasePath & "\Contractor\" & ContractorLogo))
                 Dim LogoHeight As Double = 1
                 LogoWidth = LogoHeight * bmp.Width / bmp.Height
 

@@ -1401,7 +1401,7 @@ Module ModGPWideHeader
         ' header still prints without it.
         Try
             If My.Computer.FileSystem.FileExists(Logopath + "\ClientLogos\" + LogoClientName) Then
-                ClientLogo = New System.Drawing.Bitmap(Logopath + "\ClientLogos\" + LogoClientName)
+                ClientLogo = New System.Drawing.Bitmap(IO.Path.GetFullPath(Logopath + "\ClientLogos\" + LogoClientName))
                 Dim Yscale As Double = 1
                 ' Each logo is fitted to 1 in high, with its width set by the aspect ratio. If
                 ' that width exceeds 3.25 in, the width is capped and the height shrinks to match.
@@ -1422,7 +1422,7 @@ Module ModGPWideHeader
 
         Try
             If My.Computer.FileSystem.FileExists(Logopath + "\Contractor\" + LogoContractorName) Then
-                ClientLogo = New System.Drawing.Bitmap(Logopath + "\Contractor\" + LogoContractorName)
+                ClientLogo = New System.Drawing.Bitmap(IO.Path.GetFullPath(Logopath + "\Contractor\" + LogoContractorName))
                 Dim Yscale As Double = 1
                 LogoSize = Yscale * ClientLogo.Width / ClientLogo.Height
                 If LogoSize > 3.25 Then

@@ -57,7 +57,11 @@ Module ModTiffData
             ' file.
             myEncoderParameters.Param(2) = GetFlushParameter()
             'Close Muti file because null is specified
-            Multi.SaveAdd(myEncoderParameters)
+            Try
+                Multi.SaveAdd(myEncoderParameters)
+            Catch ex As NotImplementedException
+                ' libgdiplus (Mono) has no SaveAdd: each page is already a file of its own.
+            End Try
             Multi = Nothing
         Else
             'Add pages to Multi file
@@ -66,7 +70,13 @@ Module ModTiffData
             myEncoderParameters.Param(1) = GetCompressionParameter()
             myEncoderParameters.Param(2) = GetPageDimensionParameter()
             ' FrameDimensionPage appends MyBitmap as a new page.
-            Multi.SaveAdd(MyBitmap, myEncoderParameters)
+            Try
+                Multi.SaveAdd(MyBitmap, myEncoderParameters)
+            Catch ex As NotImplementedException
+                ' libgdiplus (Mono) has no SaveAdd: the page goes to a file of its own, under the name
+                ' given for it.
+                MyBitmap.Save(Filename, tiffCodecInfo, myEncoderParameters)
+            End Try
         End If
 
     End Sub

@@ -192,7 +192,7 @@ Public Class frmPrintOptions
         Dim Name As String
         Dim file As String
 
-        Dim TestDir As String = ApplicationDirectory & "\Clientlogos\"
+        Dim TestDir As String = ApplicationDirectory & "\ClientLogos\"
         CmbClientLogos.Items.Clear()
         ' "None" is always the first entry; only file names are listed, not their folder.
         CmbClientLogos.Items.Add("None")
