@@ -2,7 +2,8 @@ Option Strict On
 Option Explicit On
 
 ''' <summary>
-''' Closing a ShowDialog form does not dispose it, so Password stays readable; ClearPassword empties it before reuse.
+''' Closing a modal form does not dispose it, so Password stays readable; ClearPassword empties
+''' it before reuse.
 ''' </summary>
 Public Class frmPassword
 
