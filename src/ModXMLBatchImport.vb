@@ -182,9 +182,9 @@ Module ModXMLBatchImport
         Next
 
         Dim DestinationFile As String
-        ' The whole path is upper-cased and every ".XML" in it is replaced. For example,
-        ' D:\Logs\Well1.xml is saved as D:\LOGS\WELL1.BIN in the same folder.
-        DestinationFile = UCase(XMLFile).Replace(".XML", ".BIN")
+        ' Only the extension changes, so D:\Logs\Well1.xml is saved as D:\Logs\Well1.bin in the
+        ' same folder, named as File > Open lists GP files.
+        DestinationFile = Path.ChangeExtension(XMLFile, ".bin")
 
         ' Runs even when no data table matched, so any file with a usable header yields a .BIN of
         ' the filled template.

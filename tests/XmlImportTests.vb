@@ -142,4 +142,50 @@ Public Class XmlImportTests
         Assert.Equal("FRM12", TestWell.Curve(Target, "Depth Data")(1005)("Depth_FRM"))
         Assert.Equal(Texts(Source), Texts(Target))
     End Sub
+
+    ''' <summary>
+    ''' A GP_XML file for File > Batch XML Import with the given header rows, a description and a
+    ''' GAS reading for the template's GAS curve.
+    ''' </summary>
+    Private Function BatchXml(ByVal ParamArray Header() As String) As XElement
+        Return <GP_XML>
+                   <%= Header.Select(Function(h) <GP_Header_Data><GP_Header_Field><%= h.Split("="c)(0) %></GP_Header_Field><GP_Header_Value><%= h.Split("="c)(1) %></GP_Header_Value></GP_Header_Data>) %>
+                   <LITHOTEXT_DATA><DEPTH>1003</DEPTH><TEXT>SS: lt gy</TEXT></LITHOTEXT_DATA>
+                   <GAS><GAS_DATA><GAS_DEPTH>1001</GAS_DEPTH><GAS_VALUE>25</GAS_VALUE></GAS_DATA>
+                       <GAS_ATTR_DATA><GAS_ATTR_FIELD>PlotThisCurve</GAS_ATTR_FIELD><GAS_ATTR_VALUE>TRUE</GAS_ATTR_VALUE></GAS_ATTR_DATA>
+                       <GAS_SCALE_DATA><GAS_STARTDEPTH>1000</GAS_STARTDEPTH><GAS_ENDDEPTH>1020</GAS_ENDDEPTH><GAS_SCALELOW>0</GAS_SCALELOW><GAS_SCALEHIGH>100</GAS_SCALEHIGH></GAS_SCALE_DATA></GAS>
+               </GP_XML>
+    End Function
+
+    <Fact>
+    Public Sub BatchImportWritesABinBesideEachXmlAndLogsAFileMissingAHeaderField()
+        Dim Dir As String = Path.Combine(Path.GetTempPath, "XmlImportTests-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(Path.Combine(Dir, "sub"))
+        Dim Sizing() As String = {"hdrWellStart=1000", "hdrWellEnd=1020", "hdrWellStepSize=1", "hdrWellScale=240"}
+        BatchXml(Sizing.Concat({"hdrUnit=meter", "txtWellName=Well A"}).ToArray).Save(Path.Combine(Dir, "a.xml"))
+        BatchXml(Sizing.Concat({"hdrUnit=meter", "txtWellName=Well B"}).ToArray).Save(Path.Combine(Dir, "sub", "b.xml"))
+        BatchXml(Sizing).Save(Path.Combine(Dir, "nounit.xml"))
+        Dim Log As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "XMLErrors.txt")
+        Dim Logged As Long = If(IO.File.Exists(Log), New FileInfo(Log).Length, 0)
+
+        ModXMLBatchImport.BatchImport(Dir)
+
+        For Each Well As String() In {({"a.bin", "Well A"}), ({Path.Combine("sub", "b.bin"), "Well B"})}
+            Dim Formatter As New Runtime.Serialization.Formatters.Binary.BinaryFormatter With {.Binder = New clsGPFileChecker}
+            Dim Project As clsWellProject
+            Using Stream As New FileStream(Path.Combine(Dir, Well(0)), FileMode.Open)
+                Project = Formatter.Deserialize(Stream)
+            End Using
+            Dim Tracks As clsTrackObject = Project.Item("objTrack")
+            Assert.Equal(Well(1), CType(Project.Item("objHeader"), IControlLookUp).Item("txtWellName"))
+            Assert.Equal(25.0, TestWell.Curve(Tracks, "GAS")(1001))
+            Assert.Equal("SS: lt gy", CType(Track(Tracks, "DESCRIPTIONS").Item("objText"), clsTextObject).RenderToLabel(1003, 1003)(0)("Text"))
+        Next
+        Assert.False(IO.File.Exists(Path.Combine(Dir, "nounit.bin")))
+        Using Reader As New StreamReader(Log)
+            Reader.BaseStream.Seek(Logged, SeekOrigin.Begin)
+            Assert.StartsWith("File=nounit.xml" & vbCrLf & "Message=Header parameters incomplete" & vbCrLf, Reader.ReadToEnd.TrimStart(ChrW(&HFEFF)))
+        End Using
+        Directory.Delete(Dir, True)
+    End Sub
 End Class
