@@ -424,8 +424,24 @@ Public Class clsGraphicOutput
     Public Sub DrawArrow(ByVal arg As clsArrowItem, ByVal StartDepth As Double, ByVal LeftMargin As Double, ByVal TrackWidth As Double, ByVal StepSize As Double, ByVal Inc As Double, ByVal StartY As Double) Implements IGraphicsObject.DrawArrow
         arg.DrawArrow(Me.m_OutputTo, StartDepth, LeftMargin, TrackWidth, StepSize, Inc, StartY)
     End Sub
+    ''' <summary>
+    ''' libgdiplus (Mono) applies a texture brush's transform in device pixels, not page units, so
+    ''' in inch page units the region and the brush are taken to device pixels and filled there.
+    ''' </summary>
     Public Sub FillRegion(ByVal rgn As System.Drawing.Region, ByVal brush As System.Drawing.TextureBrush) Implements IGraphicsObject.FillRegion
+        If Me.m_OutputTo.PageUnit <> GraphicsUnit.Inch Then
+            Me.m_OutputTo.FillRegion(brush, rgn)
+            Return
+        End If
+        Dim ToPixels As System.Drawing.Drawing2D.Matrix = Me.m_OutputTo.Transform
+        ToPixels.Scale(Me.m_OutputTo.DpiX * Me.m_OutputTo.PageScale, Me.m_OutputTo.DpiY * Me.m_OutputTo.PageScale, Drawing2D.MatrixOrder.Append)
+        rgn.Transform(ToPixels)
+        brush.MultiplyTransform(ToPixels, Drawing2D.MatrixOrder.Append)
+        Dim State As System.Drawing.Drawing2D.GraphicsState = Me.m_OutputTo.Save
+        Me.m_OutputTo.ResetTransform()
+        Me.m_OutputTo.PageUnit = GraphicsUnit.Pixel
         Me.m_OutputTo.FillRegion(brush, rgn)
+        Me.m_OutputTo.Restore(State)
     End Sub
 
     Public Sub Polygon1(ByVal ptsarray() As System.Drawing.PointF, ByVal FillColor As System.Drawing.Color) Implements IGraphicsObject.Polygon

@@ -201,6 +201,7 @@ Partial Public Class Form1
                 MsgBox("Blank File, no data")
                 Exit Sub
             End If
+            SetUnitRatio()
             InitLogSideGui(AllTracks)
             PictureBox1.Invalidate()
         Catch ex As Exception
@@ -261,6 +262,7 @@ Partial Public Class Form1
                 MsgBox("Blank File, no data")
                 Exit Sub
             End If
+            SetUnitRatio()
             InitLogSideGui(AllTracks)
             PictureBox1.Invalidate()
         Catch ex As Exception
@@ -283,7 +285,6 @@ Partial Public Class Form1
         Dim Loaded As clsWellProject
         Dim FileStr As New FileStream(SourceFile, FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
 
-        Dim Units As String
 
         Header = Nothing
         Try
@@ -322,6 +323,19 @@ Partial Public Class Form1
             Exit Sub
         End If
 
+        SetUnitRatio()
+
+
+        InitLogSideGui(AllTracks)
+
+        UpdateScreen()
+    End Sub
+
+    ''' <summary>
+    ''' Sets the text size factor from the loaded well's depth unit.
+    ''' </summary>
+    Private Sub SetUnitRatio()
+        Dim Units As String
         'depth units
         Units = Header.Item("hdrUnit")
         If Units.ToLower = "meter" Then
@@ -331,11 +345,6 @@ Partial Public Class Form1
         Else
             m_UnitRatio = 1.0
         End If
-
-
-        InitLogSideGui(AllTracks)
-
-        UpdateScreen()
     End Sub
 
     Private Sub LithoMenuHandler(ByVal sender As System.Object, _

@@ -155,9 +155,9 @@ Partial Public Class Form1
         Dim NumberOfTracks As Integer
         Dim StepSize As Double
         Dim Zoom As Double = 100
-        ' Counts the quarter-inch rows that fit in the picture, plus one. 600 px at 96 DPI is 6.25
-        ' in, which is 25 rows, so 26.
-        NumberOfTracks = PictureBox1.Height / DPIy / 0.25 + 1
+        ' Counts the quarter-inch rows that fit in the picture at the zoom, plus one. 600 px at 96
+        ' DPI is 6.25 in, which is 25 rows at 100%, so 26; at 50% it is 51.
+        NumberOfTracks = PictureBox1.Height / DPIy / 0.25 * 100 / GetZoom(txtZoom.Text) + 1
         StepSize = AllTracks.StepSize
         obj = New clsGraphicOutput(e.Graphics)
         Try

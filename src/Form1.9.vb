@@ -111,15 +111,16 @@ Partial Public Class Form1
     ''' the open menu keeps multi-select mode.
     ''' </summary>
     Private Sub EnableMultiSelect(ByVal KeyValue As Integer)
-        ' 17 is the Ctrl key code.
-        If KeyValue = 17 Then
+        ' 17 is the Ctrl key code. Mono's KeyValue also carries the modifier bits, so only the
+        ' key code part is compared.
+        If (KeyValue And Keys.KeyCode) = 17 Then
             MenuCntrlDown = True
             MultiSelect = True
         End If
     End Sub
 
     Private Sub CancelMultiSelect(ByVal KeyValue As Integer)
-        If KeyValue = 17 Then 'ctrl key
+        If (KeyValue And Keys.KeyCode) = 17 Then 'ctrl key
             MenuCntrlDown = False
         End If
     End Sub
@@ -268,17 +269,17 @@ Partial Public Class Form1
                 ' The PictureBox Tag must hold a clsPictureClass.
                 PictData = Me.LabelMenu.SourceControl.Tag
                 If Me.dlgSaveImage.ShowDialog = Windows.Forms.DialogResult.OK Then
-                    ' Uppercasing makes the extension test case-insensitive. The file is then
-                    ' written under the uppercased name.
-                    FName = dlgSaveImage.FileName.ToUpper.Trim
-                    If FName.EndsWith("JPG") Then
+                    ' Uppercasing makes the extension test case-insensitive. The file is
+                    ' written under the name the user chose.
+                    FName = dlgSaveImage.FileName.Trim
+                    If FName.ToUpper.EndsWith("JPG") Then
                         ' 90 is the JPEG quality.
                         Call SaveBitmapAsJPEG(PictData.BitmapData.Image, FName, 90)
-                    ElseIf FName.EndsWith("TIF") Then
+                    ElseIf FName.ToUpper.EndsWith("TIF") Then
                         ClearMulti()
                         Call SaveBitmapAsTIFF(PictData.BitmapData.Image, FName)
                         ClearMulti()
-                    ElseIf FName.EndsWith("BMP") Then
+                    ElseIf FName.ToUpper.EndsWith("BMP") Then
                         PictData.BitmapData.Image.Save(FName, Imaging.ImageFormat.Bmp)
                     Else
                         MsgBox("Unrecognized file type")

@@ -80,7 +80,8 @@ Partial Public Class Form1
     ''' rather than an exception, so a wrong scale shows up silently in drawing.
     ''' </summary>
     Private m_StepSize As Double
-    Private m_UnitRatio As Double
+    ' Text sizes are scaled by this; 1.0 until a well's depth unit says otherwise.
+    Private m_UnitRatio As Double = 1.0
 
 #End Region
 

@@ -92,7 +92,7 @@ Module ModDepthColumnFunctions
                 stPlanNumberLabel &= dVal
             Next
             'depth control
-            If AllDataCurves(0).Item(Fix(ElevationCounter / StartWithM + 0.001) * StartWithM) Then
+            If AllDataCurves(0).ContainsDepth(Fix(ElevationCounter / StartWithM + 0.001) * StartWithM) Then
                 ' The +0.001 keeps Fix from dropping a whole step when the division lands just
                 ' under an integer, e.g. 2.9999999 to 2. The key is the counter snapped to a
                 ' multiple of the step.
@@ -193,7 +193,7 @@ Module ModDepthColumnFunctions
                 StartDepthDB &= dVal
             Next
             'depth control
-            If AllDataCurves(0).Item(Fix(ElevationCounter / StartWithM + 0.001) * StartWithM) Then CType(AllDataCurves(0).Item(Fix(ElevationCounter / StartWithM + 0.001) * StartWithM), clsDepthData).Item("Depth_RS") = "D" & StartDepthDB
+            If AllDataCurves(0).ContainsDepth(Fix(ElevationCounter / StartWithM + 0.001) * StartWithM) Then CType(AllDataCurves(0).Item(Fix(ElevationCounter / StartWithM + 0.001) * StartWithM), clsDepthData).Item("Depth_RS") = "D" & StartDepthDB
             ' Depth_RS is overwritten, and slide/rotate runs write the same field with "S", so the
             ' later entry at a depth replaces the earlier.
             StartDepthDB = ""
@@ -259,7 +259,7 @@ Module ModDepthColumnFunctions
                 StartDepthDB &= dVal
             Next
             'depth control
-            If AllDataCurves(0).Item(Fix(ElevationCounter / StartWithM + 0.001) * StartWithM) Then CType(AllDataCurves(0).Item(Fix(ElevationCounter / StartWithM + 0.001) * StartWithM), clsDepthData).Item("Depth_RS") = "S" & StartDepthDB
+            If AllDataCurves(0).ContainsDepth(Fix(ElevationCounter / StartWithM + 0.001) * StartWithM) Then CType(AllDataCurves(0).Item(Fix(ElevationCounter / StartWithM + 0.001) * StartWithM), clsDepthData).Item("Depth_RS") = "S" & StartDepthDB
             StartDepthDB = ""
             If Cel >= EndDepth - 0.05 Then Exit For
         Next

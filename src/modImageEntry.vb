@@ -54,9 +54,9 @@ Module ModImageEntry
         ' value is per cell; dividing by StepSize gives pixels per depth unit, as stored in
         ' objPictClass.
         PixelsPerMeter = 0.25 * Canvas.DPIy * Zoom / 100
-        ' Cells visible in pict plus one: a 480-pixel box at 96 DPI holds 20 cells, so this gives
-        ' 21.
-        Dim NumIntervals As Double = pict.Height / Canvas.DPIy / 0.25 + 1
+        ' Cells visible in pict at the zoom plus one: a 480-pixel box at 96 DPI holds 20 cells at
+        ' 100%, so this gives 21.
+        Dim NumIntervals As Double = pict.Height / Canvas.DPIy / 0.25 * 100 / Zoom + 1
         If Track Is Nothing Then Exit Sub
         If Track.FixedTextBoxWidth = False Then Exit Sub
         AllBitmaps = CType(Track("objImage"), clsBitmapObject)
