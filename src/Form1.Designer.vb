@@ -1235,7 +1235,7 @@ Partial Class Form1
         '
         'dlgOpenImage
         '
-        Me.dlgOpenImage.Filter = "Image Files (*.BMP;*.JPG;*.GIF)|*.BMP;*.JPG;*.GIF"
+        Me.dlgOpenImage.Filter = "Image Files (*.BMP;*.JPG;*.GIF)|*.BMP;*.JPG;*.GIF;*.bmp;*.jpg;*.gif"
         '
         'tmrWits
         '
