@@ -181,6 +181,7 @@ Partial Public Class Form1
             Loop
         Catch Ex As Exception
             FileStream.Close()
+            MsgBox(Ex.Message)
             ErrorEvent(Ex)
             Exit Sub
         End Try
@@ -241,6 +242,8 @@ Partial Public Class Form1
                 ms.Write(Buffer, 0, bytesRead)
             Loop
         Catch Ex As Exception
+            m_SaveLastFileName = False
+            MsgBox(Ex.Message)
             ErrorEvent(Ex)
             Exit Sub
         End Try
@@ -285,7 +288,6 @@ Partial Public Class Form1
 
         Dim Units As String
 
-        Header = Nothing
         Try
             m_SaveLastFileName = True
             formatter.Binder = New clsGPFileChecker()

@@ -421,7 +421,7 @@ Partial Public Class Form1
 				m_LastSavedFileName = ""
 			End If
 		End If
-		lblStatus.Text = "Loaded " & strFilename
+		If m_SaveLastFileName Then lblStatus.Text = "Loaded " & strFilename
 		Redraw = 0
 	End Sub
 	Private Sub OpenFile(ByVal Filename As String)
@@ -435,6 +435,8 @@ Partial Public Class Form1
 			LoadData(Filename)
 			m_LastSavedFileName = Filename
 		ElseIf UCase(Filename).EndsWith(".ENC") Then
+			' Stays False unless the file is read, so a cancelled or refused password leaves the name untaken.
+			m_SaveLastFileName = False
 			frmPassword.ClearPassword()
 			frmPassword.ShowDialog()
 			If frmPassword.PressedOK Then
@@ -462,7 +464,7 @@ Partial Public Class Form1
 			Filename = SelectFileToOpen(destDir)
 			OpenFile(Filename)
 		End If
-		lblStatus.Text = "Loaded " & Filename
+		If m_SaveLastFileName Then lblStatus.Text = "Loaded " & Filename
 	End Sub
 #End Region
 

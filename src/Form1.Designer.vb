@@ -865,7 +865,7 @@ Partial Class Form1
         '
         'SaveFileDialog1
         '
-        Me.SaveFileDialog1.Filter = "GP Files (*.bin)|*.bin|Zipped (*.zip)|*.zip|Encrypted (*.ENC)|*.ENC|Template (*.T" & _
+        Me.SaveFileDialog1.Filter = "GP Files (*.bin)|*.bin|Zipped (*.zip)|*.zip|Encrypted (*.enc)|*.enc|Template (*.T" & _
             "GP)|*.TGP|Backup (*.BK)|*.BK"
         '
         'GPPrinterSettings
