@@ -181,6 +181,7 @@ Partial Public Class Form1
             Loop
         Catch Ex As Exception
             FileStream.Close()
+            MsgBox(Ex.Message)
             ErrorEvent(Ex)
             Exit Sub
         End Try
@@ -242,6 +243,8 @@ Partial Public Class Form1
                 ms.Write(Buffer, 0, bytesRead)
             Loop
         Catch Ex As Exception
+            m_SaveLastFileName = False
+            MsgBox(Ex.Message)
             ErrorEvent(Ex)
             Exit Sub
         End Try
@@ -286,7 +289,6 @@ Partial Public Class Form1
         Dim FileStr As New FileStream(SourceFile, FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
 
 
-        Header = Nothing
         Try
             m_SaveLastFileName = True
             formatter.Binder = New clsGPFileChecker()
