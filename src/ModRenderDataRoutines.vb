@@ -160,9 +160,10 @@ Module ModRenderDataRoutines
     ''' On input: "y" is the position on the paper where rendering should start.
     ''' On output: LastYRendered is the position of next data line behind the last rendered data.
     ''' Values are read every tenth of inc, where numeric curves keep them, and placed across the
-    ''' track by the scale band at their depth. A null value (-999.25) or a depth without a band
-    ''' ends a stretch of curve; each stretch is drawn by its own plotter run and its band becomes
-    ''' one hit region of the curve.
+    ''' track by the scale band at their depth. Null values (-999.25) and depths without a band are
+    ''' skipped; a stretch of them longer than inc ends a stretch of curve, so values kept at every
+    ''' step join as well as values kept at every tenth of a step. Each stretch is drawn by its own
+    ''' plotter run and its band becomes one hit region of the curve.
     ''' </remarks>
     Public Sub RenderData(ByVal objgraphics As IGraphicsObject, _
                                        ByVal FromDepth As Double, _
@@ -194,6 +195,7 @@ Module ModRenderDataRoutines
         Dim Band As clsScaleItem
         Dim Depth As Double
         Dim Value As Double
+        Dim LastDepth As Double
         Dim i As Integer
 
         TempY = y
@@ -227,6 +229,11 @@ Module ModRenderDataRoutines
                     If Band IsNot Nothing Then Value = CDbl(DataToRender.Item(Depth))
                     ' Values at or below -990 are empty, as in clsDataCurve.ExportNumber.
                     If Value > -990 Then
+                        If Points > 0 And Depth - LastDepth > inc * 1.001 Then
+                            PlotPoints(objgraphics, Plotter, DataToRender, Annotations, Wrap, Width)
+                            Points = 0
+                        End If
+                        LastDepth = Depth
                         Plotter.AddPoint(Scaling.CalcScale(Left, Width, UnitWidth, Band.ScaleHigh, Band.ScaleLow, Value), TempY + i * dy / 10)
                         Points += 1
                         If PlotAnnotation And DataToRender.Annotations IsNot Nothing Then
@@ -241,9 +248,6 @@ Module ModRenderDataRoutines
                                 Annotations.Add(Note.Key, Note)
                             End If
                         End If
-                    ElseIf Points > 0 Then
-                        PlotPoints(objgraphics, Plotter, DataToRender, Annotations, Wrap, Width)
-                        Points = 0
                     End If
                 Next
 
