@@ -104,6 +104,16 @@ Public Class RenderTests
     End Sub
 
     <Fact>
+    Public Sub ValuesKeptAtEveryStepAreJoined()
+        Dim Tracks As clsTrackObject = Well("GAS")
+        Dim Gas As clsDataCurve = TestWell.Curve(Tracks, "GAS")
+        For d As Double = 1000 To 1030
+            Gas.Item(d) = 33
+        Next
+        Assert.True(Shows(Draw(Tracks), 6.41, Y(1005.5), Color.Red))
+    End Sub
+
+    <Fact>
     Public Sub WrapBringsValuesPastTheScaleBackFromTheLeftEdge()
         Dim Tracks As clsTrackObject = Well("GAS")
         Dim Gas As clsDataCurve = TestWell.Curve(Tracks, "GAS")
