@@ -172,24 +172,27 @@ End Class
         Dim LithologyData As clsLithoData
         Dim Max, Min As Double
 
+        ' Both ends are snapped down to the inc grid, and half a step of tolerance keeps the end
+        ' depth despite accumulated step error. Example: 10.75 to 12.3 with inc 0.1 fills 10.7
+        ' through 12.3, which is 17 keys, so a range that starts one inc past a curve's last
+        ' depth leaves that depth as it was.
+        Dim FirstDepth As Double = Fix(FromDepth / inc + 0.001) * inc
+        Dim LastDepth As Double = Fix(ToDepth / inc + 0.001) * inc + inc / 2
         ' A string that parses as a number is stored as a Double. Value must not be Nothing,
         ' because ToString is called on it.
         If IsNumeric(Value.ToString) Or TypeOf Value Is Double Then
-            ' Both ends are truncated to whole depths, and the small tolerance keeps the end
-            ' depth despite accumulated step error. Example: 10.7 to 12.3 with inc 0.1 fills
-            ' 10.0 through 12.0, which is 21 keys.
-            For depth = Fix(FromDepth) To Fix(ToDepth) + 0.01 Step inc
+            For depth = FirstDepth To LastDepth Step inc
                 m_Data(Key(depth)) = CDbl(Value)
             Next
         ElseIf TypeOf Value Is clsLithoData Then
-            For depth = Fix(FromDepth) To Fix(ToDepth) + 0.02 Step inc
+            For depth = FirstDepth To LastDepth Step inc
                 ' A new empty object is made per depth, so no two depths share one instance
                 ' and the passed Value is not stored.
                 LithologyData = New clsLithoData
                 m_Data(Key(depth)) = LithologyData
             Next
         ElseIf TypeOf Value Is clsDepthData Then
-            For depth = Fix(FromDepth) To Fix(ToDepth) + 0.02 Step inc
+            For depth = FirstDepth To LastDepth Step inc
                 NumericData = New clsDepthData
                 m_Data(Key(depth)) = NumericData
             Next
@@ -213,13 +216,14 @@ End Class
         depth2 = Fix((ToDepth / inc) + (Math.Sign(ToDepth) * 0.001)) * inc
         Dim depth1 As Double = Fix((FromDepth / inc) + (Math.Sign(FromDepth) * 0.001)) * inc
         ' A downward move walks from the deep end up, and an upward move walks from the top
-        ' down, so each source row is copied before it can be overwritten.
+        ' down, so each source row is copied before it can be overwritten. Half a step past
+        ' the end keeps the last row, which the summed steps can overshoot.
         If dD > 0 Then
-            For depth = depth2 To depth1 Step -inc
+            For depth = depth2 To depth1 - inc / 2 Step -inc
                 MoveItems(depth + dD, depth)
             Next
         ElseIf dD < 0 Then
-            For depth = depth1 To depth2 Step inc
+            For depth = depth1 To depth2 + inc / 2 Step inc
                 MoveItems(depth + dD, depth)
             Next
         End If
@@ -362,7 +366,8 @@ End Class
         Dim Depth, CurrentDepth As Double
 
         Dim inc As Double = GetNullObjectIncrement()
-        For Depth = StartDepth To EndDepth Step inc
+        ' Half a step past the end keeps the end row, which the summed steps can overshoot.
+        For Depth = StartDepth To EndDepth + inc / 2 Step inc
             ' Each depth is snapped to the increment grid before lookup; the 0.05 tolerance
             ' covers drift from the unsnapped start depth.
             CurrentDepth = Fix(Depth / inc + 0.05) * inc

@@ -71,9 +71,9 @@ Partial Public Class Form1
                 If Me.m_LastSavedFileName.ToUpper.EndsWith(".BIN") Then
                     Call SaveWell(Me.m_LastSavedFileName)
                     ' The original .bin is saved first so it keeps the measured-depth data, and
-                    ' later saves go to the TVD copy. For example, "C:\Wells\A1.bin" becomes
-                    ' "C:\WELLS\A1TVD.Bin". The whole path ends up uppercased.
-                    Me.m_LastSavedFileName = Me.m_LastSavedFileName.ToUpper.Replace(".BIN", "TVD.Bin")
+                    ' later saves go to the TVD copy beside it. For example, "C:\Wells\A1.bin"
+                    ' becomes "C:\Wells\A1TVD.Bin".
+                    Me.m_LastSavedFileName = Me.m_LastSavedFileName.Substring(0, Me.m_LastSavedFileName.Length - 4) & "TVD.Bin"
                     Call SaveWell(Me.m_LastSavedFileName)
 
                 Else

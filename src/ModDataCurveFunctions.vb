@@ -52,4 +52,24 @@ Module ModDataCurveFunctions
         Return Fine.IsVisible(CSng(x * 100), CSng(y * 100))
     End Function
 
+    ''' <summary>
+    ''' The part of reg inside other, or outside it when Outside is set. libgdiplus (Mono) combines
+    ''' a region made from a path on the same grid of whole units, which in inches loses the shape
+    ''' of a curve, so the two are combined scaled up a hundred times and the result is read back
+    ''' as rectangles of 1/100 inch. GDI+ gives the same area either way.
+    ''' </summary>
+    Public Function CombineRegions(ByVal reg As Region, ByVal other As Region, ByVal Outside As Boolean) As Region
+        Dim Up As New Drawing2D.Matrix(100, 0, 0, 100, 0, 0)
+        Dim Fine As Region = reg.Clone()
+        Dim FineOther As Region = other.Clone()
+        Fine.Transform(Up)
+        FineOther.Transform(Up)
+        If Outside Then Fine.Exclude(FineOther) Else Fine.Intersect(FineOther)
+        CombineRegions = New Region
+        CombineRegions.MakeEmpty()
+        For Each Scan As RectangleF In Fine.GetRegionScans(New Drawing2D.Matrix)
+            CombineRegions.Union(New RectangleF(Scan.X / 100, Scan.Y / 100, Scan.Width / 100, Scan.Height / 100))
+        Next
+    End Function
+
 End Module

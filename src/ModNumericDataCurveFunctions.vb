@@ -32,10 +32,10 @@ Module ModNumericDataCurveFunctions
         Do
             ' Find first point depth and value
             ValAtDepth1 = -999.25 'Invalid value
-            ' This probes every tenth of StepSize. A point counts as data only when it is nonzero
-            ' and above -999, so both 0 and -999.25 are gaps.
+            ' This probes every tenth of StepSize. A point counts as data when it is above -999,
+            ' so -999.25 is a gap.
             For NextDepth1 = PosLast To DepthFirst Step MinStep
-                If Curve(NextDepth1) Then
+                If Curve.ContainsDepth(NextDepth1) Then
                     If CDbl(Curve(NextDepth1)) > -999 Then
                         ValAtDepth1 = CDbl(Curve(NextDepth1))
                         PosLast = NextDepth1
@@ -48,10 +48,10 @@ Module ModNumericDataCurveFunctions
             ' exists.
             If ValAtDepth1 = -999.25 Then Exit Do ' No more data
 
-            ' Now find the next non-zero, non -999.25 value
+            ' Now find the next non -999.25 value
             ValAtDepth2 = -999.25 'Invalid value
             For NextDepth2 = PosLast + MinStep To DepthFirst Step MinStep
-                If Curve(NextDepth2) Then
+                If Curve.ContainsDepth(NextDepth2) Then
                     If CDbl(Curve(NextDepth2)) > -999 Then
                         ValAtDepth2 = CDbl(Curve(NextDepth2))
                         Exit For
@@ -66,15 +66,14 @@ Module ModNumericDataCurveFunctions
             ' give a slope of 5, so depth 101 gets 15.
             Slope = (ValAtDepth2 - ValAtDepth1) / (NextDepth2 - PosLast)
 
-            ' This walks in StepSize steps and snaps each depth down to a multiple of StepSize.
-            ' The 0.001 absorbs float error, so with StepSize 0.5, i = 2.4999 maps to 2.5, not
-            ' 2.0.
-            For i = PosLast To NextDepth2 Step 10 * MinStep
+            ' This walks in MinStep steps, the spacing of a numeric curve's points, and snaps each
+            ' depth down to a multiple of MinStep. The 0.001 absorbs float error, so with MinStep
+            ' 0.1, i = 2.4999 maps to 2.5, not 2.4.
+            For i = PosLast To NextDepth2 Step MinStep
                 ' Round to lower step size
-                DepthRound = Fix(i / StepSize + 0.001) * StepSize
-                ' Only entries with a nonzero current value are replaced, which includes -999.25
-                ' entries. Zero entries are left as they are.
-                If Curve(DepthRound) Then Curve(DepthRound) = _
+                DepthRound = Fix(i / MinStep + 0.001) * MinStep
+                ' Only existing entries are replaced; no depths are added.
+                If Curve.ContainsDepth(DepthRound) Then Curve(DepthRound) = _
                 (DepthRound - PosLast) * Slope + ValAtDepth1
             Next
 
@@ -112,9 +111,9 @@ Module ModNumericDataCurveFunctions
         Dim DepthMin As Double, DepthMax As Double
         Dim Curve As clsDataCurve
 
-        TVDCurve.FindDepthLimits(DepthMin, DepthMax)
+        TVDCurve.FindDepthLimits(DepthMax, DepthMin)
 
-        For Depth = DepthMax To DepthMin Step StepSize
+        For Depth = DepthMin To DepthMax Step StepSize
             ' for each depth in the TVD log
             TVD = -9999
             ' There are ten probes, from Depth to Depth + 0.9 * StepSize. The largest value wins,
@@ -130,9 +129,10 @@ Module ModNumericDataCurveFunctions
                 ' A TVD within the curve's depth limits shifts the other curves. Below DepthMin,
                 ' including -9999, their range is erased. Above DepthMax nothing changes.
                 Case DepthMin To DepthMax
-                    ' Fix truncates toward zero. Depth 100, TVD 103.2 and StepSize 1 give 103.2 -
-                    ' 100 - 0.5 = 2.7, so the shift is 2.
-                    IntTVD = Fix(TVD - Depth - 0.5 * StepSize)
+                    ' Int rounds down, for shifts up as for shifts down. Depth 100, TVD 103.2 and
+                    ' StepSize 1 give 103.2 - 100 - 0.5 = 2.7, so the shift is 2; TVD 98.9 gives
+                    ' -1.6, so -2.
+                    IntTVD = Int(TVD - Depth - 0.5 * StepSize)
                     If TVD > 0.0 Then
                         For Each Curve In Curves
                             If Not Curve Is Nothing Then

@@ -142,17 +142,17 @@ Public Class clsBlock
 
             file = CType(i1.Current, DictionaryEntry)
             Anno = CType(file.Value, clsAnnotationItem)
-            ' RectRegion returns a new region each time, so Intersect or Exclude here does not
-            ' affect other annotations.
+            ' RectRegion returns a new region each time, so cutting it here does not affect other
+            ' annotations.
             ar = Anno.RectRegion
             AnnoColor = Anno.FillColor
 
 
             Select Case Anno.AnnotationType
                     Case 0
-                        ar.Intersect(CurveRegion.Clone())
+                        ar = CombineRegions(ar, CurveRegion, False)
                     Case 1
-                        ar.Exclude(CurveRegion.Clone)
+                        ar = CombineRegions(ar, CurveRegion, True)
                     Case 2
                         ' do nothing
             End Select

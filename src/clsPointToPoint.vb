@@ -119,13 +119,12 @@
             clsAnnot = CType(cEn.Value, clsAnnotationItem)
             Reg = clsAnnot.RectRegion
             Clr = clsAnnot.FillColor
-            ' Intersect and Exclude change the annotation's own RectRegion. Only a clone of the
-            ' curve region is passed.
+            ' The box is cut to the side of the curve its type shades.
             Select Case clsAnnot.AnnotationType
                 Case AnnotationType.CurveAndAnnotation
-                    Reg.Intersect(reg2.Clone)
+                    Reg = CombineRegions(Reg, reg2, False)
                 Case AnnotationType.WrapAnnotation
-                    Reg.Exclude(reg2.Clone)
+                    Reg = CombineRegions(Reg, reg2, True)
                 Case AnnotationType.RectAnnotation
                         'No changes needed.
             End Select

@@ -225,7 +225,7 @@ Partial Class frmDataEntry
         'frmDataEntry
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(260, 440)
         Me.ControlBox = False
         Me.Controls.Add(Me.lblDepth13)

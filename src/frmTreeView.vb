@@ -591,8 +591,6 @@ Public Class frmTreeView
             'The node clicked is a data curve
             If TypeOf (CType(aNode.Tag, clsDataCurve)).NullData Is Double Then
                 CompleteUpdate()
-                frmCurveAttributes.Show()
-                frmCurveAttributes.Visible = False
                 frmCurveAttributes.DataCurve = aNode.Tag
                 frmCurveAttributes.ShowDialog()
                 aNode.Text = CType(aNode.Tag, clsDataCurve).DataName.Trim
@@ -600,8 +598,6 @@ Public Class frmTreeView
         ElseIf TypeOf aNode.Tag Is clsTrackItem Then
             'The node clicked is a track node
             CompleteUpdate()
-            frmTrackProperties.Show()
-            frmTrackProperties.Visible = False
             frmTrackProperties.EditNode = aNode
             frmTrackProperties.ShowDialog()
         End If
@@ -629,8 +625,6 @@ Public Class frmTreeView
         ElseIf TypeOf aNode.Tag Is clsTrackItem Then
             'The node clicked is a track node
             CompleteUpdate()
-            frmTrackProperties.Show()
-            frmTrackProperties.Visible = False
             frmTrackProperties.EditNode = aNode
             frmTrackProperties.ShowDialog()
             ArrangeColumns()

@@ -177,7 +177,7 @@ Partial Class usrDataEntry
         'usrDataEntry
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.Controls.Add(Me.btnInterpolate)
         Me.Controls.Add(Me.lblItemToEdit)
         Me.Controls.Add(Me.txtValue13)
