@@ -8,7 +8,10 @@ Public Class SurveyImportTests
     <Fact>
     Public Sub SurveyRowsBecomeLabelsAndFillTableTwoOfTheSavedWellFile()
         Dim Tracks As clsTrackObject = TestWell.Build(1000, 1100)
-        Dim WellFile As String = IO.Path.Combine(IO.Path.GetTempPath, "SurveyImportTests.doc")
+        ' A folder of its own: Mono's Save As dialog opens where the well file is and makes thumbnails
+        ' of the pictures it lists there on a thread of its own.
+        Dim Folder As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath, "SurveyImportTests")).FullName
+        Dim WellFile As String = IO.Path.Combine(Folder, "SurveyImportTests.doc")
         IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Blanks", "WellFile.doc"), WellFile, True)
 
         Import(Tracks, WellFile)
@@ -16,7 +19,7 @@ Public Class SurveyImportTests
         Assert.Equal({"1010.00MD 1.50Inc" & vbNewLine & "45.00AZI 1009.90TVD ", "1040.00MD 2.00Inc" & vbNewLine & "50.00AZI 1039.80TVD ", "1070.00MD 2.50Inc" & vbNewLine & "55.00AZI 1069.70TVD "}, Labels(Tracks))
         Dim Rows = XDocument.Load(WellFile).Descendants("table")(1).Descendants("tr").Select(Function(r) String.Join(" ", r.Elements.Select(Function(c) c.Value)).Trim).ToArray
         Assert.Equal({"1010 1.50 45.0 1009.9", "1040 2.00 50.0 1039.8", "1070 2.50 55.0 1069.7"}, Rows.Skip(2).Take(3).ToArray)
-        IO.File.Delete(WellFile)
+        IO.Directory.Delete(Folder, True)
     End Sub
 
     <Fact>
