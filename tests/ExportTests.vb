@@ -81,20 +81,7 @@ Public Class ExportTests
         GetType(Form1).GetField("AllTracks", Flags).SetValue(frm, Tracks)
         GetType(Form1).GetField("Header", Flags).SetValue(frm, Header)
         GetType(Form1).GetField("m_LastSavedFileName", Flags).SetValue(frm, SavedName)
-        Dim Driver As New Timer With {.Interval = 50}
-        AddHandler Driver.Tick, Sub()
-                                    For Each f As Form In Application.OpenForms
-                                        If f.Visible AndAlso f.Modal Then
-                                            If f.GetType.Name = "MessageBoxForm" Then
-                                                Shown.Add(CStr(f.GetType.GetField("msgbox_text", Flags).GetValue(f)))
-                                                f.Close()
-                                            Else
-                                                Answer(f)
-                                            End If
-                                            Exit For
-                                        End If
-                                    Next
-                                End Sub
+        Dim Driver As Timer = TestWell.DialogAnswerer(Shown, Answer)
         Driver.Start()
         frm.ExportToolStripMenuItem.PerformClick()
         Driver.Stop()

@@ -75,4 +75,26 @@ Friend Module TestWell
         Next
         Return Nothing
     End Function
+
+    ''' <summary>
+    ''' A timer that answers the modal form on screen as a user would: a message box is read into
+    ''' Shown and closed, any other form is handed to Answer.
+    ''' </summary>
+    Public Function DialogAnswerer(ByVal Shown As List(Of String), ByVal Answer As Action(Of Form)) As Timer
+        Dim Driver As New Timer With {.Interval = 50}
+        AddHandler Driver.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms
+                                        If f.Visible AndAlso f.Modal Then
+                                            If f.GetType.Name = "MessageBoxForm" Then
+                                                Shown.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                                                f.Close()
+                                            Else
+                                                Answer(f)
+                                            End If
+                                            Exit For
+                                        End If
+                                    Next
+                                End Sub
+        Return Driver
+    End Function
 End Module

@@ -92,24 +92,15 @@ Public Class WellFileTests
     ''' Runs one of Form1's private methods, answering its dialogs as a user would.
     ''' </summary>
     Private Function Run(ByVal Method As String, ByVal ParamArray Args() As Object) As Object
-        Dim Driver As New Timer With {.Interval = 50}
-        AddHandler Driver.Tick, Sub()
-                                    For Each f As Form In Application.OpenForms
-                                        If f.Visible AndAlso f.Modal Then
-                                            If f.GetType.Name = "MessageBoxForm" Then
-                                                Shown.Add(CStr(f.GetType.GetField("msgbox_text", Flags).GetValue(f)))
-                                                f.Close()
-                                            ElseIf TypeOf f Is frmPassword Then
-                                                CType(f, frmPassword).txtPassword.Text = Password
-                                                CType(f, frmPassword).btnOK.PerformClick()
-                                            ElseIf TypeOf f Is frmSelectFileToOpen Then
-                                                CType(f, frmSelectFileToOpen).SelectedFile = PickFile
-                                                CType(f, frmSelectFileToOpen).btnOK.PerformClick()
-                                            End If
-                                            Exit For
-                                        End If
-                                    Next
-                                End Sub
+        Dim Driver As Timer = TestWell.DialogAnswerer(Shown, Sub(f)
+                                                                 If TypeOf f Is frmPassword Then
+                                                                     CType(f, frmPassword).txtPassword.Text = Password
+                                                                     CType(f, frmPassword).btnOK.PerformClick()
+                                                                 ElseIf TypeOf f Is frmSelectFileToOpen Then
+                                                                     CType(f, frmSelectFileToOpen).SelectedFile = PickFile
+                                                                     CType(f, frmSelectFileToOpen).btnOK.PerformClick()
+                                                                 End If
+                                                             End Sub)
         Driver.Start()
         Try
             Return GetType(Form1).GetMethod(Method, Flags, Nothing, Array.ConvertAll(Args, Function(a) a.GetType), Nothing).Invoke(frm, Args)
