@@ -335,11 +335,7 @@ Public Class clsGraphicOutput
             Return
         End If
         Dim Corners() As System.Drawing.PointF = {Area.Location, New System.Drawing.PointF(Area.Right, Area.Bottom), New System.Drawing.PointF(Area.Left, Area.Top + 1)}
-        Me.m_OutputTo.Transform.TransformPoints(Corners)
-        For i As Integer = 0 To 2
-            Corners(i).X *= Me.m_OutputTo.DpiX * Me.m_OutputTo.PageScale
-            Corners(i).Y *= Me.m_OutputTo.DpiY * Me.m_OutputTo.PageScale
-        Next
+        Me.InchesToPixels.TransformPoints(Corners)
         Dim State As System.Drawing.Drawing2D.GraphicsState = Me.m_OutputTo.Save
         Me.m_OutputTo.ResetTransform()
         Me.m_OutputTo.PageUnit = GraphicsUnit.Pixel
@@ -348,6 +344,14 @@ Public Class clsGraphicOutput
         End Using
         Me.m_OutputTo.Restore(State)
     End Sub
+
+    ''' <summary>
+    ''' The world transform followed by inch page units, from world inches to device pixels.
+    ''' </summary>
+    Private Function InchesToPixels() As System.Drawing.Drawing2D.Matrix
+        InchesToPixels = Me.m_OutputTo.Transform
+        InchesToPixels.Scale(Me.m_OutputTo.DpiX * Me.m_OutputTo.PageScale, Me.m_OutputTo.DpiY * Me.m_OutputTo.PageScale, Drawing2D.MatrixOrder.Append)
+    End Function
 
     Private Function cnvStringAlignment(ByVal txtAlign As System.Windows.Forms.HorizontalAlignment) As System.Drawing.StringAlignment
         Select Case txtAlign
@@ -422,9 +426,9 @@ Public Class clsGraphicOutput
         Me.m_OutputTo.PageUnit = GraphicsUnit.Pixel
         Dim Pixels As System.Drawing.RectangleF = Me.m_OutputTo.VisibleClipBounds
         Me.m_OutputTo.Restore(State)
-        Dim Page() As System.Drawing.PointF = {New System.Drawing.PointF(0, 0), New System.Drawing.PointF(Me.m_PageBounds.Width / 100, Me.m_PageBounds.Height / 100)}
-        If Not Pixels.IsEmpty Then Page(1) = New System.Drawing.PointF(Pixels.Width / (Me.m_OutputTo.DpiX * Me.m_OutputTo.PageScale), Pixels.Height / (Me.m_OutputTo.DpiY * Me.m_OutputTo.PageScale))
-        Dim ToWorld As System.Drawing.Drawing2D.Matrix = Me.m_OutputTo.Transform
+        If Pixels.IsEmpty Then Pixels.Size = New System.Drawing.SizeF(Me.m_PageBounds.Width * Me.m_OutputTo.DpiX * Me.m_OutputTo.PageScale / 100, Me.m_PageBounds.Height * Me.m_OutputTo.DpiY * Me.m_OutputTo.PageScale / 100)
+        Dim Page() As System.Drawing.PointF = {New System.Drawing.PointF(0, 0), New System.Drawing.PointF(Pixels.Width, Pixels.Height)}
+        Dim ToWorld As System.Drawing.Drawing2D.Matrix = Me.InchesToPixels
         ToWorld.Invert()
         ToWorld.TransformPoints(Page)
         Dim Visible As System.Drawing.RectangleF = System.Drawing.RectangleF.FromLTRB(Page(0).X, Page(0).Y, Page(1).X, Page(1).Y)
@@ -469,8 +473,7 @@ Public Class clsGraphicOutput
             Me.m_OutputTo.FillRegion(brush, rgn)
             Return
         End If
-        Dim ToPixels As System.Drawing.Drawing2D.Matrix = Me.m_OutputTo.Transform
-        ToPixels.Scale(Me.m_OutputTo.DpiX * Me.m_OutputTo.PageScale, Me.m_OutputTo.DpiY * Me.m_OutputTo.PageScale, Drawing2D.MatrixOrder.Append)
+        Dim ToPixels As System.Drawing.Drawing2D.Matrix = Me.InchesToPixels
         rgn.Transform(ToPixels)
         brush.MultiplyTransform(ToPixels, Drawing2D.MatrixOrder.Append)
         Dim State As System.Drawing.Drawing2D.GraphicsState = Me.m_OutputTo.Save
