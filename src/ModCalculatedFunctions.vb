@@ -57,7 +57,7 @@ Module ModCalculatedFunctions
             Else : OI = -999.25
             End If
 
-            If dcOI(i) Then dcOI.Item(i) = OI
+            If dcOI.ContainsDepth(i) Then dcOI.Item(i) = OI
 
         Next
 
@@ -164,9 +164,9 @@ Module ModCalculatedFunctions
             Else : Character = -999.25
             End If
 
-            If dcWetness(i) Then dcWetness.Item(i) = Wetness
-            If dcBalance(i) Then dcBalance.Item(i) = Balance
-            If dcCharacter(i) Then dcCharacter.Item(i) = Character
+            If dcWetness.ContainsDepth(i) Then dcWetness.Item(i) = Wetness
+            If dcBalance.ContainsDepth(i) Then dcBalance.Item(i) = Balance
+            If dcCharacter.ContainsDepth(i) Then dcCharacter.Item(i) = Character
         Next
 
     End Sub
@@ -174,7 +174,7 @@ Module ModCalculatedFunctions
     Private Function ReturnCxData(ByVal Depth As Double, ByVal Cx As clsDataCurve) As Double
         Dim dValue As Double
         If Cx Is Nothing = False Then
-            If Cx(Depth) Then
+            If Cx.ContainsDepth(Depth) Then
                 dValue = CDbl(Cx.Item(Depth))
             Else : dValue = 0
             End If

@@ -104,7 +104,7 @@ Module ModNumericDataCurveFunctions
         'misinterpreted the rounding algoritm.
         '   Updated without TVD: Aug 2006
         '***************************************************************************
-        Dim DepthTVD, IntTVD As Double
+        Dim DepthTVD, IntTVD, DepthAtTVD As Double
         Dim Depth As Double
         Dim TVD As Double
         Dim Slope As Double
@@ -117,10 +117,13 @@ Module ModNumericDataCurveFunctions
             ' for each depth in the TVD log
             TVD = -9999
             ' There are ten probes, from Depth to Depth + 0.9 * StepSize. The largest value wins,
-            ' and -9999 remains when none is nonzero.
+            ' with the depth of its probe, and -9999 remains when no probe holds a value.
             For DepthTVD = Depth To (Depth + 0.9 * StepSize) Step 0.1 * StepSize
-                If TVDCurve(DepthTVD) Then
-                    If CDbl(TVDCurve(DepthTVD)) > TVD Then TVD = CDbl(TVDCurve(DepthTVD))
+                If TVDCurve.ContainsDepth(DepthTVD) Then
+                    If CDbl(TVDCurve(DepthTVD)) > TVD Then
+                        TVD = CDbl(TVDCurve(DepthTVD))
+                        DepthAtTVD = DepthTVD
+                    End If
                 End If
             Next
 
@@ -129,10 +132,10 @@ Module ModNumericDataCurveFunctions
                 ' A TVD within the curve's depth limits shifts the other curves. Below DepthMin,
                 ' including -9999, their range is erased. Above DepthMax nothing changes.
                 Case DepthMin To DepthMax
-                    ' Int rounds down, for shifts up as for shifts down. Depth 100, TVD 103.2 and
-                    ' StepSize 1 give 103.2 - 100 - 0.5 = 2.7, so the shift is 2; TVD 98.9 gives
-                    ' -1.6, so -2.
-                    IntTVD = Int(TVD - Depth - 0.5 * StepSize)
+                    ' The shift is TVD - MD at the probe that held the TVD, rounded to whole steps:
+                    ' Fix truncates toward zero, so a TVD 3 below MD (entered one value a row, or
+                    ' every tenth of a step) gives Fix(-3.5) = -3, and TVD equal to MD gives 0.
+                    IntTVD = Fix(TVD - DepthAtTVD - 0.5 * StepSize)
                     If TVD > 0.0 Then
                         For Each Curve In Curves
                             If Not Curve Is Nothing Then

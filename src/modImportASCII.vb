@@ -105,9 +105,8 @@ Module ModImportASCII
                             ' Fields(j) is the 1-based column for Curves(j). A value of 0 or less
                             ' skips that curve, and the column must exist on this line.
                             If Fields(j) > 0 And Fields(j) <= k + 1 Then
-                                ' A value is written only where the curve's current entry at this
-                                ' depth evaluates True.
-                                If Curves(j)(Depth) Then
+                                ' A value is written only where the curve holds this depth.
+                                If Curves(j).ContainsDepth(Depth) Then
                                     If IsNumeric(LineParts(Fields(j) - 1)) Then
                                         Curves(j)(Depth) = CDbl(LineParts(Fields(j) - 1))
                                     End If
@@ -192,10 +191,10 @@ Module ModImportASCII
 
                     If LineDepth >= DepMin AndAlso LineDepth <= DepMax Then
                         For i = 0 To Index
-                            ' Make sure field is importable and 
-                            ' data does not already exist!
+                            ' Make sure field is importable and
+                            ' the curve holds this depth.
                             If Fields(i) > 0 And Fields(i) <= FieldCount + 1 Then
-                                If Curves(i)(LineDepth) Then Curves(i)(LineDepth) = CDbl(LineParts(Fields(i) - 1))
+                                If Curves(i).ContainsDepth(LineDepth) Then Curves(i)(LineDepth) = CDbl(LineParts(Fields(i) - 1))
                             End If
                         Next
 

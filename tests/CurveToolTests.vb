@@ -202,10 +202,23 @@ Public Class CurveToolTests
         Assert.True(File.Exists(Path.Combine(Folder, "Well.bin")))
         Assert.True(File.Exists(Path.Combine(Folder, "WellTVD.Bin")))
         ' TVD is 2 above MD, so each row moves 2 up; the top two rows had no TVD in the log and
-        ' were erased, and the last rows are left empty.
-        Assert.Empty(Wrong(Gas, 1000, 1026.9, Function(d) Math.Round((d - 998) * 10)))
-        Assert.Empty(Wrong(Gas, 1028, 1028.9, Function(d) NULL))
+        ' were erased, and the tenths of the last rows are left empty.
+        Assert.Empty(Wrong(Gas, 1000, 1028, Function(d) Math.Round((d - 998) * 10)))
+        Assert.Empty(Wrong(Gas, 1028.1, 1028.9, Function(d) NULL))
         Assert.Empty(Wrong(Tvd, 1000, 1030, Function(d) d - 2))
+
+        ' TVD entered one value a row (Edit Data): a vertical well keeps its rows, and TVD = MD - 3
+        ' moves them three up.
+        For Each Offset As Double In {0, -3}
+            Tracks = Well(Gas)
+            Left = 9.75
+            Tvd = TestWell.AddNumericCurve(TestWell.AddTrack(Tracks, "TVD", New clsDrawLinear, 1, 10, Left), "TVD", 900, 1100, 1000, 1030)
+            For d As Double = 1000 To 1030
+                Tvd.Item(d) = d + Offset
+            Next
+            CreateTVDLog(Tracks.AllDataCurves, Tvd, 1)
+            Assert.Empty(Wrong(Gas, 1003, 1026.9, Function(d) Math.Round((d - 1000 - Offset) * 10)))
+        Next
     End Sub
 
     <Fact>

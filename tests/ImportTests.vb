@@ -20,6 +20,8 @@ Public Class ImportTests
         Dim Las As String = ModExportLAS.CreateLASHeader(Header, Curves, 1) & ModExportLAS.CreateLASData(Header, Curves, 1)
 
         Dim Target As clsTrackObject = TestWell.Build(1000, 1020)
+        ' A stored 0 is replaced as any other value.
+        TestWell.Curve(Target, "ROP")(1000) = 0
         ModImportASCII.ImportLAS({TestWell.Curve(Target, "GAS"), TestWell.Curve(Target, "ROP")}, {3, 2}, Las, " ", New ProgressBar, 0)
 
         For Depth As Integer = 1000 To 1006
@@ -33,6 +35,7 @@ Public Class ImportTests
         Dim Tracks As clsTrackObject = TestWell.Build(1000, 1020)
         Dim Gas As clsDataCurve = TestWell.Curve(Tracks, "GAS")
         Dim Rop As clsDataCurve = TestWell.Curve(Tracks, "ROP")
+        Gas(1003) = 0 ' an earlier import's 0, replaced as any other value
         Dim File As String = IO.Path.GetTempFileName
         ' Header, comma/tab/space columns, a depth rounded to 0.1, a depth outside the log.
         IO.File.WriteAllText(File, "DEPTH GAS ROP" & vbLf & "1003,5" & vbTab & "50" & vbLf & "1004.04 6 51" & vbLf & "999 7 52" & vbLf)
