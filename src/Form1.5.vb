@@ -100,6 +100,7 @@ Partial Public Class Form1
         FRMString = ""
         Select Case DepthColLS(LSIndex)
             Case "CO"
+                AddToUndo(AllTracks)
                 CoreString = ModDepthColumnFunctions.GetCoreData(ClickedTrackToEdit)
                 CoreString = DepthColLS(LSIndex) & CoreString
             Case "FRM"
@@ -128,9 +129,11 @@ Partial Public Class Form1
         Dim RSIndex As Integer = Array.IndexOf(RSString, Item.Text)
         Select Case DepthColRS(RSIndex)
             Case "D"
+                AddToUndo(AllTracks)
                 DSTString = ModDepthColumnFunctions.GetDSTData(ClickedTrackToEdit)
                 DSTString = DepthColRS(RSIndex) & DSTString
             Case "S"
+                AddToUndo(AllTracks)
                 DSTString = ModDepthColumnFunctions.GetSlideData(ClickedTrackToEdit)
                 DSTString = DepthColRS(RSIndex) & DSTString
             Case Else
@@ -511,6 +514,7 @@ Partial Public Class Form1
             ' A drag to under 0.5 in, or to the left of the track's left edge, leaves the width
             ' unchanged.
             If DeltaX >= 0.5 Then
+                AddToUndo(AllTracks)
                 ClickedTrackResizing.Item("Width") = DeltaX
                 ClickedTrackResizing.Item("UnitWidth") = DeltaX / aRatio
                 AllTracks.ReSortTracks()

@@ -1228,7 +1228,7 @@ Partial Class Form1
         '
         Me.btnUpdate.Location = New System.Drawing.Point(520, 70)
         Me.btnUpdate.Name = "btnUpdate"
-        Me.btnUpdate.Size = New System.Drawing.Size(50, 20)
+        Me.btnUpdate.Size = New System.Drawing.Size(50, 24)
         Me.btnUpdate.TabIndex = 23
         Me.btnUpdate.Text = "Update"
         Me.btnUpdate.UseVisualStyleBackColor = True
@@ -1301,7 +1301,7 @@ Partial Class Form1
         '
         Me.btnGoToDepth.Location = New System.Drawing.Point(576, 70)
         Me.btnGoToDepth.Name = "btnGoToDepth"
-        Me.btnGoToDepth.Size = New System.Drawing.Size(88, 20)
+        Me.btnGoToDepth.Size = New System.Drawing.Size(88, 24)
         Me.btnGoToDepth.TabIndex = 26
         Me.btnGoToDepth.Text = "Go To Depth"
         Me.btnGoToDepth.TextAlign = System.Drawing.ContentAlignment.TopCenter

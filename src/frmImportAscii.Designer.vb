@@ -70,7 +70,7 @@ Me.txtFieldNumber.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
 '
 Me.btnAdd.Location = New System.Drawing.Point(240, 360)
 Me.btnAdd.Name = "btnAdd"
-Me.btnAdd.Size = New System.Drawing.Size(60, 20)
+Me.btnAdd.Size = New System.Drawing.Size(60, 24)
 Me.btnAdd.TabIndex = 3
 Me.btnAdd.Text = "<< Add"
 Me.btnAdd.UseVisualStyleBackColor = True
@@ -79,7 +79,7 @@ Me.btnAdd.UseVisualStyleBackColor = True
 '
 Me.btnDelete.Location = New System.Drawing.Point(240, 300)
 Me.btnDelete.Name = "btnDelete"
-Me.btnDelete.Size = New System.Drawing.Size(60, 20)
+Me.btnDelete.Size = New System.Drawing.Size(60, 24)
 Me.btnDelete.TabIndex = 4
 Me.btnDelete.Text = "Remove"
 Me.btnDelete.UseVisualStyleBackColor = True

@@ -239,6 +239,36 @@ Public Class LogEditTests
         Assert.Equal("2", OS())
         frm.UndoToolStripMenuItem.PerformClick()
         Assert.Equal("2", OS())
+        ' A core, DST, slide/rotate or ruler resize after a click is undone on its own.
+        Dim Live = Function() CType(Field(frm, "AllTracks"), clsTrackObject)
+        Dim Row = Function() TestWell.Curve(Live(), "Depth Data").Item(1010.0)
+        Dim State = Function() Row().Item("Depth_LS") & Row().Item("Depth_RS") & Live().GetTrackByX(0.5).Item("Width")
+        Dim Invoke = Sub(Name As String, Args As Object()) GetType(Form1).GetMethod(Name, Flags).Invoke(frm, Args)
+        For Each Edit As String In {"Core", "DST", "Slide/Rotate", "Width"}
+            frm.AddToUndo(Live())
+            TestWell.Curve(Live(), "Lithology").Item(1001.0).Item("OS") = Edit
+            Dim Before As String = State()
+            GetType(Form1).GetField("ClickedTrackToEdit", Flags).SetValue(frm, Live().GetTrackByX(0.5))
+            GetType(Form1).GetField("ClickedTrackResizing", Flags).SetValue(frm, Live().GetTrackByX(0.5))
+            If Edit = "Core" Then
+                WithDialog(Of frmEnterCore)(Sub(f)
+                                                f.txtFromDepth.Text = "1010"
+                                                f.txtEndDepth.Text = "1013"
+                                                f.txtRecovered.Text = "3"
+                                                f.btnOK.PerformClick()
+                                            End Sub, Sub() Invoke("LeftDepthHandler", {New ToolStripMenuItem(Edit), EventArgs.Empty}))
+            ElseIf Edit = "Width" Then
+                Invoke("ResizeTracks", {2.0 * 96})
+            Else
+                WithDialog(Of frmEnterDepthRange)(Sub(f) Range(f, "1010", "1013"),
+                                                  Sub() Invoke("RightDepthHandler", {New ToolStripMenuItem(Edit), EventArgs.Empty}))
+            End If
+            Assert.NotEqual(Before, State())
+            frm.UndoToolStripMenuItem.PerformClick()
+            Assert.Equal({Edit, Before}, {OS(), State()})
+        Next
+        Global.PelleDex.My.MyProject.Forms.frmEnterCore = Nothing
+        Global.PelleDex.My.MyProject.Forms.frmEnterDepthRange = Nothing
         frm.Dispose()
     End Sub
 
