@@ -309,9 +309,8 @@ Module ModImportGPNet_XML
         End If
 
 
-        ' This label is never shown. It is only used to measure text. With AutoSize bounded by
-        ' MaximumSize, the label wraps to the maximum width, so PreferredWidth and PreferredHeight
-        ' give the wrapped box size.
+        ' This label is never shown. It is only used to measure text. MaximumSize bounds the
+        ' PreferredWidth set below and the wrapped height WrappedTextHeight gives.
         expander.BorderStyle = BorderStyle.FixedSingle
 
         expander.AutoSize = True
@@ -428,7 +427,7 @@ Module ModImportGPNet_XML
                     expander.Width = expander.PreferredWidth
                 End If
 
-                expander.Height = expander.PreferredHeight
+                expander.Height = WrappedTextHeight(expander)
 
                 aTextItem = New clsTextItem
                 aTextItem("Bold") = bBold

@@ -939,7 +939,6 @@ Module ModImportGP_XML
                     TextLabel.Font = New Font("Arial", CSng(FontSize), TotalFontStyle)
                 End If
                 TextLabel.Text = Interval & " " & Text
-                ' AutoSize with the maximum size makes PreferredHeight reflect the wrapped text.
                 ' Update and Refresh run before the size is read.
                 TextLabel.Update()
                 TextLabel.Refresh()
@@ -948,7 +947,7 @@ Module ModImportGP_XML
                 Else
                     TextLabel.Width = TextLabel.PreferredWidth
                 End If
-                TextLabel.Height = TextLabel.PreferredHeight
+                TextLabel.Height = WrappedTextHeight(TextLabel)
                 ThisTextItem = New clsTextItem
                 ThisTextItem.Item("Bold") = FreeBoldFont
                 ThisTextItem.Item("Italic") = FreeItalicfont
@@ -1030,5 +1029,9 @@ Module ModImportGP_XML
         G = temp \ &H100 And &HFF
         R = temp \ &H10000 And &HFF
         Return Color.FromArgb(B, G, R)
+    End Function
+    ' The label's text wrapped at its width, border included (Mono's PreferredHeight does not wrap); Height clamps it to the label's minimum and maximum size.
+    Public Function WrappedTextHeight(ByVal Box As Label) As Integer
+        Return TextRenderer.MeasureText(Box.Text, Box.Font, New Size(Box.ClientSize.Width, 0), TextFormatFlags.WordBreak).Height + Box.Height - Box.ClientSize.Height
     End Function
 End Module

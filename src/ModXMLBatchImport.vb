@@ -98,11 +98,12 @@ Module ModXMLBatchImport
     End Sub
 
     Private Sub ParseXML(ByVal XMLFile As String)
-        ' Clear empties the rows of every table but keeps the tables and columns. A table read
-        ' from an earlier file therefore still exists, empty, when a later file lacks it. An empty
-        ' GP_Header_Data then fails GetWellParameters.
-        m_Data.Clear()
+        ' A new DataSet for each file, so ReadXml infers every table and column this file has
+        ' rather than keeping to the schema of an earlier file. A file without header rows is
+        ' reported as incomplete, as one missing a header field is.
+        m_Data = New DataSet
         m_Data.ReadXml(XMLFile)
+        If Not m_Data.Tables.Contains(HEADER_DATA) Then Throw New System.Exception("Header parameters incomplete")
 
         If m_Data.Tables.Contains(HEADER_DATA) Then
             m_Header = m_Data.Tables(HEADER_DATA)
@@ -1109,7 +1110,7 @@ Module ModXMLBatchImport
                     Temp.Width = Temp.PreferredWidth
                 End If
 
-                Temp.Height = Temp.PreferredHeight
+                Temp.Height = WrappedTextHeight(Temp)
 
 
                 Dim xText As New clsTextItem

@@ -102,7 +102,7 @@ Partial Class frmImportLAS
         '
         'dlgOpenLAS
         '
-        Me.dlgOpenLAS.Filter = "LAS files|*.LAS"
+        Me.dlgOpenLAS.Filter = "LAS files|*.LAS;*.las"
         '
         'frmImportLAS
         '

@@ -19,8 +19,32 @@ Public Class ImportTests
         ModExportLAS.LAS3 = False
         Dim Las As String = ModExportLAS.CreateLASHeader(Header, Curves, 1) & ModExportLAS.CreateLASData(Header, Curves, 1)
 
+        Dim Dir As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath, "ImportTests-" & Guid.NewGuid.ToString("N"))).FullName
+        IO.File.WriteAllText(IO.Path.Combine(Dir, "well.las"), Las)
+
+        ' File > Import > LAS: the lower-case file picked from the Select File dialog's list and Open
+        ' pressed, the ROP and GAS columns given their curves (what a drop does), then Import.
         Dim Target As clsTrackObject = TestWell.Build(1000, 1020)
-        ModImportASCII.ImportLAS({TestWell.Curve(Target, "GAS"), TestWell.Curve(Target, "ROP")}, {3, 2}, Las, " ", New ProgressBar, 0)
+        Dim Form As New frmImportLAS With {.AllTracks = Target}
+        Form.dlgOpenLAS.InitialDirectory = Dir
+        Dim Pick As Action(Of Form) = Sub(f)
+                                          Dim Listed As ListViewItem = f.Controls.OfType(Of ListView).First.Items.Cast(Of ListViewItem).FirstOrDefault(Function(i) i.Text = "well.las")
+                                          If Listed Is Nothing Then f.CancelButton.PerformClick() : Return
+                                          Listed.Selected = True
+                                          f.AcceptButton.PerformClick()
+                                      End Sub
+        Dim Driver As Timer = TestWell.DialogAnswerer(New List(Of String), Pick)
+        Driver.Start()
+        Form.Show()
+        Form.btnSelectFile.PerformClick()
+        Driver.Dispose()
+        Dim Columns = Form.lstLASVariables.Items.Cast(Of clsDataCurveToField).ToArray
+        Assert.Equal({"DEPT", "ROP", "GAS"}, Columns.Select(Function(c) c.Mnemonic.Trim))
+        Columns(1).DataCurve = TestWell.Curve(Target, "ROP")
+        Columns(2).DataCurve = TestWell.Curve(Target, "GAS")
+        Form.btnImport.PerformClick()
+        Form.Dispose()
+        IO.Directory.Delete(Dir, True)
 
         For Depth As Integer = 1000 To 1006
             Assert.Equal(Curves(0)(Depth), TestWell.Curve(Target, "ROP")(Depth))

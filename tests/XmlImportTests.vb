@@ -61,6 +61,14 @@ Public Class XmlImportTests
         Return Items.OrderBy(Function(i) CDbl(i("Depth"))).Select(Function(i) CStr(i("Depth")) & " " & CStr(i("Text"))).ToArray
     End Function
 
+    ' A description wider than its track; its box must hold every wrapped line, not the first alone.
+    Private Const LongText As String = "Sandstone, light grey, fine grained, well sorted, calcareous cement, trace pyrite"
+
+    Private Sub AssertWrapped(ByVal Track As clsTrackItem)
+        Dim Item As clsTextItem = CType(Track.Item("objText"), clsTextObject).RenderToLabel(0, 99999).First(Function(i) CStr(i("Text")) = LongText)
+        Assert.True(CInt(Item("Height")) > 2 * CType(Item("Font"), Font).Height, "Height " & CStr(Item("Height")))
+    End Sub
+
     <Fact>
     Public Sub GpXmlFillsHeaderLithologyDepthTextAndTheMatchedCurves()
         Dim Xml = <GP_XML>
@@ -69,6 +77,7 @@ Public Class XmlImportTests
                           <Up_Grn_Sz>3</Up_Grn_Sz><Lo_Grn_Sz/><Up_Prcnt_Por>60</Up_Prcnt_Por><Lo_Prcnt_Por>40</Lo_Prcnt_Por><OS_ID>4</OS_ID><Por_Type_ID>1</Por_Type_ID><RND_ID>3</RND_ID><SRT_ID>1</SRT_ID></WELL_DATA>
                       <DEPTH_DATA><DEPTH_DEPTH>1004</DEPTH_DEPTH><DEPTH_FIELD>FRM</DEPTH_FIELD><DEPTH_VALUE>12</DEPTH_VALUE></DEPTH_DATA>
                       <LITHOTEXT_DATA><DEPTH>1003</DEPTH><TEXT>SS: lt gy</TEXT></LITHOTEXT_DATA>
+                      <LITHOTEXT_DATA><DEPTH>1010</DEPTH><STARTINTERVAL>1010</STARTINTERVAL><ENDINTERVAL>1012</ENDINTERVAL><TEXT><%= LongText %></TEXT></LITHOTEXT_DATA>
                       <TG><TG_DATA><TG_DEPTH>1001</TG_DEPTH><TG_VALUE>25</TG_VALUE></TG_DATA><TG_DATA><TG_DEPTH>1001.5</TG_DEPTH><TG_VALUE>40</TG_VALUE></TG_DATA>
                           <TG_ATTR_DATA><TG_ATTR_FIELD>Unit</TG_ATTR_FIELD><TG_ATTR_VALUE>units</TG_ATTR_VALUE></TG_ATTR_DATA>
                           <TG_SCALE_DATA><TG_STARTDEPTH>1000</TG_STARTDEPTH><TG_ENDDEPTH>1020</TG_ENDDEPTH><TG_SCALELOW>0</TG_SCALELOW><TG_SCALEHIGH>50</TG_SCALEHIGH></TG_SCALE_DATA></TG>
@@ -86,7 +95,8 @@ Public Class XmlImportTests
         Assert.Equal({"Sandstone", "ShaleMedium", "mica", "live", "x", "Rounded", "Well"}, {"ULitho", "LLitho", "Uac1", "OS", "POR", "Round", "Sort"}.Select(Function(k) CStr(Litho(k))))
         Assert.Equal(60, CInt(Litho("UPerPor")))
         Assert.Equal("FRM12", TestWell.Curve(Target, "Depth Data")(1004)("Depth_FRM"))
-        Assert.Equal({"1003 SS: lt gy"}, Texts(Target))
+        Assert.Equal({"1003 SS: lt gy", "1010 " & LongText}, Texts(Target))
+        AssertWrapped(Track(Target, "Description"))
         Dim Gas As clsDataCurve = TestWell.Curve(Target, "GAS")
         Assert.Equal({25.0, 40.0, -999.25}, {Gas(1001), Gas(1001.5), Gas(1002)})
         Assert.Equal(50.0, Gas.Scales.ScaleAtDepth(1010).ScaleHigh)
@@ -118,7 +128,7 @@ Public Class XmlImportTests
         Dim Text As New clsTextObject
         Track(Source, "Description").Item("objText") = Text
         Dim Item As New clsTextItem
-        Item("Text") = "SS: lt gy, f-m gr"
+        Item("Text") = LongText
         Item("Depth") = 1003.0
         Text.Add(Item)
         ' What File > Export writes for GPNETXML (Form1.8).
@@ -141,6 +151,7 @@ Public Class XmlImportTests
         Next
         Assert.Equal("FRM12", TestWell.Curve(Target, "Depth Data")(1005)("Depth_FRM"))
         Assert.Equal(Texts(Source), Texts(Target))
+        AssertWrapped(Track(Target, "Description"))
     End Sub
 
     ''' <summary>
@@ -150,7 +161,7 @@ Public Class XmlImportTests
     Private Function BatchXml(ByVal ParamArray Header() As String) As XElement
         Return <GP_XML>
                    <%= Header.Select(Function(h) <GP_Header_Data><GP_Header_Field><%= h.Split("="c)(0) %></GP_Header_Field><GP_Header_Value><%= h.Split("="c)(1) %></GP_Header_Value></GP_Header_Data>) %>
-                   <LITHOTEXT_DATA><DEPTH>1003</DEPTH><TEXT>SS: lt gy</TEXT></LITHOTEXT_DATA>
+                   <LITHOTEXT_DATA><DEPTH>1003</DEPTH><TEXT><%= LongText %></TEXT></LITHOTEXT_DATA>
                    <GAS><GAS_DATA><GAS_DEPTH>1001</GAS_DEPTH><GAS_VALUE>25</GAS_VALUE></GAS_DATA>
                        <GAS_ATTR_DATA><GAS_ATTR_FIELD>PlotThisCurve</GAS_ATTR_FIELD><GAS_ATTR_VALUE>TRUE</GAS_ATTR_VALUE></GAS_ATTR_DATA>
                        <GAS_SCALE_DATA><GAS_STARTDEPTH>1000</GAS_STARTDEPTH><GAS_ENDDEPTH>1020</GAS_ENDDEPTH><GAS_SCALELOW>0</GAS_SCALELOW><GAS_SCALEHIGH>100</GAS_SCALEHIGH></GAS_SCALE_DATA></GAS>
@@ -163,14 +174,18 @@ Public Class XmlImportTests
         Directory.CreateDirectory(Path.Combine(Dir, "sub"))
         Dim Sizing() As String = {"hdrWellStart=1000", "hdrWellEnd=1020", "hdrWellStepSize=1", "hdrWellScale=240"}
         BatchXml(Sizing.Concat({"hdrUnit=meter", "txtWellName=Well A"}).ToArray).Save(Path.Combine(Dir, "a.xml"))
-        BatchXml(Sizing.Concat({"hdrUnit=meter", "txtWellName=Well B"}).ToArray).Save(Path.Combine(Dir, "sub", "b.xml"))
+        ' Only b.xml, read after the files above it, has a GAMMA table: the same rows as its GAS.
+        Dim B As XElement = BatchXml(Sizing.Concat({"hdrUnit=meter", "txtWellName=Well B"}).ToArray)
+        B.Add(XElement.Parse(B.Element("GAS").ToString.Replace("GAS", "GAMMA")))
+        B.Save(Path.Combine(Dir, "sub", "b.xml"))
         BatchXml(Sizing).Save(Path.Combine(Dir, "nounit.xml"))
+        BatchXml().Save(Path.Combine(Dir, "sub", "noheader.xml"))
         Dim Log As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "XMLErrors.txt")
         Dim Logged As Long = If(IO.File.Exists(Log), New FileInfo(Log).Length, 0)
 
         ModXMLBatchImport.BatchImport(Dir)
 
-        For Each Well As String() In {({"a.bin", "Well A"}), ({Path.Combine("sub", "b.bin"), "Well B"})}
+        For Each Well As String() In {({"a.bin", "Well A", "-999.25"}), ({Path.Combine("sub", "b.bin"), "Well B", "25"})}
             Dim Formatter As New Runtime.Serialization.Formatters.Binary.BinaryFormatter With {.Binder = New clsGPFileChecker}
             Dim Project As clsWellProject
             Using Stream As New FileStream(Path.Combine(Dir, Well(0)), FileMode.Open)
@@ -179,9 +194,11 @@ Public Class XmlImportTests
             Dim Tracks As clsTrackObject = Project.Item("objTrack")
             Assert.Equal(Well(1), CType(Project.Item("objHeader"), IControlLookUp).Item("txtWellName"))
             Assert.Equal(25.0, TestWell.Curve(Tracks, "GAS")(1001))
-            Assert.Equal("SS: lt gy", CType(Track(Tracks, "DESCRIPTIONS").Item("objText"), clsTextObject).RenderToLabel(1003, 1003)(0)("Text"))
+            Assert.Equal(CDbl(Well(2)), CDbl(TestWell.Curve(Tracks, "GAMMA")(1001)))
+            AssertWrapped(Track(Tracks, "DESCRIPTIONS"))
         Next
         Assert.False(IO.File.Exists(Path.Combine(Dir, "nounit.bin")))
+        Assert.False(IO.File.Exists(Path.Combine(Dir, "sub", "noheader.bin")))
         Using Reader As New StreamReader(Log)
             Reader.BaseStream.Seek(Logged, SeekOrigin.Begin)
             Assert.StartsWith("File=nounit.xml" & vbCrLf & "Message=Header parameters incomplete" & vbCrLf, Reader.ReadToEnd.TrimStart(ChrW(&HFEFF)))
