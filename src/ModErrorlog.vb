@@ -8,6 +8,9 @@ Module ModErrorlog 'write errors to the logfile 'errorlog.txt' & send it by e-ma
 
     Private WithEvents EmailSender As Net.Mail.SmtpClient
     Dim EmailBusy As Boolean = False
+    ' The mail being sent; SendCompleted disposes its attachments, which closes the copy (Mono's
+    ' MailMessage.Dispose leaves them open).
+    Dim TestMail As Net.Mail.MailMessage
 
     ''' <summary>
     ''' Appends one block framed by START and END lines. Each line reopens the file in append mode,
@@ -71,7 +74,6 @@ Module ModErrorlog 'write errors to the logfile 'errorlog.txt' & send it by e-ma
     Public Sub MailErrorLog()
         Const EmailAddress As String = "GP_Error@lab.example"
         Dim Attachment As System.Net.Mail.Attachment
-        Dim TestMail As Net.Mail.MailMessage
         Dim RecepientStr As String = "GP Support <gp.support@lab.example>"
         Dim UserState As String = "GP error state"
 
@@ -101,11 +103,12 @@ Module ModErrorlog 'write errors to the logfile 'errorlog.txt' & send it by e-ma
 
     End Sub
     ''' <summary>
-    ''' Status text is set only on success; cancel or error only clears EmailBusy.
+    ''' Every outcome clears EmailBusy and closes the attached copy; status text is set only on success.
     ''' </summary>
     Private Sub EmailSender_SendCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles EmailSender.SendCompleted
         Dim token As String = e.UserState.ToString
         EmailBusy = False
+        TestMail.Attachments.Dispose()
         If e.Cancelled Then
         Else
             If e.Error Is Nothing Then

@@ -9,7 +9,7 @@ Public Class frmWellHeader
     ''' </summary>
     Private m_Edits As New Hashtable
     ''' <summary>
-    ''' The text each control showed when the values were put up, by header key.
+    ''' What each control showed when the values were put up, by header key (see ShownText).
     ''' </summary>
     Private m_Shown As New Hashtable
     ''' <summary>
@@ -60,6 +60,14 @@ Public Class frmWellHeader
         Return Tag
     End Function
 
+    ''' <summary>
+    ''' A control's text; a DateTimePicker's Value, as its Text is "" under Mono until its page is shown.
+    ''' </summary>
+    Private Function ShownText(ByVal Item As Control) As String
+        If TypeOf Item Is DateTimePicker Then Return CType(Item, DateTimePicker).Value.ToString
+        Return Item.Text
+    End Function
+
     Private Sub ShowValues(ByVal Parent As Control)
         Dim Key, Value As String
         Dim Day As Date
@@ -75,7 +83,7 @@ Public Class frmWellHeader
             Else
                 Item.Text = Value
             End If
-            m_Shown(Key) = Item.Text
+            m_Shown(Key) = ShownText(Item)
         Next
     End Sub
 
@@ -84,7 +92,7 @@ Public Class frmWellHeader
         For Each Item As Control In Parent.Controls
             KeepValues(Item)
             Key = HeaderKey(Item)
-            If Key <> "" AndAlso Item.Text <> CStr(m_Shown(Key)) Then m_Edits(Key) = Item.Text
+            If Key <> "" AndAlso ShownText(Item) <> CStr(m_Shown(Key)) Then m_Edits(Key) = Item.Text
         Next
     End Sub
 

@@ -33,6 +33,7 @@ Public Class HeaderTests
         frm.UsrRegexControl25.Text = "1010"
         frm.UsrRegexControl31.Text = "1090"
         frm.cmbWellType.Text = "Gas"
+        frm.TabGPHeader.SelectedTab = frm.TabPage6
         frm.btnOK.PerformClick()
 
         ' The keys printing and LAS export read.
@@ -43,8 +44,10 @@ Public Class HeaderTests
         Assert.Equal("Gas", Header.Item("cmbWellType"))
         Assert.Equal("1500", Header.Item("txtTDMD1"))
         Assert.Equal(New Date(2020, 5, 17).ToLongDateString, Header.Item("dtpSpudDate1"))
-        ' A picker the user left alone does not put today's date into an empty field.
+        ' Pickers the user looked at but left alone do not put today into empty fields.
+        Assert.Equal("", Header.Item("dtpSpudTime1"))
         Assert.Equal("", Header.Item("dtpTDDate1"))
+        Assert.Equal("", Header.Item("dtpTDTime1"))
         Assert.True(frm.IsDisposed)
     End Sub
 
