@@ -50,7 +50,7 @@ Public Class ErrorLogTests
         PelleDex.My.MySettings.Default("SmtpServer") = "127.0.0.1"
         Global.PelleDex.My.MyProject.Forms.Form1.lblStatus.Text = ""
         ModErrorlog.MailErrorLog()
-        Dim Mail As String = ""
+        Dim Mail As New Text.StringBuilder
         Using Client As Net.Sockets.TcpClient = Server.AcceptTcpClient(), Reader As New IO.StreamReader(Client.GetStream), Writer As New IO.StreamWriter(Client.GetStream)
             Writer.AutoFlush = True
             Writer.Write("220 stand-in" & vbCrLf)
@@ -60,7 +60,7 @@ Public Class ErrorLogTests
                     Writer.Write("354 go on" & vbCrLf)
                     Do Until Line = "."
                         Line = Reader.ReadLine
-                        Mail &= Line & vbLf
+                        Mail.Append(Line).Append(vbLf)
                     Loop
                 End If
                 Writer.Write("250 ok" & vbCrLf)
@@ -69,10 +69,11 @@ Public Class ErrorLogTests
             Writer.Write("221 bye" & vbCrLf)
         End Using
         Server.Stop()
-        Do While Global.PelleDex.My.MyProject.Forms.Form1.lblStatus.Text = ""
+        Dim Deadline As Date = Now.AddSeconds(30)
+        Do While Global.PelleDex.My.MyProject.Forms.Form1.lblStatus.Text = "" AndAlso Now < Deadline
             Application.DoEvents()
         Loop
-        Dim Base64 As String = Mail.Substring(Mail.IndexOf("filename=CopyOfErrorlog.txt")).Split({vbLf & vbLf, vbLf & "--"}, StringSplitOptions.None)(1)
+        Dim Base64 As String = Mail.ToString.Substring(Mail.ToString.IndexOf("filename=CopyOfErrorlog.txt")).Split({vbLf & vbLf, vbLf & "--"}, StringSplitOptions.None)(1)
         Return New IO.StreamReader(New IO.MemoryStream(Convert.FromBase64String(Base64))).ReadToEnd
     End Function
 End Class
