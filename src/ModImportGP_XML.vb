@@ -1030,7 +1030,9 @@ Module ModImportGP_XML
         R = temp \ &H10000 And &HFF
         Return Color.FromArgb(B, G, R)
     End Function
-    ' The label's text wrapped at its width, border included (Mono's PreferredHeight does not wrap); Height clamps it to the label's minimum and maximum size.
+
+    ' The label's text wrapped at its width, border included (Mono's PreferredHeight does not
+    ' wrap); Height clamps it to the label's minimum and maximum size.
     Public Function WrappedTextHeight(ByVal Box As Label) As Integer
         Return TextRenderer.MeasureText(Box.Text, Box.Font, New Size(Box.ClientSize.Width, 0), TextFormatFlags.WordBreak).Height + Box.Height - Box.ClientSize.Height
     End Function

@@ -99,11 +99,9 @@ Module ModXMLBatchImport
 
     Private Sub ParseXML(ByVal XMLFile As String)
         ' A new DataSet for each file, so ReadXml infers every table and column this file has
-        ' rather than keeping to the schema of an earlier file. A file without header rows is
-        ' reported as incomplete, as one missing a header field is.
+        ' rather than keeping to the schema of an earlier file.
         m_Data = New DataSet
         m_Data.ReadXml(XMLFile)
-        If Not m_Data.Tables.Contains(HEADER_DATA) Then Throw New System.Exception("Header parameters incomplete")
 
         If m_Data.Tables.Contains(HEADER_DATA) Then
             m_Header = m_Data.Tables(HEADER_DATA)
@@ -123,6 +121,9 @@ Module ModXMLBatchImport
             ' with a new clsGPXHeader, which would drop any rows added earlier.
             Call ParseHeader(m_Header)
 
+        Else
+            ' A file without header rows is reported as incomplete, as one missing a header field is.
+            Throw New System.Exception("Header parameters incomplete")
         End If
 
         If m_Data.Tables.Contains(WELL_DATA) Then
