@@ -104,7 +104,7 @@ Public Class ClsGeologFormationRecord
         st = GotMatch.Replace(StringToMatch, " ")
         GotMatch = New Regex(Pattern2)
         m_MatchString = ""
-        m_MultiWordPattern = m_MultiWordPattern.Replace("#", (Words.Length - 1).ToString.Trim)
+        m_MultiWordPattern = "(?<word>\s*\w+\s*)(\w+\s*){#}".Replace("#", (Words.Length - 1).ToString.Trim)
         For Each itemKey In Words
             If itemKey IsNot Nothing Then
                 itemCount = 1
@@ -115,7 +115,7 @@ Public Class ClsGeologFormationRecord
                 Else
                     MatchCounter.Add(itemKey.ToString.ToUpper.Trim, itemCount)
                 End If
-                st = "(?<" + itemKey.Trim + itemCount.ToString.Trim() + ">" + _
+                st = "(?<" + Regex.Replace(Regex.Replace(itemKey.Trim, "\W", ""), "^(?=\d)", "_") + itemCount.ToString.Trim() + ">" + _
                      GotMatch.Replace(itemKey, Pattern1) + ")"
                 m_MatchString &= st & "\s*"
             End If
@@ -261,11 +261,11 @@ Public Class clsGPXHeader
                 XMlString &= MyIndent & "<GPNET_Header_Data>" & vbCrLf
                 XMlString &= NextIndent & _
                     "<GPNET_Header_Field>" & _
-                    MyDictionaryItem.Key.ToString & _
+                    System.Security.SecurityElement.Escape(MyDictionaryItem.Key.ToString) & _
                     "</GPNET_Header_Field>" & vbCrLf
                 XMlString &= NextIndent & _
                     "<GPNET_Header_Value>" & _
-                    MyDictionaryItem.Value.ToString & _
+                    System.Security.SecurityElement.Escape(MyDictionaryItem.Value.ToString) & _
                     "</GPNET_Header_Value>" & vbCrLf
                 XMlString &= MyIndent & "</GPNET_Header_Data>" & vbCrLf
             End If
