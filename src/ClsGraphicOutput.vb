@@ -212,6 +212,7 @@ Public Class clsGraphicOutput
             Me.m_OutputTo.DrawPolygon(myPen, ptsArray)
         End If
         myPen.Dispose()
+        myBrush.Dispose()
     End Sub
 
     Public Sub Curve(ByVal ptsarray() As System.Drawing.PointF) Implements IGraphicsObject.Curve
@@ -391,6 +392,7 @@ Public Class clsGraphicOutput
         MyNewColor = System.Drawing.Color.FromArgb(Alpha * 255, FillColor.R, FillColor.G, FillColor.B)
         Dim MyBrush As New System.Drawing.SolidBrush(MyNewColor)
         Me.m_OutputTo.FillRegion(MyBrush, rgn)
+        MyBrush.Dispose()
     End Sub
     Public Property IsPreview() As Boolean Implements IGraphicsObject.IsPreview
         Get
