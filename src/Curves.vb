@@ -426,7 +426,7 @@ End Class
 
         ' Entries are removed from the deep end while their depth is not within (0, 30000].
         ' Only the deep end is checked, and Min is taken from the first key as it stands.
-        Do
+        Do While m_Data.Count > 0
             i = m_Data.Count - 1
 
             newdepth = Val(m_Data.GetKey(i).ToString)
@@ -438,6 +438,11 @@ End Class
             End If
         Loop
 
+        If m_Data.Count = 0 Then
+            Max = -99999
+            Min = 99999
+            Exit Sub
+        End If
         MaxDepth = CDbl(m_Data.GetKey(m_Data.Count - 1))
         MinDepth = CDbl(m_Data.GetKey(0))
         Max = MaxDepth
@@ -733,7 +738,7 @@ End Class
                     myxml.AppendLine(Indent & vbTab & "<DEPTH_DATA>")
                     myxml.AppendLine(Indent & vbTab & vbTab & "<DEPTH_DEPTH>" & DepthIndex.ToString & "</DEPTH_DEPTH>")
                     myxml.AppendLine(Indent & vbTab & vbTab & "<DEPTH_FIELD>Depth_RS</DEPTH_FIELD>")
-                    myxml.AppendLine(Indent & vbTab & vbTab & "<DEPTH_VALUE>" & data_RS & "</DEPTH_VALUE>")
+                    myxml.AppendLine(Indent & vbTab & vbTab & "<DEPTH_VALUE>" & System.Security.SecurityElement.Escape(data_RS) & "</DEPTH_VALUE>")
                     myxml.AppendLine(Indent & vbTab & "</DEPTH_DATA>")
                 End If
             End If
@@ -742,7 +747,7 @@ End Class
                     myxml.AppendLine(Indent & vbTab & "<DEPTH_DATA>")
                     myxml.AppendLine(Indent & vbTab & vbTab & "<DEPTH_DEPTH>" & DepthIndex.ToString & "</DEPTH_DEPTH>")
                     myxml.AppendLine(Indent & vbTab & vbTab & "<DEPTH_FIELD>Depth_LS</DEPTH_FIELD>")
-                    myxml.AppendLine(Indent & vbTab & vbTab & "<DEPTH_VALUE>" & data_LS & "</DEPTH_VALUE>")
+                    myxml.AppendLine(Indent & vbTab & vbTab & "<DEPTH_VALUE>" & System.Security.SecurityElement.Escape(data_LS) & "</DEPTH_VALUE>")
                     myxml.AppendLine(Indent & vbTab & "</DEPTH_DATA>")
                 End If
             End If
@@ -751,7 +756,7 @@ End Class
                     myxml.AppendLine(Indent & vbTab & "<DEPTH_DATA>")
                     myxml.AppendLine(Indent & vbTab & vbTab & "<DEPTH_DEPTH>" & DepthIndex.ToString & "</DEPTH_DEPTH>")
                     myxml.AppendLine(Indent & vbTab & vbTab & "<DEPTH_FIELD>Depth_FRM</DEPTH_FIELD>")
-                    myxml.AppendLine(Indent & vbTab & vbTab & "<DEPTH_VALUE>" & data_FRM & "</DEPTH_VALUE>")
+                    myxml.AppendLine(Indent & vbTab & vbTab & "<DEPTH_VALUE>" & System.Security.SecurityElement.Escape(data_FRM) & "</DEPTH_VALUE>")
                     myxml.AppendLine(Indent & vbTab & "</DEPTH_DATA>")
                 End If
             End If
