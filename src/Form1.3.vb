@@ -36,6 +36,7 @@ Partial Public Class Form1
 
         DPIx = g.DpiX
         DPIy = g.DpiY
+        g.Dispose()
 
         ScrnDPIy = DPIy
         ScrnDPIx = DPIx
@@ -253,7 +254,7 @@ Partial Public Class Form1
                 TrackMouseDown(MouseX, EditDataCurveDepth)
             ElseIf e.Button = MouseButtons.Right Then
                 PictureBox1.Refresh()
-                DisplayMenus(MouseX, Me.Left + Panel1.Left + e.X, Me.Top + Panel1.Top + e.Y)
+                DisplayMenus(MouseX, PictureBox1.PointToScreen(e.Location).X, PictureBox1.PointToScreen(e.Location).Y)
             End If
 
         ElseIf e.Button = MouseButtons.Left Then
@@ -263,7 +264,7 @@ Partial Public Class Form1
 
             PictureBox1.Refresh()
 
-            DisplayMenus(MouseX, Me.Left + Panel1.Left + e.X, Me.Top + Panel1.Top + e.Y)
+            DisplayMenus(MouseX, PictureBox1.PointToScreen(e.Location).X, PictureBox1.PointToScreen(e.Location).Y)
 
 
         End If
