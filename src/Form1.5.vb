@@ -299,6 +299,8 @@ Partial Public Class Form1
         If SaveaScroll = ScrollValue And Math.Abs(SavePercent - Zoom) < 0.1 And SaveWidth = pctRuler.Width Then
             pctRuler.Refresh()
             pctRuler.Image = ScaleImage
+            tmp.Dispose()
+            xx.Dispose()
             Exit Sub
         End If
         SaveaScroll = ScrollValue
@@ -328,7 +330,11 @@ Partial Public Class Form1
         ' above shows it through Image.
         ScaleImage = xx.Clone
         pctRuler.Refresh()
-        pctRuler.CreateGraphics.DrawImageUnscaled(xx, 0, 0)
+        Using g As Drawing.Graphics = pctRuler.CreateGraphics
+            g.DrawImageUnscaled(xx, 0, 0)
+        End Using
+        tmp.Dispose()
+        xx.Dispose()
 
         gx = Nothing
 
@@ -352,6 +358,8 @@ Partial Public Class Form1
         If SaveaScroll = ScrollValue And Math.Abs(SavePercent - Zoom) < 0.1 And SaveHeight = pctRuler2.Height Then
             pctRuler2.Refresh()
             pctRuler2.Image = ScaleImage
+            tmp.Dispose()
+            xx.Dispose()
             Exit Sub
         End If
         SaveaScroll = ScrollValue
@@ -376,7 +384,11 @@ Partial Public Class Form1
         End While
         ScaleImage = xx.Clone
         pctRuler2.Refresh()
-        pctRuler2.CreateGraphics.DrawImageUnscaled(xx, 0, 0)
+        Using g As Drawing.Graphics = pctRuler2.CreateGraphics
+            g.DrawImageUnscaled(xx, 0, 0)
+        End Using
+        tmp.Dispose()
+        xx.Dispose()
 
         gx = Nothing
 
