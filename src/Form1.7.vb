@@ -185,8 +185,10 @@ Partial Public Class Form1
             ' The measured string carries an 18-character prefix before the note, so the height
             ' makes room for it. The width limit is the track's pixel width, so the text wraps the
             ' same way it will in the track.
-            oSizeF = Me.txtDescription.CreateGraphics.MeasureString("[#####.#-#####.#] " & Me.txtDescription.Text, Me.txtDescription.Font, _
+            Using oGraphics As Graphics = Me.txtDescription.CreateGraphics
+                oSizeF = oGraphics.MeasureString("[#####.#-#####.#] " & Me.txtDescription.Text, Me.txtDescription.Font, _
                                                                CInt(Me.DPIx * oTrackWidth * oScaleFactor))
+            End Using
             Me.txtDescription.Height = oSizeF.Height + oSize
 
 
@@ -359,7 +361,9 @@ Partial Public Class Form1
                         Me.txtDescription.Left = oL * DPIx * oScaleFactor + 3
                         oWidth = ClickedTrackToEdit.Item("Width")
                         Me.txtDescription.Width = oWidth * DPIx * oScaleFactor - 6
-                        oSizeF = Me.txtDescription.CreateGraphics.MeasureString(Me.txtDescription.Text, Me.txtDescription.Font, CInt(oWidth * oScaleFactor * Me.DPIx - 6))
+                        Using oGraphics As Graphics = Me.txtDescription.CreateGraphics
+                            oSizeF = oGraphics.MeasureString(Me.txtDescription.Text, Me.txtDescription.Font, CInt(oWidth * oScaleFactor * Me.DPIx - 6))
+                        End Using
                         Me.txtDescription.Height = oSizeF.Height + oSize
                     Else
                         ' Slides the box left so that its right edge sits 2 px inside the track's
@@ -388,7 +392,9 @@ Partial Public Class Form1
             Else
                 oWidth = ClickedTrackToEdit.Item("Width")
                 Me.txtDescription.Width = oWidth * DPIx * oScaleFactor
-                oSizeF = Me.txtDescription.CreateGraphics.MeasureString("[#####.#-#####.#] " & Me.txtDescription.Text, Me.txtDescription.Font, CInt(oWidth * oScaleFactor * Me.DPIx))
+                Using oGraphics As Graphics = Me.txtDescription.CreateGraphics
+                    oSizeF = oGraphics.MeasureString("[#####.#-#####.#] " & Me.txtDescription.Text, Me.txtDescription.Font, CInt(oWidth * oScaleFactor * Me.DPIx))
+                End Using
                 Me.txtDescription.Height = oSizeF.Height + oSize
             End If
         End If
