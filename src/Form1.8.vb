@@ -10,7 +10,7 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Private Sub ExportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExportToolStripMenuItem.Click
-        Dim DataCurves() As clsDataCurve = AllTracks.AllDataCurves
+        Dim DataCurves() As clsDataCurve
         Dim SelectedCurves() As clsDataCurve
 
         Dim Filenames() As String
@@ -29,11 +29,6 @@ Partial Public Class Form1
         Dim TrackItems() As clsTrackItem
         Dim FilePath As String
 
-        UWI = Header.Item("txtUWI")
-        Location = WellLocation(Header)
-        TrackItems = AllTracks.AllTrackItems
-        MyStep = Val(Header.Item("hdrWellStepSize").ToString)
-
         SaveDirectory = ""
 
         Try
@@ -46,6 +41,12 @@ Partial Public Class Form1
 
             If AllTracks Is Nothing Then Exit Sub
             If Header Is Nothing Then Exit Sub
+
+            DataCurves = AllTracks.AllDataCurves
+            UWI = Header.Item("txtUWI")
+            Location = WellLocation(Header)
+            TrackItems = AllTracks.AllTrackItems
+            MyStep = Val(Header.Item("hdrWellStepSize").ToString)
 
             'ensure save directory exists
             If Not My.Computer.FileSystem.DirectoryExists(SaveDirectory) Then
@@ -235,7 +236,7 @@ Partial Public Class Form1
             FrmProgress.lblprogress.Text = Format(FrmProgress.ProgressBar1.Value, "###") & "%"
             If DoExport(Filenames, "GPNETXML") Then
 
-                Gpnet.AppendLine("<?xml version='1.0' standalone='yes' ?>")
+                Gpnet.AppendLine("<?xml version='1.0' encoding='" & Encoding.Default.WebName & "' standalone='yes' ?>")
                 Gpnet.AppendLine("<GPNETXML>")
                 Gpnet.Append(Header.ExportXMLRecord(vbTab, "GPNET_Header"))
                 Gpnet.Append(AllTracks.ExportXMLData(vbTab))
@@ -251,6 +252,8 @@ Partial Public Class Form1
 
         Catch ex As Exception
             ModErrorlog.ErrorEvent(ex)
+        Finally
+            FrmProgress.Hide()
         End Try
     End Sub
     Sub strmWrtrAllText(ByVal Filename As String, ByVal Data As String)
@@ -564,8 +567,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TestWitsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TestWitsToolStripMenuItem.Click
-        ' Any error in the port setup is skipped and execution continues at the next statement, so
-        ' a port that fails to open gives no message.
+        ' Any error is skipped and execution continues at the next statement. A port that is not
+        ' open after the open attempt is reported and the timer is stopped.
         On Error Resume Next
 
         If m_LastSavedFileName = "" Then Exit Sub 'no wits data without a well file to attach to
@@ -583,6 +586,10 @@ Partial Public Class Form1
             tmrWits.Enabled = True
 
             WitsPortInterface.Open()
+            If Not WitsPortInterface.IsOpen Then
+                tmrWits.Enabled = False
+                MsgBox("Unable to open the WITS serial port: " & Err.Description, MsgBoxStyle.Critical)
+            End If
         Else
             tmrWits.Enabled = False
             WitsPortInterface.Close()
