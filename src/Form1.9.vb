@@ -287,6 +287,8 @@ Partial Public Class Form1
                 End If
             End If
         Catch ex As Exception
+            MsgBox("Error saving image")
+            ErrorEvent(ex)
         End Try
     End Sub
 
