@@ -754,7 +754,7 @@ Partial Class Form1
         '
         Me.HelpToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GPToolStripMenuItem, Me.WellReportToolStripMenuItem, Me.Hidden1ToolStripMenuItem, Me.Hidden2ToolStripMenuItem, Me.Hidden3ToolStripMenuItem, Me.Hidden4ToolStripMenuItem})
         Me.HelpToolStripMenuItem.Name = "HelpToolStripMenuItem"
-        Me.HelpToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.F), System.Windows.Forms.Keys)
+        Me.HelpToolStripMenuItem.ShortcutKeys = System.Windows.Forms.Keys.None
         Me.HelpToolStripMenuItem.Size = New System.Drawing.Size(44, 20)
         Me.HelpToolStripMenuItem.Text = "Help"
         '
