@@ -34,7 +34,7 @@ Module ModGeologFormationsWizard
                 Dim srchPatt As String = NormalizeText(FormationLongHand)
                 ' Built from the full name but applied to the typed text. "^" ties the match to
                 ' the start, so each record yields at most one match. "h?a?p?p?y?
-                ' ?b?i?r?t?h?d?a?y?" matches all 8 characters of "hpy bday".
+                ' \ ?b?i?r?t?h?d?a?y?" matches all 8 characters of "hpy bday".
                 srchPatt = "^" & MakeTextSearchable(srchPatt)
                 r.AgeFrom = FormationAgeFrom
                 r.AgeTo = FormationAgeTo
@@ -176,7 +176,7 @@ ShowResult:
         Dim rex As New System.Text.RegularExpressions.Regex("(?<char>.)")
         ' Every character becomes optional, so "abc" gives "a?b?c?". The pattern then matches any
         ' in-order subset of those characters, including the empty string.
-        Return rex.Replace(txt, "${char}?")
+        Return rex.Replace(txt, Function(c As System.Text.RegularExpressions.Match) System.Text.RegularExpressions.Regex.Escape(c.Value) & "?")
     End Function
 
     Public Function NormalizeText(ByVal OldText As String) As String
