@@ -80,7 +80,7 @@ Module ModArrowEntry
         Dim OffSet As Double = CDbl(Track.Item("Rndr_Trans_X"))
         ' Each depth step is drawn 0.25 inch tall.
         Dim Step_Y As Double = CSng(0.25)
-        Dim g As Graphics = frm.CreateGraphics
+        Using g As Graphics = frm.CreateGraphics
         ' The scroll bar value counts steps.
         Dim DepthOffSet As Double = frm.VScrollBar1.Value * Track.StepSize
         Dim StepSize As Double = Track.StepSize
@@ -128,6 +128,7 @@ Module ModArrowEntry
                 Track.AddObject(CurrentArrow)
             End If
         End If
+        End Using
     End Sub
 
     Private Function IsMinimumLength(ByVal x1 As Double, ByVal y1 As Double, ByVal x2 As Double, ByVal y2 As Double) As Boolean
@@ -140,7 +141,7 @@ Module ModArrowEntry
     End Function
 
     Public Function DidILeftClickAnArrow(ByVal frm As Form1, ByVal Track As clsTrackItem, ByVal x As Integer, ByVal y As Integer, ByVal e As System.Windows.Forms.MouseEventArgs) As Boolean
-        Dim g As Graphics = frm.CreateGraphics
+        Using g As Graphics = frm.CreateGraphics
         Dim Scale As Double = CDbl(Track.Item("Rndr_Scale")) / 100
         Dim OffSet As Double = CDbl(Track.Item("Rndr_Trans_X"))
         ' The coordinates handed to ArrowAtMouse are computed in inches, matching this page
@@ -155,11 +156,12 @@ Module ModArrowEntry
         Else
             Return False
         End If
+        End Using
     End Function
 
     'sets to arrow depth and scale based on where the user clicked mouse down
     Public Sub ArrowMouseDown(ByVal frm As Form1, ByVal Track As clsTrackItem, ByVal x As Integer, ByVal y As Integer, ByVal e As System.Windows.Forms.MouseEventArgs)
-        Dim g As Graphics = frm.CreateGraphics
+        Using g As Graphics = frm.CreateGraphics
         Dim Scale As Double = CDbl(Track.Item("Rndr_Scale")) / 100
         Dim TrackWidth As Double = CDbl(Track.Item("Width")) '* Scale
         Dim TrackLeft As Double = CDbl(Track.Item("Left")) '* Scale
@@ -235,5 +237,6 @@ Module ModArrowEntry
                 StartRubberDraw = False
             End If
         End If
+        End Using
     End Sub
 End Module
