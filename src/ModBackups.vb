@@ -90,6 +90,11 @@ Module ModBackups
         Try
             BinaryFormatWriter.Serialize(CryptoStr, Data)
         Catch ex As Exception
+            ' Only the file stream is closed here, since closing the CryptoStream would try to
+            ' write its final block again. Its own flush can fail the same way, but the handle is
+            ' released all the same.
+            Try : FileStr.Close() : Catch : End Try
+            If My.Computer.FileSystem.FileExists(Filename) Then My.Computer.FileSystem.DeleteFile(Filename)
             MsgBox("Error writing backup file")
             Exit Sub
         End Try
@@ -118,6 +123,9 @@ Module ModBackups
             ' as a read error.
             MyData = CType(BinaryFormatReader.Deserialize(MyCryptoStrm), Hashtable)
         Catch ex As Exception
+            ' Only the file stream is closed here, since closing the CryptoStream would try to
+            ' decrypt its final block again.
+            MyFileStrm.Close()
             MsgBox("Error reading backup file")
             Return Nothing
         End Try
