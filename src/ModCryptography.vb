@@ -32,7 +32,7 @@ Module ModCryptography
             strHash = Replace(BitConverter.ToString(bytHash), "-", "")
             Return strHash
         Catch ex As Exception
-            Return ""
+            Throw
         End Try
     End Function
 End Module
