@@ -28,7 +28,7 @@ Module ModErrorlog 'write errors to the logfile 'errorlog.txt' & send it by e-ma
 
             AppendError(errorLogFile, "ERROR DETAILS START")
             AppendError(errorLogFile, "Version =" & My.Application.Info.Version.ToString)
-            AppendError(errorLogFile, "Time    =" & Format(Now, "yyyy-MM-dd  hh:mm:ss"))
+            AppendError(errorLogFile, "Time    =" & Format(Now, "yyyy-MM-dd  HH:mm:ss"))
 
             If ex.ToString IsNot Nothing Then
                 AppendError(errorLogFile, "Error   =" & ex.ToString)
@@ -98,6 +98,7 @@ Module ModErrorlog 'write errors to the logfile 'errorlog.txt' & send it by e-ma
         Try
             EmailSender.SendAsync(TestMail, UserState)
         Catch ex As Exception
+            TestMail.Attachments.Dispose()
             MsgBox(ex.Message)
         End Try
 
