@@ -290,8 +290,8 @@ Module ModExportGeologASCII
         m_Accessories.AppendLine("ACCESSORY           Text     Alpha*12")
         m_Accessories.AppendLine("ACCESSORY_PERCENT   DECMAL   Real")
         m_Accessories.AppendLine("*DATA")
-        ' A row is written only when its run closes, so entries still open after the last depth
-        ' produce no row.
+        ' A row is written when its run closes. Entries still open after the last depth are
+        ' closed at the bottom of the last step.
         For i = m_StartDepth To m_EndDepth Step StepSize
             DoEvents()
             LithoData = CType(Database.Item(i), clsLithoData)
@@ -387,6 +387,19 @@ Module ModExportGeologASCII
                     End If
                 Next
             Next
+        Next
+
+        ' After the loop, i holds the depth just below the last step.
+        For Each A In m_LookupAccessory.Values
+            If NewItems.ContainsKey(A) = True Then
+                NextData = CType(NewItems(A), AccessoryFields)
+
+                m_Accessories.Append(Format(NextData.Depth, "#####.00") & "  " & Format(i, "#####.00") & " ")
+                m_Accessories.Append("'" & A.Substring(0, A.Length - 1) & "' ")
+                m_Accessories.Append(Format(NextData.Percent, "###.0") & vbCrLf)
+
+                NewItems.Remove(A)
+            End If
         Next
     End Sub
 
@@ -525,7 +538,7 @@ Module ModExportGeologASCII
             ' Sorting is written as its first character only, with no lookup table.
             m_Lithology.Append("'" & Sorting.Substring(0, 1) & "' ")
         Else
-            m_Lithology.Append("''")
+            m_Lithology.Append("'' ")
         End If
     End Sub
 
