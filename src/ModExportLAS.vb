@@ -195,6 +195,9 @@ Module ModExportLAS
         For Each Trk In TextTracks
             If Trk IsNot Nothing Then
                 If Trk.CanAcceptText = True Then
+                    If TextEtr >= UBound(LASTextTracks) Then
+                        ReDim Preserve LASTextTracks(TextEtr + 1)
+                    End If
                     LASTextTracks(TextEtr) = Trk
                     TextEtr = TextEtr + 1
                 End If
@@ -768,6 +771,8 @@ Module ModExportLAS
         ' The text sits inside double quotes in a tab-delimited row. Line breaks, tabs and quotes
         ' are rewritten so they cannot split or close the column.
         rltn = arg.Replace(Chr(13) & Chr(10), "\r")
+        rltn = rltn.Replace(Chr(13), "\r")
+        rltn = rltn.Replace(Chr(10), "\r")
         rltn = rltn.Replace(vbTab, "\t")
         rltn = rltn.Replace(Chr(34), "'")
         Return rltn
