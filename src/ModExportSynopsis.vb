@@ -109,7 +109,7 @@ Module ModExportSynopsis
         s(6) = range1
         summ.AppendLine(range1 & HDR.Item("txtProvince"))
         summ.AppendLine(SpaceString)
-        summ.AppendLine("AFE NUMBER              ")
+        summ.Append("AFE NUMBER              ")
         s(7) = "AFE NUMBER"
         summ.AppendLine(HDR.Item("txtAFE"))
         summ.AppendLine(SpaceString)
@@ -333,7 +333,9 @@ Module ModExportSynopsis
                     ' the text (MUD TYPE with no mud rows) selects nothing, as Find does.
                     Dim Found As Integer = rtb.Find(s(i))
                     If Found >= 0 Then rtb.Select(Found, s(i).Length)
-                    rtb.SelectionFont = New System.Drawing.Font(default_font, default_size, System.Drawing.FontStyle.Bold)
+                    Using boldFont As New System.Drawing.Font(default_font, default_size, System.Drawing.FontStyle.Bold)
+                        rtb.SelectionFont = boldFont
+                    End Using
                     rtb.DeselectAll()
                 End If
             End If
@@ -342,6 +344,9 @@ Module ModExportSynopsis
         ' the export-folder copy is not written.
         rtb.SaveFile(SynFile2, Windows.Forms.RichTextBoxStreamType.RichText)
         rtb.SaveFile(SynFile, Windows.Forms.RichTextBoxStreamType.RichText)
+        Dim usedFont As System.Drawing.Font = rtb.Font
+        rtb.Dispose()
+        usedFont.Dispose()
 
 
     End Sub
