@@ -403,11 +403,12 @@ Module ModExportXML
 
         For Each Curve In CurvesToExport
             If Curve IsNot Nothing Then
-                ' Tag names come from the curve name with spaces turned into underscores and then
-                ' upper-cased, so "Gamma Ray" gives GAMMA_RAY_TABLE. Two curves with the same name
+                ' Tag names come from the curve name with spaces and other characters not allowed
+                ' in a tag turned into underscores and then upper-cased, so "Gamma Ray" gives
+                ' GAMMA_RAY_TABLE. Two curves with the same name
                 ' produce tables with the same tag.
-                TableName = (Curve.DataName.Replace(" ", "_") & TableTag).ToUpper
-                RecName = (Curve.DataName.Replace(" ", "_") & RecTag).ToUpper
+                TableName = (XMLName(Curve.DataName.Replace(" ", "_")) & TableTag).ToUpper
+                RecName = (XMLName(Curve.DataName.Replace(" ", "_")) & RecTag).ToUpper
                 txtData.AppendLine(Indent & "<" & TableName & ">")
                 Curve.FindDepthLimits(MinWellDepth, MaxWellDepth)
                 ' The step and end value are fixed when the loop starts. With a positive step the
@@ -437,6 +438,18 @@ Module ModExportXML
     Private Function FormatXMLNumber(ByVal arg As Double) As String
         Return Format(arg, "####0.00")
     End Function
+    Friend Function XMLName(ByVal arg As String) As String
+        Dim sb As New StringBuilder
+        For Each c As Char In arg
+            If Char.IsLetterOrDigit(c) OrElse c = "_"c OrElse c = "-"c OrElse c = "."c Then
+                sb.Append(c)
+            Else
+                sb.Append("_"c)
+            End If
+        Next
+        If sb.Length > 0 AndAlso Not (Char.IsLetter(sb(0)) OrElse sb(0) = "_"c) Then sb.Insert(0, "_"c)
+        Return sb.ToString
+    End Function
     Private Sub OutputTrack(ByVal Indent As String, ByVal Track As clsTrackItem, ByVal txtData As StringBuilder)
         Dim TableName As String, RecName As String
         Dim TextData() As clsTextItem
@@ -445,8 +458,8 @@ Module ModExportXML
         Dim DataIndent As String
         RecordIndent = Indent & Indent
         DataIndent = RecordIndent & Indent
-        TableName = (Track.Name.Replace(" ", "_") & "_TEXT_TABLE").ToUpper
-        RecName = (Track.Name.Replace(" ", "_") & "_TEXT_RECORD").ToUpper
+        TableName = (XMLName(Track.Name.Replace(" ", "_")) & "_TEXT_TABLE").ToUpper
+        RecName = (XMLName(Track.Name.Replace(" ", "_")) & "_TEXT_RECORD").ToUpper
         Dim Depth As Double
         Dim Text As String
         Dim TextObject As clsTextObject
@@ -476,7 +489,8 @@ Module ModExportXML
     ''' </summary>
     Private Function GetText(ByVal arg As String) As String
         Dim s As String
-        s = arg.Replace(vbCrLf, "\r")
+        s = arg.Replace("&", "&amp;").Replace("<", "&lt;")
+        s = s.Replace(vbCrLf, "\r")
         s = s.Replace(vbTab, "\t")
         s = s.Replace(Chr(34), "'")
         Return s
