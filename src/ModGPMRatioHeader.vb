@@ -68,7 +68,7 @@ Module ModGPMRatioHeader
         Dim size As Double
         Dim ClLogoWidth As Double = 3.25
         Dim MyHistoricFontStyle As Drawing.Font = New Font("ARIAL", 20, FontStyle.Bold)
-        Dim ClLogo As Bitmap
+        Dim ClLogo As Bitmap = Nothing
         Dim ClLogoHeight As Double
         Dim MyHardCodedTitle As String = "Sample Test Well  10-11-12-13W6"
 
@@ -112,11 +112,14 @@ Module ModGPMRatioHeader
             End If
         Catch ex As Exception
 
+        Finally
+            If ClLogo IsNot Nothing Then ClLogo.Dispose()
         End Try
 
         objgraphics.PenColor = Color.Black
         objgraphics.BrushColor = Color.Black
         objgraphics.DrawString(MyHistoricFontStyle, WellName.Trim & " " & LegalDesc.Trim, HEADER_TEXT_LEFT, y + 1.5, 672.0, 240.0, HorizontalAlignment.Center)
+        MyHistoricFontStyle.Dispose()
 
         ' size keeps its default of 0, so y advances by only 0.1. Block 2 places its plot 2.3125
         ' further down to clear the logo and the well-name text.
