@@ -1167,7 +1167,7 @@ Module ModGPWideHeader
         DefLSNet(objgraphics, 5.6 * x, d + 0.4, 0.15, 0.15, 0, "NF", "")
         objgraphics.DrawString(6 * x, d + HEADER_BOXSPACING, 8.4 * x, d + 0.5, "Normal Fault", Small)
         DefLSNet(objgraphics, 5.6 * x, d + 0.6, 0.15, 0.15, 0, "RF", "")
-        objgraphics.DrawString(6 * x, d + 0.45, 8.4 * x, d + 0.9, "Normal Fault", Small)
+        objgraphics.DrawString(6 * x, d + 0.45, 8.4 * x, d + 0.9, "Reverse Fault", Small)
         DefLSNet(objgraphics, 5.6 * x, d + 0.8, 0.15, 0.15, 0, "CO1111122223", "")
         objgraphics.DrawString(6 * x, d + 0.65, 8.4 * x, d + 1.1, "Cores", Small)
         DefLSNet(objgraphics, 5.6 * x, d + 1.0, 0.15, 0.15, 0, "SI", "")
@@ -1364,7 +1364,7 @@ Module ModGPWideHeader
         Else
             FirstOccur = False
         End If
-        If FirstOccur Then y = y + dy
+        If FirstOccur Or Offset > 0.1 Then y = y + dy
 
         If y - yOrigin > 0.3 Then
             objgraphics.Rectangle(0, yOrigin, BoxRight, y, False)
@@ -1418,6 +1418,8 @@ Module ModGPWideHeader
                 objgraphics.DrawImage(ClientLogo, BoxRight - LogoSize - 0.1, 0.1, LogoSize, Yscale)
             End If
         Catch ex As Exception
+        Finally
+            If ClientLogo IsNot Nothing Then ClientLogo.Dispose()
         End Try
 
         Try
@@ -1437,6 +1439,8 @@ Module ModGPWideHeader
                 objgraphics.DrawString(5.25, 0.25, 10, 1.25, "SAMPLE LOG", 36)
             End If
         Catch ex As Exception
+        Finally
+            If ClientLogo IsNot Nothing Then ClientLogo.Dispose()
         End Try
 
 
