@@ -354,9 +354,10 @@ Module ModImportGPNet_XML
                 'text and depth exist
 
                 If bHasFontsize Then
-                    ' A FONTSIZE that is not numeric becomes -999.25. Font rejects that size with
-                    ' an exception, which ends the whole import in the handler in ReadGPNETXML.
+                    ' A FONTSIZE that is not numeric becomes -999.25. A size that is not positive
+                    ' falls back to the same 10 used when the column is missing.
                     Fontsize = ParseValue(aRow("FONTSIZE").ToString)
+                    If Fontsize <= 0 Then Fontsize = 10
                 Else
                     Fontsize = 10
                 End If
@@ -464,8 +465,12 @@ Module ModImportGPNet_XML
                     aTextItem("Left") = 0
                 Else
                     ' Free-width tracks read a Left column for every row. A table without that
-                    ' column throws here.
-                    aTextItem("Left") = aRow("Left").ToString
+                    ' column gives 0.
+                    If LithoTextData.Columns.Contains("Left") Then
+                        aTextItem("Left") = aRow("Left").ToString
+                    Else
+                        aTextItem("Left") = 0
+                    End If
                 End If
 
 
@@ -804,10 +809,10 @@ Module ModImportGPNet_XML
         ' In Visual Basic, comparing a string to Nothing with = is also true for "", so empty text
         ' returns 0.
         If arg = Nothing Then Return 0
-        ' IsNumeric accepts text like "2.5", which Integer.Parse then rejects with a
-        ' FormatException.
+        ' IsNumeric accepts text like "2.5", which is read as a Double and rounded to a whole
+        ' number.
         If IsNumeric(arg) Then
-            Return Integer.Parse(arg)
+            Return CInt(CDbl(arg))
         Else
 
             Return 0
