@@ -808,6 +808,7 @@ Module ModImportGP_XML
         Dim MinHeight As Integer
         Dim MinWidth As Integer
         Dim TextLabel As New Label
+        Dim LabelFont As Font = Nothing
         Dim TotalFontStyle As FontStyle = FontStyle.Regular
         Dim Text As String
         Dim ThisTextItem As clsTextItem
@@ -938,6 +939,8 @@ Module ModImportGP_XML
                 Else
                     TextLabel.Font = New Font("Arial", CSng(FontSize), TotalFontStyle)
                 End If
+                If LabelFont IsNot Nothing Then LabelFont.Dispose()
+                LabelFont = TextLabel.Font
                 TextLabel.Text = Interval & " " & Text
                 ' Update and Refresh run before the size is read.
                 TextLabel.Update()
@@ -990,6 +993,8 @@ Module ModImportGP_XML
                 End If
             End If
         End While
+        TextLabel.Dispose()
+        If LabelFont IsNot Nothing Then LabelFont.Dispose()
     End Sub
     ''' <summary>
     ''' Only "TRUE", trimmed and in any case, sets the flag. DBNull reads as "", so it leaves the
