@@ -210,7 +210,7 @@ Module ModLS
                     End While
                 Else
                     ' The numeric alias draws an "I" label instead of bands.
-                    objgraphics.DrawString(x + 0.01, 0.0, x + 0.15, 0.14, "I", 10)
+                    objgraphics.DrawString(x + 0.01, y - inc, x + 0.15, y - inc + 0.14, "I", 10)
                 End If
                 mflag = 1
                 LSName = "Core"
@@ -241,9 +241,10 @@ Module ModLS
             ' Only a name longer than the bare "FRM" prefix is drawn, with the prefix stripped.
             ' FRM must not be Nothing because its Length is read first. The label is drawn even
             ' when no symbol matched.
-            objgraphics.DrawString(New Font("Arial", 7, _
-                                FontStyle.Regular, GraphicsUnit.Point), FRM.Substring(3), _
+            Using lblFont As New Font("Arial", 7, FontStyle.Regular, GraphicsUnit.Point)
+                objgraphics.DrawString(lblFont, FRM.Substring(3), _
                                     x, y - inc, 48, 14.4, HorizontalAlignment.Center)
+            End Using
         End If
 
         Return LSName
