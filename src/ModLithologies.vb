@@ -63,7 +63,7 @@ Module ModLithologies
                 ' wide, and x = 2.25 gives 2.5, Fix 2, "Fine".
                 PORGridSize = (TrackToMonitor.GridColumn(6) - TrackToMonitor.GridColumn(5)) / 6
                 PORIndex = (x - TrackToMonitor.GridColumn(5)) / PORGridSize
-                Return TextSizes(Fix(PORIndex))
+                Return TextSizes(Math.Min(Fix(PORIndex), TextSizes.Length - 1))
             Case TrackToMonitor.GridColumn(6) To TrackToMonitor.GridColumn(7)
                 Return SelectedItems.Item("Round")
             Case TrackToMonitor.GridColumn(7) To TrackToMonitor.GridColumn(8)
@@ -173,8 +173,8 @@ Module ModLithologies
         ' Snaps the depth down to the start of its step. The 0.001-step nudge keeps a depth that
         ' falls a hair short of a boundary through floating-point error on that boundary. Example:
         ' Stepsize 0.5 and Depth 10.3 give Fix(20.601) = 20, so y1 = 10.0.
-        y1 = Fix(Depth / Stepsize + 0.001) * Stepsize
         If Stepsize = 0 Then Stepsize = 1
+        y1 = Fix(Depth / Stepsize + 0.001) * Stepsize
 
         ' The first half of a step is the upper half (ULitho) and the second half is the lower
         ' (LLitho). Depth 10.3 with Stepsize 0.5 lies in 10.25–10.5 and sets LLitho. A depth
