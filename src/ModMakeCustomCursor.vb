@@ -37,15 +37,21 @@ Module ModMakeCustomCursor
         m_BitmapToDisplay = sender
         Thumbnail = sender.GetThumbnailImage(ThumbWidth, ThumbHeight, ThumbAbort, IntPtr.Zero)
 
+        If m_ValidCursor IsNot Nothing Then m_ValidCursor.Dispose()
+        If m_InvalidCursor IsNot Nothing Then m_InvalidCursor.Dispose()
+
         CursorBitmap = CType(Thumbnail.Clone(), Bitmap)
         ' Each cursor is drawn on its own clone, so the arrow and the No sign are not overlaid on
         ' one image.
         DrawCursorImage(CursorBitmap, 63, 50, Cursors.Arrow)
         m_ValidCursor = New Cursor(CursorBitmap.GetHicon())
+        CursorBitmap.Dispose()
 
         CursorBitmap = CType(Thumbnail.Clone(), Bitmap)
         DrawCursorImage(CursorBitmap, 63, 50, Cursors.No)
         m_InvalidCursor = New Cursor(CursorBitmap.GetHicon())
+        CursorBitmap.Dispose()
+        Thumbnail.Dispose()
     End Sub
 
     Private Sub DrawCursorImage(ByVal DestBitmap As Bitmap, ByVal x As Integer, ByVal y As Integer, ByVal BaseCursor As Cursor)
@@ -57,6 +63,7 @@ Module ModMakeCustomCursor
         CursorRect.Location = CursorPos
         CursorRect.Size = BaseCursor.Size
         BaseCursor.Draw(g, CursorRect)
+        g.Dispose()
     End Sub
 
 End Module
