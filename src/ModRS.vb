@@ -11,6 +11,7 @@ Module ModRS
         ' With Nothing, the function returns before mflag is reset, so the caller's value is kept.
         If RSTAT Is Nothing Then Return ""
         mflag = 0           ' Reset the return flag.
+        If RSTAT.Length = 0 Then Return ""
         objgraphics.DrawingUnits = Drawing.GraphicsUnit.Inch
         objgraphics.LineStyle = System.Drawing.Drawing2D.DashStyle.Solid
         objgraphics.LineWidth = 1
