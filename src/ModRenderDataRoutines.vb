@@ -125,7 +125,7 @@ Module ModRenderDataRoutines
             Label = ""
             If DataToRender.ContainsDepth(dbldepth) Then
                 objDataPoint = DataToRender.Item(dbldepth)
-                Label = objDataPoint.Item("Depth_FRM")
+                If objDataPoint IsNot Nothing Then Label = objDataPoint.Item("Depth_FRM")
                 If objDataPoint IsNot Nothing Then objDataPoint.RenderDepth(objgraphics, TempY, dy, DataToRender.Track)
             End If
 
