@@ -64,7 +64,9 @@ Module ModRenderLegends
         objgraphics.LineStyle = Drawing2D.DashStyle.Solid
         objgraphics.LineWidth = 1
         objgraphics.Rectangle(Left, StartY, Left + Width, StartY + LEGEND_HEIGHT, False)
-        objgraphics.DrawString(New Font("Arial", 12.0!, FontStyle.Regular), Title, Left, StartY + 0.2, Width * 96, 48, HorizontalAlignment.Center)
+        Using TitleFont As New Font("Arial", 12.0!, FontStyle.Regular)
+            objgraphics.DrawString(TitleFont, Title, Left, StartY + 0.2, Width * 96, 48, HorizontalAlignment.Center)
+        End Using
         ' The frame and title are drawn even when the track has no curves.
         If Curves Is Nothing Then Return
 
@@ -181,7 +183,9 @@ Module ModRenderLegends
         objgraphics.LineStyle = Drawing2D.DashStyle.Solid
         objgraphics.LineWidth = 1
         objgraphics.Rectangle(Left, StartY, Left + Width, StartY + LEGEND_HEIGHT, False)
-        objgraphics.DrawString(New Font("Arial", 12.0!, FontStyle.Regular), Title, Left, StartY + 0.2, Width * 96, 48, HorizontalAlignment.Center)
+        Using TitleFont As New Font("Arial", 12.0!, FontStyle.Regular)
+            objgraphics.DrawString(TitleFont, Title, Left, StartY + 0.2, Width * 96, 48, HorizontalAlignment.Center)
+        End Using
     End Sub
 
     ' Render the legend of a depth track: an empty box.
