@@ -27,7 +27,10 @@ Module ModRenderWideLitho
         If ULitho Is Nothing Then ULitho = ""
         If LLitho Is Nothing Then LLitho = ""
         ' Two blank lithologies draw nothing.
-        If ULitho.Trim = "" And LLitho.Trim = "" Then Exit Sub
+        If ULitho.Trim = "" And LLitho.Trim = "" Then
+            bm.Dispose()
+            Exit Sub
+        End If
         ' dy is snapped to a whole number of pixels so the tile period equals the bitmap height.
         ' At 300 DPI, 0.1 becomes 31/300 = 0.10333. The offset then keeps the tile phase fixed to
         ' the page: y 1.25 with dy 0.5 gives 0.25.
@@ -41,9 +44,11 @@ Module ModRenderWideLitho
         p = New Drawing2D.GraphicsPath
         p.AddPolygon(GetPolygon(x, y, x + Width, y + dy))
         region = New Drawing.Region(p)
-        dr = New clsGraphicOutput(System.Drawing.Graphics.FromImage(bm))
+        Dim g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bm)
+        dr = New clsGraphicOutput(g)
         dr.Clear(System.Drawing.Color.White)
         Call DefLithoNET(dr, ULitho, LLitho, 0, dy, z, True)
+        g.Dispose()
         tb = New TextureBrush(bm)
         tb.WrapMode = Drawing2D.WrapMode.Tile
         ' Translate the matrix to draw the tile.
