@@ -266,7 +266,7 @@ Module ModTextEntry
         ' Stored Left is inches relative to the track, the inverse of the screen formula in
         ' UpdateScreen.
         C.Item("Left") = Editor.Left / (DPIx * Zoom) + HscrollValue * 0.1 - trackLft
-        C.Item("Top") = Editor.Top + pict.Top
+        C.Item("Top") = Editor.Top - pict.Top
         C.Item("Width") = CInt(Editor.Width * (96 / DPIx) / Zoom)
         C.Item("Height") = CInt(Editor.Height * (96 / DPIy) / Zoom)
         C.Item("Justify") = Editor.TextAlign
@@ -366,11 +366,11 @@ Module ModTextEntry
         If ul.TrackItem.FixedTextBoxWidth Then
             Editor.Left = (ul.TrackItem.Item("Left") - HscrollValue * 0.1) * ul.DPIx * Zoom
             Editor.Width = ul.TrackItem.Item("Width") * ul.DPIx * Zoom
-            Editor.Height = itmTxt.Item("Height")
+            Editor.Height = itmTxt.Item("Height") * ul.DPIy / 96 * Zoom
         Else
             Editor.Left = (itmTxt.Item("Left") + ul.TrackItem.Item("Left") - HscrollValue * 0.1) * ul.DPIx * Zoom
-            Editor.Width = itmTxt.Item("Width")
-            Editor.Height = itmTxt.Item("Height")
+            Editor.Width = itmTxt.Item("Width") * ul.DPIx / 96 * Zoom
+            Editor.Height = itmTxt.Item("Height") * ul.DPIy / 96 * Zoom
         End If
         Editor.TextAlign = itmTxt.Item("Justify")
 
@@ -523,7 +523,7 @@ Module ModTextEntry
     End Sub
 
     ''' <summary>
-    ''' Center and any other value fall to TopLeft.
+    ''' Center maps to TopCenter; any other value falls to TopLeft.
     ''' </summary>
     Private Function cnvTextAlign(ByVal arg As HorizontalAlignment) As ContentAlignment
 
@@ -532,6 +532,8 @@ Module ModTextEntry
                 Return ContentAlignment.TopLeft
             Case HorizontalAlignment.Right
                 Return ContentAlignment.TopRight
+            Case HorizontalAlignment.Center
+                Return ContentAlignment.TopCenter
             Case Else
                 Return ContentAlignment.TopLeft
         End Select
