@@ -143,7 +143,7 @@ Module ModTiffData
     ''' exception gives False.
     ''' </summary>
     Public Function LegalImage(ByVal Filename As String) As Boolean
-        Dim Img As System.Drawing.Image
+        Dim Img As System.Drawing.Image = Nothing
         Dim fstream As New System.IO.MemoryStream
         Try
             Img = System.Drawing.Image.FromFile(Filename)
@@ -152,6 +152,8 @@ Module ModTiffData
         Catch
             fstream.Close()
             Return False
+        Finally
+            If Img IsNot Nothing Then Img.Dispose()
         End Try
         Return True
     End Function
