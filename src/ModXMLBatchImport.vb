@@ -932,6 +932,7 @@ Module ModXMLBatchImport
 
         TextIndex = 0
         Dim Temp As New Label
+        Dim PrevFont As Font = Nothing
         FS = FontStyle.Regular
 
 
@@ -1097,6 +1098,8 @@ Module ModXMLBatchImport
                 Else
                     Temp.Font = New Font("Arial", CSng(NextDepth), FS)
                 End If
+                If PrevFont IsNot Nothing Then PrevFont.Dispose()
+                PrevFont = Temp.Font
                 ' The measured text carries a leading space and the interval prefix, while the
                 ' stored Text below holds only FullText.
                 Temp.Text = ExtraText & " " & FullText
@@ -1162,6 +1165,9 @@ Module ModXMLBatchImport
             End If
 
         Loop
+
+        Temp.Dispose()
+        If PrevFont IsNot Nothing Then PrevFont.Dispose()
 
     End Sub
 
@@ -1326,10 +1332,12 @@ Module ModXMLBatchImport
             S.Close()
 
         Catch ex As Exception
-            ' Only the stack trace is logged and nothing is rethrown, so BatchImport still counts
-            ' the file as imported.
+            ' The stack trace is logged, the partial .BIN is removed and the error is passed on,
+            ' so BatchImport does not count the file as imported.
+            S.Close()
+            File.Delete(DestinationFile)
             ErrorReporting(ex.StackTrace)
-
+            Throw
 
         End Try
 
