@@ -178,7 +178,7 @@ End Class
     Public Sub Remove(ByVal key As String) Implements IAggregates.Remove
         Select Case CInt(key)
             Case 1 To m_ScaleItems.Count
-                m_ScaleItems.Remove(key)
+                m_ScaleItems.Remove(CInt(key))
             Case Else
                 'do nothing
         End Select
@@ -305,8 +305,8 @@ End Class
     ''' <returns>Object of type clsTextItem</returns>
     ''' <remarks></remarks>
     Public Function ItemByIndex(ByVal RecordIndx As Integer) As clsTextItem
-        If RecordIndx > 0 And RecordIndx <= m_TextItems.Count - 1 Then
-            Return m_TextItems(RecordIndx)
+        If RecordIndx > 0 And RecordIndx <= m_TextItemKey Then
+            Return m_TextItems(RecordIndx.ToString)
         End If
         Return Nothing
     End Function
@@ -499,6 +499,7 @@ End Class
         rVal.AppendLine(Indent & vbTab & "<Top>" & CType(Me.Item("Top"), Double).ToString & "</Top>")
         rVal.AppendLine(Indent & vbTab & "<Width>" & CType(Me.Item("Width"), Double).ToString & "</Width>")
         rVal.AppendLine(Indent & "</" & Root & "_TEXTRECORD>")
+        If Me.Item("Font") Is Nothing Then FLabelFont.Dispose()
         Return rVal.ToString
 
     End Function
@@ -527,6 +528,7 @@ End Class
         t = t.Replace(vbCrLf, "\n")
         t = t.Replace(Chr(34), "")      'remove quotes
         t = t.Replace("&", "and")      'replace ampersands
+        t = t.Replace("<", "&lt;").Replace(">", "&gt;")
         Return t
     End Function
 End Class
