@@ -30,6 +30,7 @@ Public Class clsAnnotationObject
     Public Sub Remove(ByRef arg As clsAnnotationItem)
         If m_AnnotationItems.ContainsKey(arg.Key) Then
             m_AnnotationItems.Remove(arg.Key)
+            m_current = Nothing
         End If
     End Sub
     Public ReadOnly Property AllItems() As SortedList
@@ -89,9 +90,9 @@ Public Class clsAnnotationObject
         Do While I.MoveNext = True
             de = CType(I.Current, DictionaryEntry)
             item = CType(de.Value, clsAnnotationItem)
-            ' Calls stored.Intersects(new), so the new item's end depths are tested against each
-            ' stored range.
-            If item.Intersects(Arg) Then Return False
+            ' Calls stored.Intersects(new) and new.Intersects(stored), so the end depths of each
+            ' item are tested against the other's range.
+            If item.Intersects(Arg) OrElse Arg.Intersects(item) Then Return False
         Loop
         Return True
 
