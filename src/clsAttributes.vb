@@ -115,7 +115,7 @@ Public Class clsAttributes
         retval &= Indent & "<" & Root & "_ATTR_DATA>" & Chr(13) & Chr(10)
 
         retval &= Indent & Chr(9) & "<" & Root & "_ATTR_FIELD>" & Field & "</" & Root & "_ATTR_FIELD>" & Chr(13) & Chr(10)
-        retval &= Indent & Chr(9) & "<" & Root & "_ATTR_VALUE>" & Value & "</" & Root & "_ATTR_VALUE>" & Chr(13) & Chr(10)
+        retval &= Indent & Chr(9) & "<" & Root & "_ATTR_VALUE>" & System.Security.SecurityElement.Escape(Value) & "</" & Root & "_ATTR_VALUE>" & Chr(13) & Chr(10)
 
         retval &= Indent & "</" & Root & "_ATTR_DATA>" & Chr(13) & Chr(10)
 
