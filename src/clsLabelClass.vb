@@ -93,6 +93,8 @@ Public Class clsLabelClass
             Return m_TextLabel
         End Get
         Set(ByVal Value As Label)
+            If Not m_Graphics Is Nothing Then m_Graphics.Dispose()
+            m_Graphics = Nothing
             m_TextLabel = Value
             If Value Is Nothing Then Exit Property
 
@@ -153,8 +155,8 @@ ByVal e As System.Windows.Forms.MouseEventArgs) Handles m_TextLabel.MouseMove
             If Not m_Resize Then
                 ' A horizontal move is applied only if the label stays more than 3 px inside both
                 ' track edges. Vertical moves are always applied.
-                If m_TrackItem.FixedTextBoxWidth = False And (Lbl.Left + e.X - m_labelX > TrStart * m_DPIx + 3 _
-                    And Lbl.Left + e.X - m_labelX + Lbl.Width < TrEnd * m_DPIx - 3) Then
+                If m_TrackItem.FixedTextBoxWidth = False And (Lbl.Left + e.X - m_labelX > (TrStart - m_HscrollValue * 0.1) * m_DPIx * m_Zoom + 3 _
+                    And Lbl.Left + e.X - m_labelX + Lbl.Width < (TrEnd - m_HscrollValue * 0.1) * m_DPIx * m_Zoom - 3) Then
                     Lbl.Left += e.X - m_labelX
                 End If
                 Lbl.Top += e.Y - m_labelY
