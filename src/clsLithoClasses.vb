@@ -129,7 +129,7 @@ End Class
         objgraphics.LineStyle = Item.LineStyle
         objgraphics.LineWidth = 4
 
-        objgraphics.Line(x + 0.4, StartY, x + 0.8, StartY)
+        objgraphics.Line(x + 0.4, y, x + 0.8, y)
         CurveS = Item.Item
         objgraphics.DrawString(x, y, x + 0.5, y + 0.1, CurveS, 2)
     End Sub
