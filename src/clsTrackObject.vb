@@ -198,7 +198,9 @@ Public Class clsTrackObject
         Dim EndY As Double
         Dim SavedScale As Double
         Dim OriginalUnitHeight As Double
-        g = New PelleDex.clsGraphicOutput(Graphics.FromImage(Out))
+        Dim OutGraphics As Graphics = Graphics.FromImage(Out)
+        g = New PelleDex.clsGraphicOutput(OutGraphics)
+        Try
         SavedScale = CDbl(Item("Rndr_Scale"))
         OriginalUnitHeight = CDbl(Item("Rndr_UnitHeight"))
         m_TextToPrinter = True
@@ -220,6 +222,9 @@ Public Class clsTrackObject
         Item("Hrd_LastY") = 0.0
         EndY = LastDepthRendered
         LastY = LastYRendered
+        Finally
+            OutGraphics.Dispose()
+        End Try
 
     End Sub
     ''' <summary>
@@ -347,7 +352,9 @@ Public Class clsTrackObject
 
         If CheckScale < 1 Then CheckScale = 1
         Img = New Drawing.Bitmap(CInt(sender.Width * CheckScale), CInt(sender.Height * CheckScale))
-        g = New clsGraphicOutput(Graphics.FromImage(Img))
+        Dim ImgGraphics As Graphics = Graphics.FromImage(Img)
+        g = New clsGraphicOutput(ImgGraphics)
+        Try
         g.RenderInColor = True
         ln_scale = CInt(Item("Rndr_Fast"))
         SavedTransX = CDbl(Item("Rndr_Trans_X"))
@@ -396,6 +403,10 @@ Public Class clsTrackObject
         Img.Dispose()
 
         g = Nothing
+        Finally
+            ImgGraphics.Dispose()
+            Img.Dispose()
+        End Try
     End Sub
 
 #End Region
@@ -475,7 +486,7 @@ Public Class clsTrackObject
 
         Array.Sort(TheTracks, New clsTrackItem)
         i = 0
-        While Not TheTracks(i) Is Nothing
+        While i < TheTracks.Length AndAlso Not TheTracks(i) Is Nothing
             TheTracks(i).Item("Left") = LeftX
             LeftX += CDbl(TheTracks(i).Item("Width"))
             i += 1
@@ -569,11 +580,12 @@ Public Class clsTrackObject
 
         i = 0
         NewI = 0
-        While Not AllTracks(TrackIndex) Is Nothing
+        While TrackIndex < AllTracks.Length AndAlso Not AllTracks(TrackIndex) Is Nothing
 
             AllCurves = AllTracks(TrackIndex).GetAllDataCurves
             NewI = 0
             While Not AllCurves(NewI) Is Nothing
+                If i >= ReturnValue.GetUpperBound(0) Then ReDim Preserve ReturnValue(2 * i)
                 ReturnValue(i) = AllCurves(NewI)
                 i += 1
                 NewI += 1
@@ -694,7 +706,7 @@ Public Class clsTrackObject
         Return Record
     End Function
     Private Function AssembleField(ByVal Field As String, ByVal Value As String) As String
-        Return "<" & Field & ">" & Value & "</" & Field & ">" & vbCrLf
+        Return "<" & Field & ">" & System.Security.SecurityElement.Escape(Value) & "</" & Field & ">" & vbCrLf
     End Function
 
 End Class
