@@ -75,10 +75,12 @@ Public Class frmArrowProperties
 
     Private Sub btnColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnColor.Click
 
-        dlgSelectArrowColor.ShowDialog()
-        m_ArrowColor = dlgSelectArrowColor.Color
-        btnColor.BackColor = m_ArrowColor
-        picArrowBuff.Invalidate()
+        dlgSelectArrowColor.Color = m_ArrowColor
+        If dlgSelectArrowColor.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            m_ArrowColor = dlgSelectArrowColor.Color
+            btnColor.BackColor = m_ArrowColor
+            picArrowBuff.Invalidate()
+        End If
     End Sub
 
 
@@ -111,7 +113,7 @@ Public Class frmArrowProperties
         pn.Dispose()
 
         arrProps.Dispose()
-        HScrollBar1.Focus()
+        If Me.ActiveControl Is Nothing Then HScrollBar1.Focus()
 
     End Sub
 
