@@ -176,7 +176,7 @@ Public Class frmDictionary
 
         Dim currentRow As String()
         Dim AutoComp As AutoCompleteStringCollection
-        Dim MyReader As Microsoft.VisualBasic.FileIO.TextFieldParser
+        Dim MyReader As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
 
         Try
             AutoComp = New AutoCompleteStringCollection()
@@ -194,7 +194,7 @@ Public Class frmDictionary
 
                     ' The first line for a shorthand wins, and later duplicates in the file are
                     ' dropped.
-                    If Not AutoComp.Contains(currentRow(0).Trim) Then
+                    If currentRow.Length > 1 AndAlso Not AutoComp.Contains(currentRow(0).Trim) Then
                         ListBox1.Items.Add(currentRow(0).Trim & "," & currentRow(1).Trim)
                         AutoComp.Add(currentRow(0).Trim)
                     End If
@@ -206,6 +206,8 @@ Public Class frmDictionary
             ListBox1.EndUpdate()
         Catch ex As Exception
             ErrorEvent(ex)
+        Finally
+            If MyReader IsNot Nothing Then MyReader.Close()
         End Try
     End Sub
 
