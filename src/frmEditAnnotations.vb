@@ -72,6 +72,7 @@ Public Class frmEditAnnotations
         If lstAllAnnotations.SelectedIndex < 0 Then Exit Sub
         Dim rAnnotationItem As clsAnnotationItem = CType(lstAllAnnotations.SelectedItem, clsAnnotationItem)
         m_Annotations.Remove(rAnnotationItem)
+        If rAnnotationItem Is SelectedAnnotation Then SelectedAnnotation = Nothing
         InitGui(m_Annotations)
     End Sub
 
@@ -122,6 +123,8 @@ Public Class frmEditAnnotations
         Try
             m_Annotations.Add(rAnnotationItem)
             InitGui(m_Annotations)
+            ' The boxes now hold this item's values, so Update replaces it.
+            SelectedAnnotation = rAnnotationItem
         Catch ex As Exception
             ErrorEvent(ex)
         End Try
@@ -163,8 +166,9 @@ Public Class frmEditAnnotations
         If SelectedAnnotation Is Nothing Then Exit Sub
         ' Validated before removal, so bad input leaves the selected annotation in the list.
         If Not ValidInput() Then Exit Sub
-        ' Removes the item selected in the list box, which is not necessarily SelectedAnnotation.
-        RemoveAnnotation()
+        ' Removes the annotation whose values were loaded into the boxes.
+        m_Annotations.Remove(SelectedAnnotation)
+        SelectedAnnotation = Nothing
         AddAnnotation()
     End Sub
 
@@ -259,6 +263,7 @@ Public Class frmEditAnnotations
         If AllAnnotations Is Nothing Then aCurve.Annotations = New clsAnnotationObject
 
         m_Annotations = aCurve.Annotations
+        SelectedAnnotation = Nothing
         InitGui(m_Annotations)
     End Sub
 
