@@ -26,14 +26,14 @@ Public Class frmExportWizardPage3
                 ' InStr is 1-based, so nInd - 1 is the 0-based length before the dot.
                 txtFilePrefix.Text = sTemp.Substring(0, nInd - 1)
             Else
-                txtFilePrefix.Text = "Enter Prefix"
+                txtFilePrefix.Text = sTemp
             End If
         End Set
     End Property
 
     Public Property FilePath() As String
         Get
-            Return txtFilePath.Text
+            Return txtFilePath.Text.Trim
         End Get
         Set(ByVal value As String)
             txtFilePath.Text = value
@@ -52,7 +52,7 @@ Public Class frmExportWizardPage3
             m_PressedOK = False
             Exit Sub
         End If
-        ' The check uses the trimmed text, but FilePath returns the text untrimmed.
+        ' The check uses the trimmed text, and FilePath returns the text trimmed as well.
         If Not My.Computer.FileSystem.DirectoryExists(txtFilePath.Text.Trim) Then
             MsgBox("Must be an existing directory.")
             m_PressedOK = False
