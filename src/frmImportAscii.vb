@@ -58,7 +58,7 @@ Public Class frmImportAscii
 
                 ' The preview shows at most 50 lines, numbered from 1, which is the numbering the
                 ' data start box expects.
-                Dim upperBound As Integer = UBound(FileDataLines)
+                Dim upperBound As Integer = FileDataLines.Length
                 If upperBound > 50 Then
                     upperBound = 50
                 End If
