@@ -45,6 +45,10 @@ Public Class frmImportLAS
         End Set
     End Property
 
+    Private Sub frmImportLAS_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        MyUpdater = Nothing
+    End Sub
+
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         ' Clearing the WithEvents field detaches MyUpdater_Update, so a closed form no longer
         ' reacts to track updates.
@@ -95,9 +99,9 @@ Public Class frmImportLAS
         If lstGPVariables.Items.Count = 0 Then Exit Sub
         ClientPoint = lstGPVariables.PointToClient(New Point(e.X, e.Y))
         IntegralHeight = lstGPVariables.GetItemHeight(0)
-        ' Row under the pointer, clamped to the last item; with Y = 40 and item height 16 this
-        ' selects index 2.
-        lstGPVariables.SelectedIndex = Math.Min(CInt(Fix(ClientPoint.Y / IntegralHeight)), lstGPVariables.Items.Count - 1)
+        ' Row under the pointer, clamped to the last item; with Y = 40, item height 16 and
+        ' TopIndex 0 this selects index 2.
+        lstGPVariables.SelectedIndex = Math.Min(CInt(Fix(ClientPoint.Y / IntegralHeight)) + lstGPVariables.TopIndex, lstGPVariables.Items.Count - 1)
     End Sub
     
     Private Sub lstGPVariables_MouseMove(ByVal sender As Object,
@@ -165,12 +169,14 @@ Public Class frmImportLAS
         Dim IntegralHeight As Integer
         Dim ClientPoint As Point
 
-        If DragMethod = "2to1" Then
+        If DragMethod = "2to1" OrElse lstLASVariables.Items.Count = 0 Then
             e.Effect = DragDropEffects.None
             Exit Sub
         End If
         ClientPoint = lstLASVariables.PointToClient(New Point(e.X, e.Y))
         IntegralHeight = lstLASVariables.GetItemHeight(0)
+        ' The row kept from an earlier drag may lie past the end of a shorter file's list.
+        If ItemDragOver > lstLASVariables.Items.Count - 1 Then ItemDragOver = lstLASVariables.Items.Count - 1
 
         ' Y from -10 to 4 is the top edge and 122 to 140 the bottom edge of the 148-pixel list;
         ' each jumps 8 rows.
