@@ -99,6 +99,10 @@ Public Class frmMoveData
         Call Form1.PictureBox1.Invalidate()
     End Sub
 
+    Private Sub frmMoveData_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        MyUpdater = Nothing
+    End Sub
+
     ''' <summary>
     ''' Rebuilding the list clears any ticks the user had made.
     ''' </summary>
