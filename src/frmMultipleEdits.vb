@@ -114,8 +114,12 @@ Public Class frmMultipleEdits
                 ScrlData.LargeChange = 10 * Resolution
         End Select
 
-        ' CInt rounds to nearest, so the position snaps to the closest multiple of Resolution.
-        ScrlData.Value = (CInt(ScrlData.Value / Resolution)) * Resolution
+        ' Resolution stays 0 until a data resolution has been picked.
+        If Resolution = 0 Then Exit Sub
+
+        ' CInt rounds to nearest, so the position snaps to the closest multiple of Resolution,
+        ' kept no lower than Minimum.
+        ScrlData.Value = Math.Max(ScrlData.Minimum, (CInt(ScrlData.Value / Resolution)) * Resolution)
         ' Setting Value only raises ValueChanged when it changes, so redraw here as well.
         UpdateScreen(CDbl(ScrlData.Value / 100))
 
@@ -162,6 +166,7 @@ Public Class frmMultipleEdits
                     ' Removing inside For Each breaks the enumeration, so exit and rescan until
                     ' none remain.
                     Me.Controls.Remove(Control)
+                    Control.Dispose()
                     NoneFound = False
                     Exit For
                 End If
