@@ -53,7 +53,7 @@ Public Class frmNaturalLanguageInterface
     End Sub
 
     Private Sub btnCopyToClipboard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCopyToClipboard.Click
-        Clipboard.SetText(lblAout.Text)
+        If Not String.IsNullOrEmpty(lblAout.Text) Then Clipboard.SetText(lblAout.Text)
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
