@@ -176,8 +176,10 @@ Public Class frmPrintOptions
         If cmbScales.Text.Trim = "" Then
             m_Scale = 240
         Else
-            ' Drops the "1:" prefix, so "1:240" gives 240.
-            m_Scale = CDbl(cmbScales.Text.Substring(2))
+            ' Drops the "1:" prefix when present, so "1:240" gives 240.
+            Dim ScaleText As String = cmbScales.Text.Trim
+            If ScaleText.StartsWith("1:") Then ScaleText = ScaleText.Substring(2)
+            m_Scale = CDbl(ScaleText)
         End If
 
     End Sub
