@@ -38,8 +38,11 @@ Public Class frmSelectFileToOpen
 
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        ' A blank or all-space value counts as no selection. Only a mouse-up in the list or the
-        ' SelectedFile setter changes this value.
+        ' A blank or all-space value counts as no selection. The item highlighted in the list,
+        ' if any, is taken here; otherwise the value from the SelectedFile setter is kept.
+        If (lstFiles.SelectedItem IsNot Nothing) Then
+            m_SelectedFile = lstFiles.SelectedItem.ToString
+        End If
         If (Not m_SelectedFile.Trim = "") Then
             m_PressedOK = True
             ' A ShowDialog form is not disposed on Close, so its state stays readable.
