@@ -24,8 +24,9 @@ Public Class frmTreeView
             'recent track data.  Eg, the data could have been
             'changed on the main GUI screen
             m_AllTracks = Value
-            ' This rebuilds the tree at once, which may prompt for a depth range. Unlike an Update
-            ' event, it keeps the undo stack.
+            collUndo.Clear()
+            ' This rebuilds the tree at once, which may prompt for a depth range. Like an Update
+            ' event, it drops the undo stack.
             UpdateTrackNodes()
         End Set
     End Property
@@ -133,6 +134,12 @@ Public Class frmTreeView
                 If Not CanMove(NodeMoved.Tag) Then
                     Exit Sub
                 End If
+                Dim TargetNode As TreeNode = NewParentNode
+                If LastParentNodeID <> TREEVIEW_TRACKNODE Then TargetNode = NewParentNode.Parent
+                ' Only linear and log tracks take numeric curves, as in InitDataCurve.
+                If TargetNode IsNot Nothing AndAlso TypeOf TargetNode.Tag Is clsTrackItem AndAlso Not CType(TargetNode.Tag, clsTrackItem).IsNumeric Then
+                    Exit Sub
+                End If
 
                 'Record in undo stack
                 Dim aUndo As New clsUndo
@@ -227,6 +234,9 @@ Public Class frmTreeView
 
     Private Sub frmTreeView_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         InitGui()
+    End Sub
+    Private Sub frmTreeView_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        MyUpdater = Nothing
     End Sub
     Private Sub InitGui()
         TreeView1.ContextMenuStrip = CntxMnuEditTreeview
@@ -457,6 +467,11 @@ Public Class frmTreeView
                 'reset m_alltracks to the stored version
                 m_AllTracks = aUndo.AllTracks
                 collUndo.Remove(collUndo.Count)
+                ' Older entries other than snapshots point at nodes of the tree being replaced, so
+                ' they are dropped.
+                For i As Integer = collUndo.Count To 1 Step -1
+                    If CType(collUndo.Item(i), clsUndo).Action <> "UPDATE" Then collUndo.Remove(i)
+                Next
                 ' This rebuilds the whole tree from the snapshot, so it may ask for the depth
                 ' range again.
                 UpdateTrackNodes()
