@@ -73,8 +73,9 @@ Module ModGRNSZ
             Dim a As Double
             ' Steps are a twelfth of the width, half a segment, so a fast drag still hits every
             ' segment it fully crosses. The loop always runs at least once, at X1.
-            For a = X1 To X2 Step Sign * Width / 12
+            For a = X1 To X2 + Sign * Width / 12 Step Sign * Width / 12
                 Dim xx As Double = a
+                If Sign * (xx - X2) > 0 Then xx = X2
                 ' Neighbouring segments share an edge, so a point on it matches both.
                 If xx >= Left + (Ndx - 1) * Width / 6 AndAlso xx <= Left + Ndx * Width / 6 Then
                     grnsz = CByte(LithoItem(Key))
