@@ -89,7 +89,7 @@ Module ModImportASCII
                 k = UBound(LineParts)
 
                 ' DepthIndex is a 1-based column number.
-                If IsNumeric(LineParts(DepthIndex - 1)) Then
+                If DepthIndex - 1 <= k AndAlso IsNumeric(LineParts(DepthIndex - 1)) Then
                     Depth = CDbl(LineParts(DepthIndex - 1))
 
                     ' Rounds to the nearest tenth so the depth matches the curve's index, e.g.
@@ -155,10 +155,10 @@ Module ModImportASCII
         ' StartIndex is a 0-based line index, unlike StartLine in ImportASCII, which is 1-based.
         ii = StartIndex
         i = 0
-        Index = UBound(Curves)
 
         If Curves Is Nothing Then Exit Sub
         If Curves(0) Is Nothing Then Exit Sub
+        Index = UBound(Curves)
 
         Curves(0).FindDepthLimits(DepMax, DepMin)
 
@@ -387,7 +387,7 @@ Module ModImportASCII
                     ' still adds a tab so the pasted cells stay aligned, and the eighth column
                     ' gets no trailing tab.
                     For fn = 0 To 7
-                        If Fields(fn) > 0 And Fields(fn) - 1 <= Index Then
+                        If Fields(fn) > 0 And Fields(fn) - 1 <= Index AndAlso IsNumeric(LineParts(Fields(fn) - 1)) Then
                             DepSII = CDbl(LineParts(Fields(fn) - 1))
                             If fn <> 7 Then
                                 SB.Append(LineParts(Fields(fn) - 1) & Chr(9))
@@ -495,21 +495,23 @@ Module ModImportASCII
                 ' gets the "Copy of " prefix.
                 If WellFile.ToUpper = "WELLFILE.DOC" Then WellFile = "Copy of " & WellFile
                 Invar.FileName = WellFile
-                Invar.ShowDialog()
+                If Invar.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
 
-                SaveFileName = Invar.FileName
+                    SaveFileName = Invar.FileName
 
-                Try
-                    ' An existing file is deleted first so SaveAs does not stop on it. Save errors
-                    ' are ignored.
-                    If My.Computer.FileSystem.FileExists(SaveFileName) Then My.Computer.FileSystem.DeleteFile(SaveFileName)
-                    If gawk Then
-                        WordDoc.SaveAs(SaveFileName)
+                    Try
+                        ' An existing file is deleted first so SaveAs does not stop on it. Save errors
+                        ' are reported.
+                        If My.Computer.FileSystem.FileExists(SaveFileName) Then My.Computer.FileSystem.DeleteFile(SaveFileName)
+                        If gawk Then
+                            WordDoc.SaveAs(SaveFileName)
 
-                    End If
-                Catch ex As Exception
+                        End If
+                    Catch ex As Exception
+                        ErrorEvent(ex)
+                    End Try
 
-                End Try
+                End If
 
             End If
 
