@@ -57,6 +57,10 @@ Private AllZippedFiles As clsZipFile
                 dataStream.Write(Buffer, 0, BytesRead)
             Loop
         Catch ex As Exception
+            gzs.Close()
+            fs.Close()
+            dataStream.Close()
+            AllZippedFiles = Nothing
             MsgBox("Error opening file, not a valid ZIP file")
             Exit Sub
         End Try
@@ -76,6 +80,7 @@ Private AllZippedFiles As clsZipFile
             fs.Close()
             gzs.Close()
             dataStream.Close()
+            AllZippedFiles = Nothing
             MsgBox(ex.Message)
             Exit Sub
         End Try
@@ -121,7 +126,7 @@ Private AllZippedFiles As clsZipFile
             End If
 
             fc = fc + 1
-            If fc >= maxfileCount Then
+            If fc > maxfileCount Then
                 MsgBox("Too many files")
                 AllZippedFiles.Clear()
                 Exit Sub
@@ -162,7 +167,7 @@ Private AllZippedFiles As clsZipFile
             entry = CType(myEnumerator.Current, DictionaryEntry)
             zipitem = CType(entry.Value, clsZipFileItem)
             path = zipitem.Directory
-            If path.Length > 1 Then
+            If path.Length > 0 AndAlso path <> "\" Then
                 fullpath = DestDirectory & "\" & path
             Else
                 fullpath = DestDirectory
@@ -259,6 +264,9 @@ Private AllZippedFiles As clsZipFile
         End If
 
         LoadFromZip(SrcFilePath)
+        If AllZippedFiles Is Nothing Then
+            Exit Sub
+        End If
 
         UnzipDirectory(My.Application.Info.DirectoryPath)
 
