@@ -127,18 +127,18 @@ Public Class usrRegexControl
     Private Sub txtNumber_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNumber.KeyDown
         'Fix the BackSpace/Del feature!
         Dim s As String = ""
-        ' Both keys remove the character before the caret. With a selection, Cut removes it and
-        ' also puts it on the clipboard.
+        ' Backspace removes the character before the caret and Delete the one after it. With a
+        ' selection, the selected text is removed and the clipboard is left as it was.
         If e.KeyCode = Keys.Back Or e.KeyCode = Keys.Delete Then
             If txtNumber.SelectionLength > 0 Then
-                txtNumber.Cut()
+                txtNumber.SelectedText = ""
                 Exit Sub
             Else
                 If txtNumber.Text.Trim = "" Then Exit Sub
             End If
             ' Example: "123" with the caret at 2 gives "1" & "3" = "13", with the caret at 1. At
             ' caret 0 the text is reassigned unchanged.
-            Dim del2 As Integer = txtNumber.SelectionStart - 1
+            Dim del2 As Integer = txtNumber.SelectionStart - CInt(IIf(e.KeyCode = Keys.Delete, 0, 1))
             Dim del1 As Integer = del2 + 1
             If del2 >= 0 Then s = txtNumber.Text.Substring(0, del2)
             If del1 <= txtNumber.Text.Length Then
@@ -154,9 +154,10 @@ Public Class usrRegexControl
     End Sub
 
     Private Sub txtNumber_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNumber.KeyPress
-        ' The candidate is the text with the key appended at the end, whatever the caret position
-        ' or selection.
-        Dim s As String = txtNumber.Text & e.KeyChar
+        ' The candidate is the text with the key inserted at the caret position, replacing any
+        ' selection.
+        Dim s As String = txtNumber.Text.Substring(0, txtNumber.SelectionStart) & e.KeyChar & _
+            txtNumber.Text.Substring(txtNumber.SelectionStart + txtNumber.SelectionLength)
 
         ' With no compiled pattern, as under Custom before RegEx is set, every typed character is
         ' rejected.
