@@ -38,11 +38,13 @@ Public Class usrRegexControlEX
     ''' <summary>
     ''' Indexed by the ExpressionType byte value. The RigLocator slot stays empty until
     ''' InitRigLocator fills it on Load.
+    ''' The numeric patterns also match the prefixes "", "-" and "." so they can be typed;
+    ''' their VALID group takes only complete numbers.
     ''' </summary>
     Private StoredExpressions() As String =
         {"",
-        "^([-+]?(0|[1-9](\d)*)?)(\.(\d)*)?$",
-        "^([-+]?(0|[1-9](\d)*)?)$",
+        "^(?<VALID>[-+]?((0|[1-9](\d)*)(\.(\d)*)?|\.(\d)+))$|^([-+]?(0|[1-9](\d)*)?)(\.(\d)*)?$",
+        "^(?<VALID>[-+]?(0|[1-9](\d)*))$|^([-+]?(0|[1-9](\d)*)?)$",
         "(?i)^(180?|1[0-7](\d)?|[1-9](\d)?|\d)$",
         "^(90?|[1-8](\d)?|\d)$",
         "(?i)^([1-5](\d)?|\d)(\.\d{0,2})?(N|S|E|W)?$",
@@ -125,6 +127,7 @@ Public Class usrRegexControlEX
         'Fix the BackSpace/Del feature!
 
         If e.KeyCode = Keys.Back Or e.KeyCode = Keys.Delete Then
+            e.SuppressKeyPress = True
             ' Both keys remove the one character before the caret, and any selection is ignored.
             ' Nothing happens at caret 0. Example: "123" with the caret at 2 becomes "13" with the
             ' caret at 1, if "13" matches.
@@ -178,9 +181,9 @@ Public Class usrRegexControlEX
 
         If myRegEx Is Nothing Then Exit Sub
 
-        ' Every format's complete pattern is named VALID. Only one top-level alternative succeeds,
-        ' so at most one hint below replaces "ERR".
-        If myRegEx.Match(arg).Groups("VALID").Success = True Then
+        ' A complete pattern is named VALID; a pattern without that group is valid when it matches.
+        ' Only one top-level alternative succeeds, so at most one hint below replaces "ERR".
+        If (myRegEx.GroupNumberFromName("VALID") >= 0 AndAlso myRegEx.Match(arg).Groups("VALID").Success) OrElse (myRegEx.GroupNumberFromName("VALID") < 0 AndAlso myRegEx.IsMatch(arg)) Then
             PicStatus.Visible = True
             s = "OK"
         Else
@@ -216,10 +219,11 @@ Public Class usrRegexControlEX
 #End Region
 
     ''' <summary>
-    ''' Rebuilds the RigLocator pattern on every Load but does not recompile myRegEx.
+    ''' Rebuilds the RigLocator pattern on every Load and recompiles myRegEx if RigLocator is selected.
     ''' </summary>
     Private Sub usrRegexControlEX_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         InitRigLocator()
+        If m_ValidEntry = ExpressionType.RigLocator Then RegExType = m_ValidEntry
     End Sub
 
 #Region " RigLocator Set-Up  "
@@ -386,8 +390,8 @@ Public Class usrRegexControlEX
         ' earlier format: empty text or "12" matches ATS and shows its hint.
         regRigLocator = "(" & regATS & "|" & regNTS & "|" & regLL & "|" & regUTMAll & "|" & regMGRS & ")"
 
-        ' RegExType compiles this slot, so RigLocator must be selected after Load has run. If it
-        ' is selected earlier, the empty placeholder is compiled, and that matches any text.
+        ' RegExType compiles this slot. If RigLocator is selected before Load has run, the empty
+        ' placeholder is compiled until Load recompiles the pattern.
         StoredExpressions(ExpressionType.RigLocator) = regRigLocator
     End Sub
 
