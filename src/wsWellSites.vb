@@ -679,7 +679,7 @@ Public Class clsExportWITSMLCurveInfo
             ' Open and close tags differ so the open tag can carry an attribute. With Indent "  ",
             ' key minIndex and value 12.5, this yields "    <minIndex uom="m">12.5</minIndex>"
             ' followed by a CRLF.
-            Return Indent & "  <" & OpenHeader & ">" & value & "</" & CloseHeader & ">" & vbCrLf
+            Return Indent & "  <" & OpenHeader & ">" & System.Security.SecurityElement.Escape(value) & "</" & CloseHeader & ">" & vbCrLf
         Else
             Return ""
         End If
