@@ -696,12 +696,13 @@ End Class
     End Sub
 
     Public Function ExportXMLRecord(ByVal Indent As String) As String
-        ' The upper-cased name, with spaces turned into underscores, becomes the XML element
-        ' name. Only numeric and depth-note curves export; lithology curves return Nothing.
+        ' The upper-cased name, with spaces and other characters not allowed in a tag turned
+        ' into underscores, becomes the XML element name. Only numeric and depth-note curves
+        ' export; lithology curves return Nothing.
         Dim newDataName As String = Me.DataName.ToUpper
 
         Dim objxml As String = Nothing
-        newDataName = newDataName.Replace(" ", "_")
+        newDataName = XMLName(newDataName.Replace(" ", "_"))
 
 
         If TypeOf NullData Is Double Then
