@@ -587,7 +587,7 @@ Public Class clsTrackItem
         ' Requires TrackID to be set, since ToUpper is called on it. For example, "Gamma Ray"
         ' becomes "GAMMA_RAY".
         HeaderName = Name.ToUpper
-        HeaderName = HeaderName.Replace(" ", "_")
+        HeaderName = XMLName(HeaderName.Replace(" ", "_"))
         'First output the text stuff
         If CanAcceptText Then
             Dim objText As clsTextObject
