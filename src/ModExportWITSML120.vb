@@ -359,6 +359,7 @@ Module ModExportWITSML120
         Dim tmpResult As String
 
         tmpResult = CStr(tmp.Clone)
+        tmpResult = tmpResult.Replace("&", "&amp;").Replace("<", "&lt;")
         tmpResult = tmpResult.Replace(Chr(34), "'")
         tmpResult = tmpResult.Replace(Chr(9), "\t")
         tmpResult = tmpResult.Replace(Chr(13) & Chr(10), "\n")
@@ -420,8 +421,8 @@ Module ModExportWITSML120
         Dim uidWell As String
 
         uidWell = m_WITSML120Header.Item("txtUWI")
-        WellName = m_WITSML120Header.Item("txtWellName")
-        Company = m_WITSML120Header.Item("txtCompany")
+        WellName = System.Security.SecurityElement.Escape(m_WITSML120Header.Item("txtWellName"))
+        Company = System.Security.SecurityElement.Escape(m_WITSML120Header.Item("txtCompany"))
         QuoteSign = Chr(34)
         'Create logHeader
         extraIndent = Indent & "  "
@@ -896,7 +897,7 @@ Module ModExportWITSML120
         uidWell = m_WITSML120Header.Item("txtUWI")
         uidWB = m_WITSML120Header.Item("txtAFE")
         uidLog = m_WITSML120Header.Item("txtLicense")
-        WellName = m_WITSML120Header.Item("txtWellName")
+        WellName = System.Security.SecurityElement.Escape(m_WITSML120Header.Item("txtWellName"))
         uom = m_WITSML120WellUnits
         extraIndent = Indent & "  "
         quoteSign = Chr(34)
