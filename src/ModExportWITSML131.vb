@@ -221,10 +221,10 @@ Module ModExportWITSML131
 	Private Sub CreateWITSMLNumericHeader(ByVal Indent As String, ByVal StartIndex As Double, ByVal EndIndex As Double, ByVal Increment As Double, ByVal uidWB As String, ByVal uidLog As String)
 		
 		Dim UWI As String = m_WITSML131Header.Item("txtUWI")
-		Dim WellName As String = m_WITSML131Header.Item("txtWellName")
+		Dim WellName As String = System.Security.SecurityElement.Escape(m_WITSML131Header.Item("txtWellName"))
 		Dim ColumnCount As Integer
 		Dim clsCurveInfo As clsExportWITSMLCurveInfo = Nothing
-		Dim Company As String = m_WITSML131Header.Item("txtCompany")
+		Dim Company As String = System.Security.SecurityElement.Escape(m_WITSML131Header.Item("txtCompany"))
 		
 		Dim IndentChild As String
 		Dim tq As String
@@ -612,6 +612,7 @@ Module ModExportWITSML131
 	Private Function TransformText(ByVal tmp As String) As String
 		
 		Dim myTemp As String = tmp.Clone
+		myTemp = myTemp.Replace("&", "&amp;").Replace("<", "&lt;")
 		' Double quotes become apostrophes, and tabs and CR+LF pairs become literal \t and \n
 		' text. A lone CR or LF is left unchanged.
 		myTemp = myTemp.Replace(Chr(34), "'")
@@ -670,7 +671,7 @@ Module ModExportWITSML131
 		UWI = m_WITSML131Header.Item("txtUWI")
 		AFE = m_WITSML131Header.Item("txtAFE")
 		LIC = m_WITSML131Header.Item("txtLicense")
-		WellName = m_WITSML131Header.Item("txtWellName")
+		WellName = System.Security.SecurityElement.Escape(m_WITSML131Header.Item("txtWellName"))
 		units = m_WITSML131WellUnits
 		IndentChild = Indent & New String(" ", 2)
 		tq = Chr(34)
