@@ -185,6 +185,32 @@ Public Class ExportTests
     End Sub
 
     <Fact>
+    Public Sub XmlExportsReadBackNamesAndTextsHoldingBracketsAndAmpersands()
+        Gas.DataName = "GAS (C1-C5)"
+        Gas.CurveAttributes.Item("Label") = "C1&C5"
+        Header.Add("txtCompany", "Smith & Sons")
+        TestWell.Curve(Tracks, "Depth Data").Item(1005).Item("Depth_FRM") = "Belly River & Milk River"
+        Dim Description As clsTrackItem = Tracks.AllTrackItems.First(Function(t) t IsNot Nothing AndAlso t.Name = "Description")
+        CType(Description.Item("objText"), clsTextObject).ItemByKey("1").Item("Text") = "SS & SH, <5% cement"
+        Dim doc As New XmlDocument
+        doc.LoadXml(ExportXML(Tracks, Header, Curves, 2))
+        Assert.Equal(41, doc.SelectNodes("//GAS__C1-C5__RECORD").Count)
+        Assert.Equal("SS & SH, <5% cement", doc.SelectSingleNode("//DESCRIPTION_TEXT_RECORD/TEXT").InnerText)
+        doc.LoadXml("<GPNETXML>" & Header.ExportXMLRecord(vbTab, "GPNET_Header") & Tracks.ExportXMLData(vbTab) & "</GPNETXML>")
+        Assert.Equal("Smith & Sons", doc.SelectSingleNode("//GPNET_Header_Data[GPNET_Header_Field='txtCompany']/GPNET_Header_Value").InnerText)
+        Assert.Equal("C1&C5", doc.SelectSingleNode("//GAS__C1-C5__ATTR_DATA[GAS__C1-C5__ATTR_FIELD='Label']/GAS__C1-C5__ATTR_VALUE").InnerText)
+        Assert.Equal("Belly River & Milk River", doc.SelectSingleNode("//DEPTH_DATA[DEPTH_DEPTH='1005']/DEPTH_VALUE").InnerText)
+        Assert.Equal("SS and SH, <5% cement", doc.SelectSingleNode("//DESCRIPTION_TEXTRECORD/Text").InnerText)
+        Assert.True(CreateWITSML120(Tracks, Header, Curves, 2, Dir & "w", Dir & "ExportData/w"))
+        Assert.True(CreateWITSML131(Tracks, Header, Curves, 2, Dir & "w", Dir & "ExportData/w"))
+        For Each Version As String In {"120", "131"}
+            Assert.Equal("Smith & Sons", Xml("w_log" & Version & ".xml").GetElementsByTagName("serviceCompany")(0).InnerText)
+            Assert.Equal("C1&C5", Xml("w_log" & Version & ".xml").GetElementsByTagName("mnemonic")(2).InnerText)
+            Assert.Equal("SS & SH, <5% cement", Xml("w_MudLog" & Version & ".xml").GetElementsByTagName("description")(0).InnerText)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub GeologAsciiAndDatHoldTheWellAndADatExportStartsAfresh()
         ExportGEOLOGAscii("UWI-1", "7-12-45-3 W5M", Dir & "a_", Dir & "ExportData/a_", Litho, Curves, Tracks.AllTrackItems, 1, 2)
         Dim Gasc As String = File.ReadAllText(Dir & "a_Well.gasc")
