@@ -211,6 +211,14 @@ Public Class ExportTests
     End Sub
 
     <Fact>
+    Public Sub XmlExportOfALogWhollyBelow30000IsWritten()
+        Dim Deep As clsTrackObject = TestWell.Build(30010, 30020)
+        Dim doc As New XmlDocument
+        doc.LoadXml(ExportXML(Deep, Header, {TestWell.Curve(Deep, "GAS")}, 2))
+        Assert.Equal(1, doc.SelectNodes("//GAS_TABLE").Count)
+    End Sub
+
+    <Fact>
     Public Sub GeologAsciiAndDatHoldTheWellAndADatExportStartsAfresh()
         ExportGEOLOGAscii("UWI-1", "7-12-45-3 W5M", Dir & "a_", Dir & "ExportData/a_", Litho, Curves, Tracks.AllTrackItems, 1, 2)
         Dim Gasc As String = File.ReadAllText(Dir & "a_Well.gasc")
