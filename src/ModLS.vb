@@ -136,7 +136,7 @@ Module ModLS
 
         LSName = ""
 
-        If LSTAT Is Nothing Then LSTAT = "  "
+        If String.IsNullOrEmpty(LSTAT) Then LSTAT = "  "
         mflag = 0
         objgraphics.DrawingUnits = System.Drawing.GraphicsUnit.Inch
         objgraphics.LineStyle = System.Drawing.Drawing2D.DashStyle.Solid
@@ -148,8 +148,8 @@ Module ModLS
         'SELECT CASE ON SYMBOL ABBREVIATION
         TmpStat2 = (LSTAT & " ").Substring(0, 2)
         ' LSTAT is padded with a space before two characters are taken, so a one-digit code like
-        ' "1" becomes "1 " and matches the numeric aliases. Nothing was already replaced by two
-        ' spaces.
+        ' "1" becomes "1 " and matches the numeric aliases. Nothing or an empty code was already
+        ' replaced by two spaces.
         Select Case TmpStat2
             Case "NF", "1 "
                 ' net symbol = normal fault
