@@ -312,9 +312,9 @@ Module ModGPNarrowHeader
         ' below that block. The same layout repeats in the blocks that follow.
         Dim OldY As Double = y + HEADER_BOXSPACING
         ' ColShift is 0 for the left column and 3.5 for the right. Each present field takes the
-        ' next free slot, and y advances only after the right column is filled. Example: with G.L.
-        ' and K.B. present and K.B.-CSG absent, G.L. goes left, K.B. goes right, then y advances
-        ' one row.
+        ' next free slot, and y advances after the right column is filled or after a last row that
+        ' holds only a left column. Example: with G.L. and K.B. present and K.B.-CSG absent, G.L.
+        ' goes left, K.B. goes right, then y advances one row.
         Dim ColShift As Double = 0
         Dim skip As Boolean
         Dim Unit As String = HeaderData.Item("hdrUnit")
@@ -379,7 +379,7 @@ Module ModGPNarrowHeader
                 skip = True
             End If
         End If
-        If skip = True Then
+        If skip = True Or ColShift > 0.1 Then
             y += dy
         End If
 
