@@ -206,7 +206,7 @@ Module ModGPNarrowHeader
         ' the rest of the header still prints.
         Try
             If My.Computer.FileSystem.FileExists(BasePath & "\ClientLogos\" & ClientLogo) Then
-                Dim bmp As New Bitmap(IO.Path.GetFullPath(BasePath & "\ClientLogos\" & ClientLogo))
+                Using bmp As New Bitmap(IO.Path.GetFullPath(BasePath & "\ClientLogos\" & ClientLogo))
                 ' Logos are 1 inch tall, with width taken from the image's aspect ratio and capped
                 ' at 3.25 inch. A capped logo gets its height recomputed so it is not stretched.
                 ' Example: 800 × 200 pixels gives 4 inch, so it is drawn 3.25 wide by 0.8125 tall.
@@ -219,6 +219,7 @@ Module ModGPNarrowHeader
                 End If
                 ' The client logo is right-aligned 0.1 inch inside the 7.98 inch box edge.
                 objgraphics.DrawImage(bmp, 7.98 - LogoWidth - 0.1, 0.1, LogoWidth, LogoHeight)
+                End Using
             End If
         Catch ex As Exception
 
@@ -226,7 +227,7 @@ Module ModGPNarrowHeader
 
         Try
             If My.Computer.FileSystem.FileExists(BasePath & "\Contractor\" & ContractorLogo) Then
-                Dim bmp As New Bitmap(IO.Path.GetFullPath(BasePath & "\Contractor\" & ContractorLogo))
+                Using bmp As New Bitmap(IO.Path.GetFullPath(BasePath & "\Contractor\" & ContractorLogo))
                 Dim LogoHeight As Double = 1
                 LogoWidth = LogoHeight * bmp.Width / bmp.Height
 
@@ -235,6 +236,7 @@ Module ModGPNarrowHeader
                     LogoHeight = LogoWidth * bmp.Height / bmp.Width
                 End If
                 objgraphics.DrawImage(bmp, 0.1, 0.1, LogoWidth, LogoHeight)
+                End Using
             Else
                 ' Without a contractor logo file, the top-left slot shows "SAMPLE LOG" at 36 pt
                 ' instead.
