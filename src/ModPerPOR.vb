@@ -75,12 +75,12 @@ Module ModPerPOR
         For Div = 1 To 5
             ' Change the bars from 0-1/5 (i.e. first interval) to 4/5-5/5.
             Dim i As Double
-            ' This samples from the last x to the current one every tenth of the width. The first
+            ' This samples from the last x every tenth of the width, then the current x. The first
             ' sample inside this fifth changes its bit and leaves, so a fifth changes at most once
             ' per call. With Left 0 and Width 1, fifth 3 spans 0.4 to 0.6 and uses bit 4.
-            For i = LastBarXPos To x Step (xDir * Width / 10)
+            For i = LastBarXPos To x + xDir * Width / 10 Step (xDir * Width / 10)
                 ' Determine boundries to update depending on number of bars divided
-                Select Case i
+                Select Case If(xDir * (i - x) > 0, x, i)
                     Case (Left + (Div - 1) * Width / 5) To (Left + Div * Width / 5)
                         PerPorData = CByte(LithoItem.Item(PerPorItemName))
 
