@@ -104,6 +104,17 @@ Public Class RenderTests
     End Sub
 
     <Fact>
+    Public Sub BlankDepthSymbolsAsAnImportStoresThemDrawNothing()
+        Dim Tracks As clsTrackObject = Well("GAS")
+        Fill(TestWell.Curve(Tracks, "GAS"), 33)
+        Dim Row As clsDepthData = TestWell.Curve(Tracks, "Depth Data").Item(1005.0)
+        Row.Item("Depth_LS") = ""
+        Assert.True(Shows(Draw(Tracks), 6.41, Y(1015.5), Color.Red))
+        Row.Item("Depth_RS") = ""
+        Assert.True(Shows(Draw(Tracks), 6.41, Y(1015.5), Color.Red))
+    End Sub
+
+    <Fact>
     Public Sub ValuesKeptAtEveryStepAreJoined()
         Dim Tracks As clsTrackObject = Well("GAS")
         Dim Gas As clsDataCurve = TestWell.Curve(Tracks, "GAS")
