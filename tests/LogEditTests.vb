@@ -113,6 +113,21 @@ Public Class LogEditTests
     End Sub
 
     <Fact>
+    Public Sub ADragEndingJustPastABandEdgeSetsTheBandItEndsIn()
+        Draw()
+        Dim Lith As clsTrackItem = Track("Lithology")
+        ' From the first grain-size sixth (bit 1) a hair into the second (bit 2), and from the first
+        ' porosity fifth (bit 16) a hair into the second (bit 8).
+        Dim Grain As Double = Lith.GridColumn(5) + (Lith.GridColumn(6) - Lith.GridColumn(5)) / 6
+        Lith.MouseDown(Grain - 0.01, 1008.2, Sel)
+        Lith.MouseMove(Grain + 0.01, 1008.2, Sel)
+        Dim Por As Double = Lith.GridColumn(3) + (Lith.GridColumn(4) - Lith.GridColumn(3)) / 5
+        Lith.MouseDown(Por - 0.01, 1009.2, Sel)
+        Lith.MouseMove(Por + 0.01, 1009.2, Sel)
+        Assert.Equal({3, 24}, {CInt(Litho(1008).Item("Ugrnsz")), CInt(Litho(1009).Item("UPerPor"))})
+    End Sub
+
+    <Fact>
     Public Sub WideLithologyIsDrawnAcrossTheWholeTrack()
         Sel.Item("Lithology") = "Sandstone"
         Wide.MouseDown(10.5, 1004.2, Sel)
