@@ -149,6 +149,29 @@ Public Class PrintTests
         Assert.InRange(Widths(1), Widths(0) - 0.1, Widths(0) + 0.1)
     End Sub
 
+    ' Where the header ends, printed whole on one long page with the given "key=value" fields.
+    Private Function HeaderEnd(ByVal Layout As clsTypePrintedHeader, ByVal ParamArray Fields() As String) As Double
+        Dim Header As IControlLookUp = New clsGPXHeader
+        For Each Field As String In {"Rndr_Scale=100", "Rndr_Trans_X=0", "Rndr_Trans_Y=0", "hdrUnit=meter"}.Concat(Fields)
+            Header.Add(Field.Split("="c)(0), Field.Split("="c)(1))
+        Next
+        Dim Page As New Bitmap(850, 5000)
+        Page.SetResolution(100, 100)
+        Using g As Graphics = Graphics.FromImage(Page)
+            Layout.PrintHeader(Nothing, Nothing, Header, New clsGraphicOutput(g))
+        End Using
+        Return CDbl(Header.Item("Hrd_LastY"))
+    End Function
+
+    <Fact>
+    Public Sub AnElevationLeftAloneOnItsRowStillTakesTheRow()
+        For Each Layout As clsTypePrintedHeader In {New clsPrintNarrowHeader, New clsPrintWideHeader}
+            ' G.L. and K.B.-CSG share a row; with K.B.-CSG blank, RT goes alone on the second row.
+            Assert.Equal(HeaderEnd(Layout, "txtGL=812", "txtKBCSG=4"), HeaderEnd(Layout, "txtGL=812"))
+            Assert.Equal(HeaderEnd(Layout, "txtGL=812", "txtKBCSG=4", "txtKB=816", "txtRT=5"), HeaderEnd(Layout, "txtGL=812", "txtKB=816", "txtRT=5"))
+        Next
+    End Sub
+
     <Fact>
     Public Sub AWellNeverSavedIsNotPrinted()
         Assert.Null(Print("", Sub(o)
