@@ -128,6 +128,13 @@ Public Class LogEditTests
     End Sub
 
     <Fact>
+    Public Sub PointerOnTheRightEdgeOfTheGrainSizeColumnReadsVeryCoarse()
+        Draw()
+        Dim Lith As clsTrackItem = Track("Lithology")
+        Assert.Equal("Lithology Very Coarse", Lith.GetStatus(Lith.GridColumn(6), Sel))
+    End Sub
+
+    <Fact>
     Public Sub WideLithologyIsDrawnAcrossTheWholeTrack()
         Sel.Item("Lithology") = "Sandstone"
         Wide.MouseDown(10.5, 1004.2, Sel)
