@@ -87,7 +87,7 @@ Module ModErrorlog 'write errors to the logfile 'errorlog.txt' & send it by e-ma
         TestMail.From = New Net.Mail.MailAddress(EmailAddress)
         TestMail.To.Add(RecepientStr)
         TestMail.Subject = "GP.Net error log"
-        TestMail.Body = "Hello Support, Attached is the latest errorlog. Email Created @ " & Format(Now, "yyyy-MM-dd  hh:mm:ss") & "From user:" & My.User.Name & " Computer:" & My.Computer.Name
+        TestMail.Body = "Hello Support, Attached is the latest errorlog. Email Created @ " & Format(Now, "yyyy-MM-dd  HH:mm:ss") & "From user:" & My.User.Name & " Computer:" & My.Computer.Name
 
         If My.Computer.FileSystem.FileExists(m_CopyOfErrorLog) Then
             Attachment = New Net.Mail.Attachment(m_CopyOfErrorLog)
