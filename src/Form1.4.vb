@@ -243,6 +243,7 @@ Partial Public Class Form1
                 ms.Write(Buffer, 0, bytesRead)
             Loop
         Catch Ex As Exception
+            FileStream.Close()
             m_SaveLastFileName = False
             MsgBox(Ex.Message)
             ErrorEvent(Ex)
