@@ -117,6 +117,38 @@ Public Class CurveToolTests
     End Sub
 
     <Fact>
+    Public Sub AnnotationsRefuseAnEnclosingIntervalAndUpdateReplacesTheOneInTheBoxes()
+        Dim Gas As clsDataCurve = Nothing
+        Dim Tracks As clsTrackObject = Well(Gas)
+        Dim Edit As New frmEditAnnotations
+        Edit.Tracks = Tracks
+        Edit.Show()
+        Edit.cmbCurveToAnnotate.SelectedItem = Gas
+        Edit.cmbAnnotationType.SelectedIndex = 0
+        Edit.txtLowValue.Text = "100"
+        For Each Range As String() In {({"1010", "1015"}), ({"1020", "1025"})}
+            Edit.txtStartDepth.Text = Range(0)
+            Edit.txtEndDepth.Text = Range(1)
+            Edit.btnAddAnnotation.PerformClick()
+        Next
+        Assert.Throws(Of Exception)(Sub() Gas.Annotations.Add(New clsAnnotationItem With {.StartDepth = 1005, .EndDepth = 1030}))
+
+        ' Drawn once, then the first is clicked, the keyboard moves the list to the second, and
+        ' the end depth is changed and updated twice.
+        Gas.Annotations.RetrieveByDepth(1012)
+        Edit.lstAllAnnotations.SelectedIndex = 0
+        GetType(frmEditAnnotations).GetMethod("lstAllAnnotations_MouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Edit, {Nothing, Nothing})
+        Edit.lstAllAnnotations.SelectedIndex = 1
+        For Each EndDepth As String In {"1016", "1017"}
+            Edit.txtEndDepth.Text = EndDepth
+            Edit.btnUpdateAnnotation.PerformClick()
+        Next
+        Assert.Equal({"1010.0-1017.0 Type:1", "1020.0-1025.0 Type:1"}, Edit.lstAllAnnotations.Items.Cast(Of clsAnnotationItem).Select(Function(a) a.ToString).ToArray)
+        Assert.Equal(1017.0, Gas.Annotations.RetrieveByDepth(1012).EndDepth)
+        Edit.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub EditDataBoxesSitBesideTheirDepthsAndOKWritesThem()
         Dim Gas As clsDataCurve = Nothing
         Dim Tracks As clsTrackObject = Well(Gas)
