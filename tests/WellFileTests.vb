@@ -216,4 +216,27 @@ Public Class WellFileTests
         Assert.Equal("well a", File.ReadAllText(Target & "/wells/a.bin"))
         Assert.Equal("notes", File.ReadAllText(Target & "/wells/sub/notes.txt"))
     End Sub
+
+    <Fact>
+    Public Sub BackupTakesThirtyFilesAndRestoresAOneLetterFolderIntoItself()
+        Directory.CreateDirectory(Dir & "w")
+        For i As Integer = 1 To 30
+            File.WriteAllText(Dir & "w/" & i & ".bin", "well " & i)
+        Next
+        Dim Zip As Type = GetType(Form1).Assembly.GetType("PelleDex.modZipFile")
+        Dim Driver As Timer = TestWell.DialogAnswerer(Shown, Nothing)
+        Driver.Start()
+        Zip.GetMethod("ZipDirectory", Flags).Invoke(Nothing, {Dir & "w", Dir.TrimEnd("/"c)})
+        Driver.Dispose()
+        Assert.Empty(Shown)
+
+        Zip.GetMethod("LoadFromZip", Flags).Invoke(Nothing, {Dir & "w_VBackup.zip"})
+        ' A backup made on Windows holds the folder as "w", without a leading separator.
+        For Each Item As clsZipFileItem In CType(Zip.GetField("AllZippedFiles", Flags).GetValue(Nothing), clsZipFile).GetAllfiles.Values
+            Item.Directory = "w"
+        Next
+        Directory.CreateDirectory(Dir & "program")
+        Zip.GetMethod("UnzipDirectory", Flags).Invoke(Nothing, {Dir & "program"})
+        Assert.Equal("well 30", File.ReadAllText(Dir & "program/w/30.bin"))
+    End Sub
 End Class
