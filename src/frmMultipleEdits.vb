@@ -46,6 +46,9 @@ Public Class frmMultipleEdits
     Private Sub GotoDepth(ByVal Depth As Double)
         Dim NewDepth As Integer
 
+        ' Resolution stays 0 until a data resolution has been picked.
+        If Resolution = 0 Then Exit Sub
+
         ' Scroll values are depth in hundredths. Snaps down to a multiple of Resolution, e.g.
         ' depth 102.37 with Resolution 50 gives Fix(204.74 + 0.005) * 50 = 10200, which is depth
         ' 102.00.
