@@ -70,6 +70,75 @@ Public Class CurveToolTests
         Assert.Equal({"Remarks", "1.5"}, {CStr(Track.Item("TrackID")), CStr(Track.Item("Width"))})
     End Sub
 
+    ' Drops the node Curve on the node Target as a mouse drag in Edit > Layout does.
+    Private Sub DropInLayout(ByVal Tree As frmTreeView, ByVal Curve As TreeNode, ByVal Target As TreeNode)
+        Target.EnsureVisible()
+        Dim At As Point = Tree.TreeView1.PointToScreen(New Point(Target.Bounds.X + 2, Target.Bounds.Y + 2))
+        Dim e As New DragEventArgs(New DataObject(Curve), 0, At.X, At.Y, DragDropEffects.Move, DragDropEffects.Move)
+        GetType(frmTreeView).GetMethod("TreeView1_DragDrop", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Tree, {Tree.TreeView1, e})
+    End Sub
+
+    <Fact>
+    Public Sub LayoutDragMovesANumericCurveOnlyIntoANumericTrack()
+        Dim Tracks As clsTrackObject = TestWell.Build(1000, 1030)
+        Dim Gas As clsDataCurve = TestWell.Curve(Tracks, "GAS")
+        Dim Rop As clsDataCurve = TestWell.Curve(Tracks, "ROP")
+        Dim Tree As New frmTreeView
+        Tree.AllTrackData = Tracks
+        Tree.Show()
+        Dim Nodes As TreeNodeCollection = Tree.TreeView1.Nodes
+        Dim TrackNode As Func(Of String, TreeNode) = Function(Name) Nodes.Cast(Of TreeNode).First(Function(n) n.Text = Name)
+        Dim CurveNode As Func(Of String, TreeNode) = Function(Name) Nodes.Cast(Of TreeNode).SelectMany(Function(t) t.Nodes.Cast(Of TreeNode)).First(Function(n) n.Text = Name)
+        ' GAS dropped on the depth track, then on the lithology curve; ROP dropped on the Gas track.
+        Dim Moved As New List(Of String)
+        For Each Target As TreeNode In {TrackNode("Depth"), TrackNode("Lithology").Nodes(0)}
+            DropInLayout(Tree, CurveNode("GAS"), Target)
+            Moved.Add(CStr(Gas.Track.Item("TrackID")))
+        Next
+        DropInLayout(Tree, CurveNode("ROP"), TrackNode("Gas"))
+        Moved.Add(CStr(Rop.Track.Item("TrackID")))
+        Dim Counts As Integer() = {TrackNode("Depth").Nodes.Count, TrackNode("Lithology").Nodes.Count, TrackNode("Gas").Nodes.Count}
+        Tree.Dispose()
+
+        Assert.Equal({"Gas", "Gas", "Gas"}, Moved)
+        Assert.Equal({1, 1, 2}, Counts)
+    End Sub
+
+    <Fact>
+    Public Sub LayoutUndoKeepsTheTreeAndTheLogAlike()
+        Dim Answer As Timer = TestWell.DialogAnswerer(New List(Of String), Sub(f)
+                                                                              f.Enabled = True
+                                                                              CType(f, frmTrackProperties).btnOK.PerformClick()
+                                                                          End Sub)
+        Answer.Start()
+        Dim Undo As MethodInfo = GetType(frmTreeView).GetMethod("UndoToolStripMenuItem_Click", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim Alike As New List(Of Boolean)
+        For Each Reopen As Boolean In {False, True}
+            Dim Tracks As clsTrackObject = TestWell.Build(1000, 1030)
+            Dim Tree As New frmTreeView
+            Tree.AllTrackData = Tracks
+            Tree.Show()
+            Tree.btnAddTrack.PerformClick()
+            If Reopen Then
+                ' Edit > Layout gives the layout the log each time it opens.
+                Tree.AllTrackData = Tracks
+            Else
+                ' Opening the new track's properties adds a snapshot to undo, which is undone first.
+                Tree.TreeView1.SelectedNode = Tree.TreeView1.Nodes(Tree.TreeView1.Nodes.Count - 1)
+                Tree.PropertiesToolStripMenuItem.PerformClick()
+                Undo.Invoke(Tree, {Nothing, Nothing})
+            End If
+            Undo.Invoke(Tree, {Nothing, Nothing})
+            Dim Model As clsTrackObject = CType(GetType(frmTreeView).GetField("m_AllTracks", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Tree), clsTrackObject)
+            Alike.Add(Model.AllTrackItems.Count(Function(t) t IsNot Nothing) = Tree.TreeView1.Nodes.Count)
+            Tree.Dispose()
+        Next
+        Answer.Dispose()
+        Global.PelleDex.My.MyProject.Forms.frmTrackProperties = Nothing
+
+        Assert.Equal({True, True}, Alike)
+    End Sub
+
     <Fact>
     Public Sub DeleteRangeErasesTheTickedCurveFromStartToEndRow()
         Dim Gas As clsDataCurve = Nothing
@@ -167,6 +236,21 @@ Public Class CurveToolTests
         Column.txtValue13.Text = "7"
         WithDefaultMain(AddressOf Edit.btnOK.PerformClick)
         Assert.Equal(7.0, Gas.Item(1012))
+    End Sub
+
+    <Fact>
+    Public Sub EditDataTakesAListClickAndAResolutionBeforeAnyCurveIsTicked()
+        Dim Edit As New frmMultipleEdits
+        Edit.DPIx = 96
+        Edit.Let_AllTracks(TestWell.Build(1000, 1030, 0.3))
+        Edit.Show()
+        ' A click in the list that ticks nothing, then 1 point per line, 30 hundredths on this log.
+        GetType(frmMultipleEdits).GetMethod("chkItemsToEdit_MouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Edit, {Nothing, Nothing})
+        Edit.cmbDataResolution.SelectedIndex = 0
+        Dim Position As Integer = Edit.ScrlData.Value
+        Edit.Dispose()
+
+        Assert.Equal(10000, Position)
     End Sub
 
     <Fact>
