@@ -117,6 +117,12 @@ Public Class PrintTests
     End Sub
 
     <Fact>
+    Public Sub AScaleTypedWithoutTheRatioPrintsAtThatScale()
+        ' As "1:1200", the log fits on the last header page.
+        Assert.Equal(3, Print(Dir & "well.bin", Sub(o) o.cmbScales.Text = "1200").Count)
+    End Sub
+
+    <Fact>
     Public Sub CreateTiffWritesEachPageBesideTheWell()
         Dim Pages = Print(Dir & "well.bin", Sub(o) o.chkCreateTiff.Checked = True)
         For i As Integer = 1 To Pages.Count
