@@ -190,6 +190,23 @@ Public Class WellFileTests
     End Sub
 
     <Fact>
+    Public Sub OKInTheFileListTakesTheHighlightedFile()
+        ' The list is shown again after a.bin was picked; b.bin is highlighted with the arrow keys.
+        Dim Pick As New frmSelectFileToOpen
+        Dim Files As New Collection
+        Files.Add(Dir & "a.bin")
+        Files.Add(Dir & "b.bin")
+        Pick.SelectedFile = "a.bin"
+        Pick.AllFiles = Files
+        Pick.Show()
+        Pick.lstFiles.SelectedIndex = 1
+        Pick.btnOK.PerformClick()
+        Pick.Dispose()
+
+        Assert.Equal("b.bin", Pick.SelectedFile)
+    End Sub
+
+    <Fact>
     Public Sub ClosingTheProgramSavesTheWellToItsFile()
         Run("SaveWell", Dir & "well.zip")
         TestWell.Curve(Tracks, "GAS").Item(1005.0) = 77.0
