@@ -35,6 +35,14 @@ Public Class ShorthandTests
     End Sub
 
     <Fact>
+    Public Sub CopyToClipboardBeforeAnyConversionDoesNotFail()
+        Dim Voice As New frmNaturalLanguageInterface
+        Voice.Show()
+        Voice.btnCopyToClipboard.PerformClick()
+        Voice.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub AutoTestFillsEachLithologyIntoItsHalfSteps()
         AutoTest("1000-1002 Sandstone: fine grained, Shale: grey" & vbCrLf & "1010-1011 Limestone: cryptocrystalline")
         Dim Litho As clsDataCurve = TestWell.Curve(Tracks, "Lithology")
