@@ -163,6 +163,21 @@ Public Class RenderTests
     End Sub
 
     <Fact>
+    Public Sub ArrowKeepsItsColourWhenTheColourDialogIsCancelled()
+        Dim Props As New frmArrowProperties
+        Props.ArrowProperties = New clsArrowItem With {.ArrowColor = Color.Blue}
+        Props.Show()
+        Dim Cancel As Timer = TestWell.DialogAnswerer(New List(Of String), Sub(f) f.Close())
+        Cancel.Start()
+        Props.btnColor.PerformClick()
+        Cancel.Dispose()
+        Dim Colour As Color = Props.ArrowProperties.ArrowColor
+        Props.Dispose()
+
+        Assert.Equal(Color.Blue.ToArgb, Colour.ToArgb)
+    End Sub
+
+    <Fact>
     Public Sub ArrowIsDrawnBetweenItsEndsAndPickedByItsRegion()
         Dim Tracks As clsTrackObject = Well()
         Dim Track As clsTrackItem = TestWell.Curve(Tracks, "GAS").Track
