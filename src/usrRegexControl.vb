@@ -132,6 +132,7 @@ Public Class usrRegexControl
         If e.KeyCode = Keys.Back Or e.KeyCode = Keys.Delete Then
             If txtNumber.SelectionLength > 0 Then
                 txtNumber.SelectedText = ""
+                e.Handled = True
                 Exit Sub
             Else
                 If txtNumber.Text.Trim = "" Then Exit Sub
