@@ -128,20 +128,21 @@ Public Class usrRegexControlEX
 
         If e.KeyCode = Keys.Back Or e.KeyCode = Keys.Delete Then
             e.SuppressKeyPress = True
-            ' Both keys remove the one character before the caret, and any selection is ignored.
-            ' Nothing happens at caret 0. Example: "123" with the caret at 2 becomes "13" with the
-            ' caret at 1, if "13" matches.
+            ' Backspace removes the one character before the caret and Delete the one after it, and
+            ' any selection is ignored. Example: Backspace on "123" with the caret at 2 gives "13"
+            ' with the caret at 1, if "13" matches.
             Dim delstart As Integer = txtNumber.SelectionStart
-            If txtNumber.Text.Length > 0 And delstart > 0 Then
+            If e.KeyCode = Keys.Delete Then delstart += 1
+            If txtNumber.Text.Length >= delstart And delstart > 0 Then
                 Dim s As String = txtNumber.Text.Substring(0, delstart - 1) & txtNumber.Text.Substring(delstart)
                 If myRegEx Is Nothing = False Then
                     If myRegEx.IsMatch(s) Then
                         txtNumber.Text = s
                         UpdateStatus(s)
                     Else
-                        ' A deletion that would break the pattern is refused. This increment
-                        ' cancels the decrement below, so the caret stays where it was.
-                        delstart += 1
+                        ' A deletion that would break the pattern is refused. This cancels the
+                        ' decrement below, so the caret stays where it was.
+                        delstart = txtNumber.SelectionStart + 1
                     End If
                 Else
                     txtNumber.Text = s
