@@ -155,8 +155,8 @@ Public Class usrRegexControlEX
 
     Private Sub txtNumber_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNumber.KeyPress
         Dim insStart As Integer = txtNumber.SelectionStart
-        ' The key is tested at the caret position; selected text is counted as if it stayed.
-        Dim s As String = txtNumber.Text.Insert(insStart, e.KeyChar)
+        ' The key is tested at the caret position, replacing any selection.
+        Dim s As String = txtNumber.Text.Remove(insStart, txtNumber.SelectionLength).Insert(insStart, e.KeyChar)
 
         If myRegEx Is Nothing Then
             e.Handled = True
