@@ -151,12 +151,12 @@ Module ModTextEntry
                 ' the height from it.
                 item.Height = area * Canvas.DPIy / 96 / trackWidth * Canvas.DPIy / 96
 
-            ElseIf item.Left + w * ln > (trackLft * Canvas.DPIx * Zoom) + trackWidth Then
+            ElseIf item.Left + w * ln > ((trackLft - HScrollValue * 0.1) * Canvas.DPIx * Zoom) + trackWidth Then
 
                 ' A box that would pass the track's right edge is cut to end 10 px short of it. It
                 ' is never narrower than half an inch, and its height grows to keep the area.
                 item.Width = _
-                    trackLft * Canvas.DPIx * Zoom + trackWidth - item.Left - 10
+                    (trackLft - HScrollValue * 0.1) * Canvas.DPIx * Zoom + trackWidth - item.Left - 10
                 If item.Width <= 0.5 * Canvas.DPIx Then
                     item.Width = 0.5 * Canvas.DPIx
                 End If
