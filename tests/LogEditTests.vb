@@ -225,6 +225,54 @@ Public Class LogEditTests
         Global.PelleDex.My.MyProject.Forms.frmEnterDepthRange = Nothing
     End Sub
 
+    ''' <summary>
+    ''' A centered 60 x 30 note 0.2 in into the wide track at 1010, drawn at 200% with the view
+    ''' scrolled by HScroll tenths of an inch.
+    ''' </summary>
+    Private Function WideNoteLabel(ByVal Pict As PictureBox, ByVal HScroll As Integer) As Label
+        Dim Notes As New clsTextObject
+        Wide.Item("objText") = Notes
+        Dim Note As New clsTextItem
+        Notes.Add(Note)
+        Note.Item("Depth") = 1010.0
+        Note.Item("Left") = 0.2
+        Note.Item("Width") = 60
+        Note.Item("Height") = 30
+        Note.Item("Text") = "Gas show"
+        Note.Item("Interval") = ""
+        Note.Item("Font") = New Font("Arial", 8)
+        Note.Item("Color") = Color.Black
+        Note.Item("Justify") = HorizontalAlignment.Center
+        ModTextEntry.UpdateScreen(New clsGraphicOutput(Graphics.FromImage(New Bitmap(10, 10))), Pict, Nothing, 1000, HScroll, 2, Wide, Nothing)
+        Return CType(Pict.Controls(0), Label)
+    End Function
+
+    <Fact>
+    Public Sub NoteEditedAtDoubleZoomKeepsItsSizeAndCenteredTextShowsCentered()
+        Dim Pict As New PictureBox With {.Width = 1200, .Height = 600}
+        Dim Item As Label = WideNoteLabel(Pict, 0)
+        Dim Note As clsTextItem = CType(Item.Tag, clsLabelClass).TextItem
+        Assert.Equal(ContentAlignment.TopCenter, Item.TextAlign)
+        Dim Editor As New TextBox With {.Multiline = True}
+        ModTextEntry.LabelDoubleClick(Item, EventArgs.Empty, Editor, Pict, 1000, 0, 2)
+        ModTextEntry.StoreTextBox(Pict, Editor.Font, 1000, 0, Editor, Wide, 2, 96, 96)
+        Assert.Equal({60, 30}, {CInt(Note.Item("Width")), CInt(Note.Item("Height"))})
+        Assert.Equal(1010.0, CDbl(Note.Item("Depth")))
+    End Sub
+
+    <Fact>
+    Public Sub NoteDragsInsideItsTrackWhenZoomedAndScrolled()
+        ' Scrolled 5 in at 200%, the wide track spans 912-1200 px and the 120 px note starts at 950.
+        Dim Pict As New PictureBox With {.Width = 1200, .Height = 600}
+        Dim Item As Label = WideNoteLabel(Pict, 50)
+        Dim Raise As Action(Of String, Integer) = Sub(Name, X) GetType(Label).GetMethod(Name, Flags).Invoke(Item, {New MouseEventArgs(MouseButtons.Left, 1, X, 5, 0)})
+        Raise("OnMouseDown", 10)
+        Raise("OnMouseMove", 30)
+        Raise("OnMouseUp", 30)
+        Assert.Equal(970, Item.Left)
+        Assert.Equal(0.3, CDbl(CType(Item.Tag, clsLabelClass).TextItem.Item("Left")), 2)
+    End Sub
+
     <Fact>
     Public Sub StoreImageKeepsImagesOnTextTracksOnlyAndTheyShowWhenZoomedOut()
         Dim Pict As New PictureBox With {.Height = 480}
