@@ -74,4 +74,25 @@ Public Class HeaderTests
         ' Printing reads the wireline company per run, as txtRunCompany1 ... 20.
         Assert.Equal("Wireline Co", Header.Item("txtRunCompany1"))
     End Sub
+
+    <Fact>
+    Public Sub NumberFieldDeletesForwardAndTypesOverASelection()
+        Dim frm As frmWellHeader = OpenEditor(New clsGPXHeader)
+        Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim Box As TextBox = CType(GetType(usrRegexControl).GetProperty("txtNumber", Flags).GetValue(frm.UsrRegexControl21), TextBox)
+        ' A key as the window system delivers it: &H100 key down, &H102 the typed character.
+        Dim Send As Action(Of Integer, Integer) = Sub(Msg, Param) GetType(TextBox).GetMethod("WndProc", Flags).Invoke(Box, {Message.Create(Box.Handle, Msg, New IntPtr(Param), IntPtr.Zero)})
+        frm.UsrRegexControl21.Text = "1500"
+        Box.Select(1, 0)
+        Send(&H100, Keys.Delete)
+        Assert.Equal("100", Box.Text)
+        Box.Select(1, 1)
+        Send(&H100, Keys.Delete)
+        Assert.Equal("10", Box.Text)
+        frm.UsrRegexControl21.Text = "0"
+        Box.Select(0, 1)
+        Send(&H102, AscW("7"c))
+        Assert.Equal("7", Box.Text)
+        frm.btnCancel.PerformClick()
+    End Sub
 End Class
