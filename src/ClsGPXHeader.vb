@@ -116,7 +116,7 @@ Public Class ClsGeologFormationRecord
                     MatchCounter.Add(itemKey.ToString.ToUpper.Trim, itemCount)
                 End If
                 st = "(?<" + Regex.Replace(Regex.Replace(itemKey.Trim, "\W", ""), "^(?=\d)", "_") + itemCount.ToString.Trim() + ">" + _
-                     GotMatch.Replace(itemKey, Pattern1) + ")"
+                     GotMatch.Replace(Regex.Escape(itemKey), Pattern1) + ")"
                 m_MatchString &= st & "\s*"
             End If
         Next
