@@ -16,4 +16,10 @@ Public Class FormationTests
                       "Suggested solution=Belly River Group abbrev=BLRV",
                       "Suggested solution=Mannville Group abbrev=MNVL"}, Answers.ToArray)
     End Sub
+
+    <Fact>
+    Public Sub AFormationNameWithAPlusSignGivesAValidSearchPattern()
+        Dim Formation As New ClsGeologFormationRecord
+        Assert.Null(Record.Exception(Sub() Formation.FormationLongHand = "Upper + Lower Mannville"))
+    End Sub
 End Class
