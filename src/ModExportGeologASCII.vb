@@ -189,8 +189,8 @@ Module ModExportGeologASCII
         Next
     End Sub
     ''' <summary>
-    ''' Folds a comment onto one data line. Tabs and CR+LF pairs become the literal text \t and \n,
-    ''' and double quotes become single quotes. A lone CR or LF is left as it is.
+    ''' Folds a comment onto one data line. Tabs become the literal text \t, CR+LF pairs and lone
+    ''' CR or LF become \n, and double quotes become single quotes.
     ''' </summary>
     Private Function CreateOneLine(ByVal arg As String) As String
         arg = arg.Replace(vbTab, "\t")
@@ -198,6 +198,7 @@ Module ModExportGeologASCII
 
         Dim tmp As String
         tmp = arg.Replace(vbCrLf, "\n")
+        tmp = tmp.Replace(vbCr, "\n").Replace(vbLf, "\n")
 
         Return tmp
     End Function
