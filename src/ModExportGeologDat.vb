@@ -334,9 +334,9 @@ Module ModExportGeologDAT
         Next
     End Sub
     Private Function CreateOneLine(ByVal arg As String) As String
-        ' Only CR LF pairs become a literal \n, which keeps a note on one DAT line. A lone CR or
-        ' LF passes through unchanged.
+        ' CR LF pairs and lone CR or LF become a literal \n, which keeps a note on one DAT line.
         Dim ret As String = arg.Replace(vbCrLf, "\n")
+        ret = ret.Replace(vbCr, "\n").Replace(vbLf, "\n")
         Return ret
     End Function
     Private Sub CreateAccessorySection(ByVal Database As clsDataCurve, ByVal StepSize As Double)
