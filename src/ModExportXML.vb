@@ -17,7 +17,7 @@ Module ModExportXML
     Private XMLPointsPerLine As Int32
     Private XMLComment As String = "<!--"
     Private XMLEndComment As String = "-->"
-    Private XMLOpenHeader As String = "<?xml version='1.0'  standalone='yes' ?>"
+    Private XMLOpenHeader As String = "<?xml version='1.0' encoding='" & Encoding.Default.WebName & "' standalone='yes' ?>"
     ''' <summary>
     ''' Every key must be upper case because HashTableField uppercases the incoming code before the
     ''' lookup, so a key with a lower-case letter could never match. Clearing first leaves exactly
