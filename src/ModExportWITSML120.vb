@@ -109,7 +109,7 @@ Module ModExportWITSML120
         ' repainting.
         System.Windows.Forms.Application.DoEvents()
         ' Append is False in every call here, so an existing file is replaced.
-        SW = New System.IO.StreamWriter(FileName, Append, System.Text.Encoding.Default, 1000000) 'create streamwriter with large buffer (1000000)
+        SW = New System.IO.StreamWriter(FileName, Append, System.Text.Encoding.UTF8, 1000000) 'create streamwriter with large buffer (1000000)
         SW.Write(Data)
         SW.Flush()
         SW.Close()
