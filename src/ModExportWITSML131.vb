@@ -110,7 +110,7 @@ Module ModExportWITSML131
 		Application.DoEvents()
 		' Append is always False here, so each write replaces the whole file. The buffer is one
 		' million characters.
-		ofile = New IO.StreamWriter(FileName, Append, System.Text.Encoding.Default, 1000000)
+		ofile = New IO.StreamWriter(FileName, Append, System.Text.Encoding.UTF8, 1000000)
 		ofile.Write(Data)
 		ofile.Flush()
 		ofile.Close()
