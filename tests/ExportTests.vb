@@ -63,6 +63,13 @@ Public Class ExportTests
         Return {Rop, Gas}
     End Function
 
+    Private Function TextAt(ByVal Depth As Double) As clsTextItem
+        For Each t As clsTrackItem In Tracks.AllTrackItems
+            If t IsNot Nothing AndAlso t.Name = "Description" Then Return CType(t.Item("objText"), clsTextObject).RenderToLabel(Depth, Depth)(0)
+        Next
+        Return Nothing
+    End Function
+
     Private Function Xml(ByVal File As String) As XmlDocument
         Dim doc As New XmlDocument
         doc.Load(Dir & File)
@@ -133,6 +140,28 @@ Public Class ExportTests
     End Sub
 
     <Fact>
+    Public Sub ExportToAChosenFolderTypedWithASpaceWritesThere()
+        Dim Done = RunExport(Dir & "acme7.bin",
+            Sub(f As Form)
+                If TypeOf f Is frmExportWizardPage1 Then
+                    Dim p As frmExportWizardPage1 = f
+                    p.chkDatabases.SetItemChecked(p.chkDatabases.Items.IndexOf("LAS 2.0"), True)
+                    p.btnNext.PerformClick()
+                ElseIf TypeOf f Is frmExportWizardPage2 Then
+                    Dim p As frmExportWizardPage2 = f
+                    p.chkCurvesToExport.SetItemChecked(0, True)
+                    p.Button1.PerformClick()
+                ElseIf TypeOf f Is frmExportWizardPage3 Then
+                    Dim p As frmExportWizardPage3 = f
+                    p.txtFilePath.Text = " " & Dir & "chosen/"
+                    p.btnOK.PerformClick()
+                End If
+            End Sub)
+        Assert.Equal({"Done"}, Done)
+        Assert.True(File.Exists(Dir & "chosen/acme7.LAS"))
+    End Sub
+
+    <Fact>
     Public Sub ExportOfAWellNeverSavedIsRefusedBeforeTheWizard()
         Dim Pages As New List(Of Form)
         Dim Refused = RunExport("", Sub(f As Form) Pages.Add(f))
@@ -149,6 +178,13 @@ Public Class ExportTests
         Assert.Contains("100/07-12-045-03W5/00", Rtf)
         Assert.Contains("K.B. 845.2m", Rtf)
         Assert.Contains("1020m", Rtf)
+    End Sub
+
+    <Fact>
+    Public Sub SynopsisPutsTheAfeNumberBesideItsLabel()
+        Header.Add("txtAFE", "AFE-2291")
+        ModExportSynopsis.ExportSynopsis(Dir.TrimEnd("/"c), Header, "acme7", "")
+        Assert.Contains("AFE NUMBER\b0               AFE-2291", File.ReadAllText(Dir & "ExportData/acme7_Synopsis.rtf"))
     End Sub
 
     <Fact>
@@ -169,6 +205,22 @@ Public Class ExportTests
         Assert.Contains("1011.00" & vbTab & "25.00" & vbTab & "65.00" & vbTab & """LS M""", Las3)
         ModExportLAS.LAS3 = False
         ModExportLAS.LASProject = Nothing
+    End Sub
+
+    <Fact>
+    Public Sub Las3TakesTwelveTextTracksAndKeepsALineFeedInsideItsRow()
+        Dim Left As Double = 12
+        For k As Integer = 1 To 11
+            TestWell.AddTrack(Tracks, "Notes" & k, New clsDrawTextColumn, 2, 10, Left)
+        Next
+        TextAt(1003.0).Item("Text") = "SS: lt gy" & vbLf & "f-m gr"
+        ModExportLAS.LAS3 = True
+        ModExportLAS.LASProject = Tracks
+        Dim Las3 As String = CreateLAS3Header(Header, Curves, 2) & CreateLASData(Header, Curves, 2)
+        ModExportLAS.LAS3 = False
+        ModExportLAS.LASProject = Nothing
+        Assert.Contains("NOTES11TXT.", Las3)
+        Assert.Matches("1003.50" & vbTab & "[^\r\n]*""SS: lt gy\\rf-m gr""[^\r\n]*\r\n1004.00", Las3)
     End Sub
 
     <Fact>
@@ -234,6 +286,20 @@ Public Class ExportTests
         ' end of the first belongs to that export only.
         ExportGeologDAT(Dir & "d_", Dir & "ExportData/d_", Header, Litho, Curves, Tracks.AllTrackItems, 1, 2)
         Assert.Matches("4408   Lithology RANGE[^\r\n]*" & Environment.NewLine & "   1000.00   CHOICE_DATUM   4408      1000.00   1000.50   1218" & Environment.NewLine, File.ReadAllText(Dir & "d_Well.dat"))
+    End Sub
+
+    <Fact>
+    Public Sub GeologAsciiClosesAccessoriesAtTheBottomAndKeepsEachRowOnOneLine()
+        ModAccessories.UpdateAccessories(Litho.Item(1020.0), 0.1, 1020.2, 0, 1, 1, "mica")
+        Litho.Item(1000.0).Item("Sort") = ""
+        TextAt(1003.0).Item("Text") = "SS: lt gy" & vbLf & "f-m gr"
+        ExportGEOLOGAscii("UWI-1", "7-12-45-3 W5M", Dir & "a_", Dir & "ExportData/a_", Litho, Curves, Tracks.AllTrackItems, 1, 2)
+        Dim Gasc As String = File.ReadAllText(Dir & "a_Well.gasc")
+        Assert.Contains("1020.00  1021.00 'M' 12.5", Gasc)
+        Assert.Contains("1000.00  1000.50 'SS' -  'R' '' 'G' -", Gasc)
+        Assert.Contains("1003.0  1006.0  'SS: lt gy\nf-m gr'", Gasc)
+        ExportGeologDAT(Dir & "d_", Dir & "ExportData/d_", Header, Litho, Curves, Tracks.AllTrackItems, 1, 2)
+        Assert.Contains("SS: lt gy\nf-m gr", File.ReadAllText(Dir & "d_Well.dat"))
     End Sub
 
     <Fact>
