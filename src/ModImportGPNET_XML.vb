@@ -275,6 +275,7 @@ Module ModImportGPNet_XML
         Dim aTextObject As clsTextObject
         Dim jmax As Integer
         Dim expander As New Label
+        Dim ExpanderFont As Font = Nothing
         Dim TotalStyle As FontStyle = FontStyle.Regular
         Dim TableDepthRange() As DataRow = Nothing
 
@@ -415,6 +416,8 @@ Module ModImportGPNet_XML
                 Else
                     expander.Font = New Font("Arial", CSng(Fontsize), TotalStyle)
                 End If
+                If ExpanderFont IsNot Nothing Then ExpanderFont.Dispose()
+                ExpanderFont = expander.Font
 
                 ' The measured text always starts with a space and includes the interval, but the
                 ' stored Text holds only aLabelText.
@@ -486,6 +489,8 @@ Module ModImportGPNet_XML
             End If
 
         Loop
+        expander.Dispose()
+        If ExpanderFont IsNot Nothing Then ExpanderFont.Dispose()
 
     End Sub
 
