@@ -365,7 +365,7 @@ Module ModImportGP_XML
             Return 0
         Else
             If (IsNumeric(arg)) Then
-                Return Integer.Parse(arg)
+                Return CInt(CDbl(arg))
             Else
                 Return 0
             End If
