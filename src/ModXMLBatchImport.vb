@@ -868,14 +868,14 @@ Module ModXMLBatchImport
 
     ''' <summary>
     ''' In Visual Basic an empty string equals Nothing, so "" also returns 0. IsNumeric accepts
-    ''' "3.5", which Integer.Parse then rejects with a FormatException.
+    ''' "3.5", which is read as a Double and rounded to a whole number.
     ''' </summary>
     Private Function ParseField(ByVal arg As String) As Integer
         If arg = Nothing Then
             Return 0
         Else
             If IsNumeric(arg) Then
-                Return Integer.Parse(arg)
+                Return CInt(CDbl(arg))
             Else
                 Return 0
             End If
