@@ -379,7 +379,7 @@ Module ModImportASCII
 
                 LineParts = Lines(ii).Split(DelimitChars, System.StringSplitOptions.RemoveEmptyEntries)
                 Index = UBound(LineParts)
-                If IsNumeric(LineParts(Fields(0) - 1)) Then
+                If Fields(0) - 1 <= Index AndAlso IsNumeric(LineParts(Fields(0) - 1)) Then
 
                     ss = ""
 
