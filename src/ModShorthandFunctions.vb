@@ -334,7 +334,7 @@ Partial Module ModShorthandFunctions
                     ' The key is the short form (first field) and the value is the long form
                     ' (second field). The first line for a key wins. Malformed lines are skipped
                     ' without a message.
-                    If Not Dictionary.ContainsKey(LineArray(0).Trim) Then Dictionary.Add(LineArray(0).Trim, LineArray(1).Trim)
+                    If LineArray.Length > 1 AndAlso Not Dictionary.ContainsKey(LineArray(0).Trim) Then Dictionary.Add(LineArray(0).Trim, LineArray(1).Trim)
 
                 Catch ex As FileIO.MalformedLineException
                     LineError = ex
