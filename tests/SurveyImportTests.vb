@@ -31,13 +31,15 @@ Public Class SurveyImportTests
     End Sub
 
     Private Sub Import(ByVal Tracks As clsTrackObject, ByVal WellFile As String)
-        ' Every question the import asks (continue without a well file, save it, Save As) is
-        ' answered Yes, as a user would.
+        ' Every question the import asks (continue without a well file, save it, replace it) is
+        ' answered Yes and Save As is left by its Save button, as a user would; Mono counts a file
+        ' dialog closed any other way as cancelled. Only the topmost dialog is answered, and Save is
+        ' pressed after the tick so the timer can answer the question whether to replace the file.
         Dim Answer As New Timer With {.Interval = 100}
         AddHandler Answer.Tick, Sub()
-                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                                        If f.Modal Then f.DialogResult = DialogResult.Yes
-                                    Next
+                                    Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(o) o.Modal)
+                                    If f Is Nothing Then Return
+                                    If f.Controls.OfType(Of ListView).Any Then f.BeginInvoke(New MethodInvoker(AddressOf f.AcceptButton.PerformClick)) Else f.DialogResult = DialogResult.Yes
                                 End Sub
         Answer.Start()
         ImportSurvey(Tracks, DescriptionTrack(Tracks), Columns, Survey, " " & vbTab, New ProgressBar, WellFile)
