@@ -30,7 +30,14 @@ Public Class SurveyImportTests
         Assert.Equal(3, Labels(Tracks).Length)
     End Sub
 
-    Private Sub Import(ByVal Tracks As clsTrackObject, ByVal WellFile As String)
+    <Fact>
+    Public Sub ASurveyRowWithAMissingReadingStillBecomesALabel()
+        Dim Tracks As clsTrackObject = TestWell.Build(1000, 1100)
+        Import(Tracks, "", Survey & "1090 n/a 60.0 1089.6" & vbCrLf)
+        Assert.Equal("1090.00MD 60.00AZI 1089.60TVD ", Labels(Tracks).Last)
+    End Sub
+
+    Private Sub Import(ByVal Tracks As clsTrackObject, ByVal WellFile As String, Optional ByVal Rows As String = Survey)
         ' Every question the import asks (continue without a well file, save it, replace it) is
         ' answered Yes and Save As is left by its Save button, as a user would; Mono counts a file
         ' dialog closed any other way as cancelled. Only the topmost dialog is answered, and Save is
@@ -42,7 +49,7 @@ Public Class SurveyImportTests
                                     If f.Controls.OfType(Of ListView).Any Then f.BeginInvoke(New MethodInvoker(AddressOf f.AcceptButton.PerformClick)) Else f.DialogResult = DialogResult.Yes
                                 End Sub
         Answer.Start()
-        ImportSurvey(Tracks, DescriptionTrack(Tracks), Columns, Survey, " " & vbTab, New ProgressBar, WellFile)
+        ImportSurvey(Tracks, DescriptionTrack(Tracks), Columns, Rows, " " & vbTab, New ProgressBar, WellFile)
         Answer.Dispose()
         PelleDex.My.MyProject.Forms.frmImportSurvey = Nothing
     End Sub
