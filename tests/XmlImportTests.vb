@@ -154,6 +154,33 @@ Public Class XmlImportTests
         AssertWrapped(Track(Target, "Description"))
     End Sub
 
+    <Fact>
+    Public Sub GpAndGpnetXmlReadADecimalGrainSizeAndABlankFontSize()
+        Dim Xml = <GP_XML>
+                      <WELL_DATA><Depth>1002</Depth><Up_lith_ID>3</Up_lith_ID><Lo_lith_ID/><Up_Ac1/><Up_Ac2/><Up_Ac3/><Lo_Ac1/><Lo_Ac2/><Lo_Ac3/><Sn_Index/>
+                          <Up_Grn_Sz>2.6</Up_Grn_Sz><Lo_Grn_Sz/><Up_Prcnt_Por>60.0</Up_Prcnt_Por><Lo_Prcnt_Por/><OS_ID/><Por_Type_ID/><RND_ID/><SRT_ID/></WELL_DATA>
+                  </GP_XML>
+        Xml.Save(File)
+        Answering(New Dictionary(Of String, String), Sub() ModImportGP_XML.ReadGPXML(File, Target.AllDataCurves, Target.AllTrackItems, TargetHeader))
+        Dim Litho As clsDataCurve = TestWell.Curve(Target, "Lithology")
+        Assert.Equal({3, 60}, {CInt(Litho(1002)("Ugrnsz")), CInt(Litho(1002)("UPerPor"))})
+
+        ' A GPNETXML export whose grain size and font size were edited by hand.
+        Dim Source As clsTrackObject = TestWell.Build(1000, 1020)
+        ModLithologies.UpdateLithology(TestWell.Curve(Source, "Lithology")(1004), 1004.2, 1, "Sandstone")
+        Dim Text As New clsTextObject
+        Track(Source, "Description").Item("objText") = Text
+        Dim Item As New clsTextItem
+        Item("Text") = "SS: lt gy"
+        Item("Depth") = 1003.0
+        Text.Add(Item)
+        Dim Exported As String = System.Text.RegularExpressions.Regex.Replace(Source.ExportXMLData(vbTab), "<Ugrnsz>[^<]*<", "<Ugrnsz>2.6<")
+        IO.File.WriteAllText(File, "<GPNETXML>" & System.Text.RegularExpressions.Regex.Replace(Exported, "<FONTSIZE>[^<]*<", "<FONTSIZE><") & "</GPNETXML>")
+        Answering(New Dictionary(Of String, String) From {{"DESCRIPTION_TEXTRECORD", "Description"}}, Sub() ModImportGPNet_XML.ReadGPNETXML(File, Target.AllDataCurves, Target.AllTrackItems, TargetHeader))
+        Assert.Equal(3, CInt(Litho(1004)("Ugrnsz")))
+        Assert.Equal({"1003 SS: lt gy"}, Texts(Target))
+    End Sub
+
     ''' <summary>
     ''' A GP_XML file for File > Batch XML Import with the given header rows, a description and a
     ''' GAS reading for the template's GAS curve.
