@@ -76,4 +76,30 @@ Public Class ImportTests
         Assert.Equal(-999.25, Gas(1005))
         Assert.Null(Gas(999))
     End Sub
+
+    <Fact>
+    Public Sub AsciiLineWithoutTheDepthColumnIsSkipped()
+        Dim Tracks As clsTrackObject = TestWell.Build(1000, 1020)
+        Dim Gas As clsDataCurve = TestWell.Curve(Tracks, "GAS")
+        Dim File As String = IO.Path.GetTempFileName
+        ' Gas in column 1, depth in column 2; the remark line has one column only.
+        IO.File.WriteAllText(File, "5 1003" & vbLf & "Remarks" & vbLf & "6 1004" & vbLf)
+        Try
+            ModImportASCII.ImportASCII({Gas}, {1}, 2, 1, File)
+        Finally
+            IO.File.Delete(File)
+            PelleDex.My.MyProject.Forms.frmImportAscii = Nothing
+        End Try
+        Assert.Equal({5.0, 6.0}, {Gas(1003), Gas(1004)})
+    End Sub
+
+    <Fact>
+    Public Sub LasCurveDraggedOntoTheColumnListBeforeAFileIsLoadedIsRefused()
+        Using Form As New frmImportLAS With {.AllTracks = TestWell.Build(1000, 1020)}
+            Form.Show()
+            Dim Drag As New DragEventArgs(New DataObject(New ArrayList(Form.lstGPVariables.Items)), 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move)
+            GetType(Control).GetMethod("OnDragOver", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Form.lstLASVariables, {Drag})
+            Assert.Equal(DragDropEffects.None, Drag.Effect)
+        End Using
+    End Sub
 End Class
