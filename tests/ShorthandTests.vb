@@ -85,4 +85,19 @@ Public Class ShorthandTests
         IO.File.Delete(OutputFile)
         IO.File.Delete(SaveCopy)
     End Sub
+
+    <Fact>
+    Public Sub DictionaryEditorListsTheEntriesAfterALineWithoutAComma()
+        Dim Dic As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GP.dic")
+        Dim Shipped() As Byte = IO.File.ReadAllBytes(Dic)
+        IO.File.WriteAllText(Dic, "ss,sandstone" & vbCrLf & "sltst" & vbCrLf & "sh,shale" & vbCrLf)
+        Try
+            Using frm As New frmDictionary
+                frm.Show()
+                Assert.Equal({"sh,shale", "ss,sandstone"}, frm.ListBox1.Items.Cast(Of String).ToArray)
+            End Using
+        Finally
+            IO.File.WriteAllBytes(Dic, Shipped)
+        End Try
+    End Sub
 End Class
