@@ -410,11 +410,11 @@ Module ModExportXML
                 TableName = (XMLName(Curve.DataName.Replace(" ", "_")) & TableTag).ToUpper
                 RecName = (XMLName(Curve.DataName.Replace(" ", "_")) & RecTag).ToUpper
                 txtData.AppendLine(Indent & "<" & TableName & ">")
-                Curve.FindDepthLimits(MinWellDepth, MaxWellDepth)
+                Curve.FindDepthLimits(MaxWellDepth, MinWellDepth)
                 ' The step and end value are fixed when the loop starts. With a positive step the
                 ' loop only runs while Temp is not above the end value, so rows are written only
-                ' when the step's sign carries MaxWellDepth toward MinWellDepth.
-                For Temp = MaxWellDepth To MinWellDepth Step SuperStepSize
+                ' when the step's sign carries MinWellDepth toward MaxWellDepth.
+                For Temp = MinWellDepth To MaxWellDepth Step SuperStepSize
                     ' Each row reads the window from TopDepth up to just past Temp. Example: a
                     ' well step of 0.1 and 2 points per line give Fact 5, so TopDepth = Temp -
                     ' 0.04 and BaseDepth = Temp + 0.0005.
@@ -531,11 +531,11 @@ Module ModExportXML
         Dim Litho As clsLithoData
         Dim WellStepSize As Double
         WellStepSize = XMLHeader.Item("hdrWellStepSize")
-        Data.FindDepthLimits(MinWellDepth, MaxWellDepth)
+        Data.FindDepthLimits(MaxWellDepth, MinWellDepth)
         txtData.AppendLine(Indent & "<LITHOLOGY_TABLE>")
         ' This steps by the full well step, not the sub-step used for curves, so there is at most
         ' one record per well step. The same loop-direction rule as for the curve rows applies.
-        For Temp = MaxWellDepth To MinWellDepth Step WellStepSize
+        For Temp = MinWellDepth To MaxWellDepth Step WellStepSize
             ' Depths the curve does not hold are skipped.
             If Data.ContainsDepth(Temp) Then
                 Litho = Data(Temp)
