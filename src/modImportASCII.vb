@@ -228,7 +228,7 @@ Module ModImportASCII
 
         Dim XRange As Word.Range
         Dim AllRange As Word.Range
-        Dim gawk As Boolean
+        Dim WordStarted As Boolean
         Dim DelimitList() As String = {" ", vbNewLine, " ", " "}
         Dim ss As String
         Dim ActiveLines() As clsTextItem = Nothing
@@ -275,17 +275,17 @@ Module ModImportASCII
         ' The existing labels for depths 0 to 99999 are fetched for the duplicate check.
         ActiveLines = cText.RenderToLabel(0, 99999)
 
-        gawk = True
+        WordStarted = True
 
-        ' If Word cannot start, gawk is False and the import goes on as labels only.
+        ' If Word cannot start, WordStarted is False and the import goes on as labels only.
         Try
             WordApp = New Word.Application
         Catch ex As Exception
-            gawk = False
+            WordStarted = False
             WellFile = ""
         End Try
 
-        If gawk Then
+        If WordStarted Then
             If WellFile Is Nothing Then
                 WellFile = ""
             Else
@@ -446,12 +446,12 @@ Module ModImportASCII
             ii = ii + 1
         Loop
 
-        If WellFile.Trim <> "" And gawk Then
+        If WellFile.Trim <> "" And WordStarted Then
 
             ' The rows are pasted through the clipboard, which replaces whatever the clipboard
             ' held.
             My.Computer.Clipboard.SetText(SB.ToString)
-            If gawk Then
+            If WordStarted Then
 
                 Try
                     RR1 = WordDoc.Tables(2).Cell(3, 1).Range
@@ -488,7 +488,7 @@ Module ModImportASCII
 
         frmImportSurvey.WindowState = FormWindowState.Normal
 
-        If WellFile.Trim <> "" And gawk Then
+        If WellFile.Trim <> "" And WordStarted Then
             uu = MsgBox("Do you want to save this wellfile?", MsgBoxStyle.YesNo)
             If uu = MsgBoxResult.Yes Then
                 ' The comparison is on the whole string, so only a bare WELLFILE.DOC, in any case,
@@ -503,7 +503,7 @@ Module ModImportASCII
                         ' An existing file is deleted first so SaveAs does not stop on it. Save errors
                         ' are reported.
                         If My.Computer.FileSystem.FileExists(SaveFileName) Then My.Computer.FileSystem.DeleteFile(SaveFileName)
-                        If gawk Then
+                        If WordStarted Then
                             WordDoc.SaveAs(SaveFileName)
 
                         End If
@@ -517,7 +517,7 @@ Module ModImportASCII
 
         End If
 
-        If gawk Then
+        If WordStarted Then
             Try
                 ' Close(False) discards any unsaved changes. The casts pick the Close and Quit
                 ' methods over the events with the same names.
