@@ -131,7 +131,7 @@ Public Class XmlImportTests
         Item("Text") = LongText
         Item("Depth") = 1003.0
         Text.Add(Item)
-        ' What File > Export writes for GPNETXML (Form1.8).
+        ' What File > Export writes for GPNETXML (Form1.ImportExportAndWits.vb).
         IO.File.WriteAllText(File, "<?xml version='1.0' standalone='yes' ?>" & vbCrLf & "<GPNETXML>" & vbCrLf & Header.ExportXMLRecord(vbTab, "GPNET_Header") & Source.ExportXMLData(vbTab) & "</GPNETXML>" & vbCrLf)
         Dim Matches As New Dictionary(Of String, String) From {{"GAS", "GAS"}, {"ROP", "ROP"}, {"DESCRIPTION_TEXTRECORD", "Description"}}
 
