@@ -139,7 +139,7 @@ Public Class usrRegexControl
             End If
             ' Example: "123" with the caret at 2 gives "1" & "3" = "13", with the caret at 1. At
             ' caret 0 the text is reassigned unchanged.
-            Dim del2 As Integer = txtNumber.SelectionStart - CInt(IIf(e.KeyCode = Keys.Delete, 0, 1))
+            Dim del2 As Integer = txtNumber.SelectionStart - If(e.KeyCode = Keys.Delete, 0, 1)
             Dim del1 As Integer = del2 + 1
             If del2 >= 0 Then s = txtNumber.Text.Substring(0, del2)
             If del1 <= txtNumber.Text.Length Then
