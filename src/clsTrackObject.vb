@@ -398,9 +398,8 @@ Public Class clsTrackObject
         m_LastTopTransform = SavedTransY
         m_lastY = StartDepth
         If Not m_FastCache Is Nothing Then m_FastCache.Dispose()
-        ' Keeps a copy as the cache because Img is disposed next.
+        ' Keeps a copy as the cache because Img is disposed in the Finally below.
         m_FastCache = CType(Img.Clone, Bitmap)
-        Img.Dispose()
 
         g = Nothing
         Finally
