@@ -790,8 +790,8 @@ Module ModExportGeologDAT
             .Item("sdygrns") = "1624"
             .Item("sdy") = "1624"
             .Item("shllam") = "1629"
-            .Item("sil") = "1625"
-            .Item("slty") = "1626"
+            .Item("sil") = "1626"
+            .Item("slty") = "1625"
 
             .Item("tuff") = "1628"
             .Item("pbls") = "1630"

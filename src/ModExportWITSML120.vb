@@ -561,10 +561,10 @@ Module ModExportWITSML120
             ' rounding in the Double loop.
             newYHigh = Index + 0.0005
             'Create a new line of data:
-            m_WITSML120File.Append("       <" & LogDataTag & " index=" & QuoteSign & LineCount.ToString.Trim & QuoteSign & ">" & Format(Index, "####0.00"))
+            m_WITSML120File.Append("       <" & LogDataTag & " index=" & QuoteSign & LineCount.ToString.Trim & QuoteSign & ">" & Index.ToString("####0.00", Globalization.CultureInfo.InvariantCulture))
             For Each Curve In Curves
                 Value = Curve.ExportNumber(newYLow, newYHigh)
-                m_WITSML120File.Append(Comma & Format(Value, "#####0.00"))
+                m_WITSML120File.Append(Comma & Value.ToString("#####0.00", Globalization.CultureInfo.InvariantCulture))
             Next Curve
             m_WITSML120File.AppendLine("</" & LogDataTag & ">")
         Next Index
@@ -589,8 +589,9 @@ Module ModExportWITSML120
         Stepsize = m_WITSML120StepSize
         'iterate thru all lithologies for specific depth
         For YCoordinate = StartDepth To EndDepth Step Stepsize
-            ' Depths without a lithology record produce no interval at all.
-            If m_WITSML120Lithology.ContainsDepth(YCoordinate) Then
+            ' Depths without a lithology record, or tracks without a lithology curve, produce no
+            ' interval at all.
+            If Not m_WITSML120Lithology Is Nothing AndAlso m_WITSML120Lithology.ContainsDepth(YCoordinate) Then
                 'there is data-> do action
                 'get the lithoData object
                 LithoRecord = DirectCast(m_WITSML120Lithology.Item(YCoordinate), clsLithoData)

@@ -338,11 +338,11 @@ Module ModExportWITSML131
 			' Column 1 of each row is depth, to match indexCurve and the first logCurveInfo. The
 			' remaining values must follow the same curve order that InitNumericsHeader used to
 			' number the columns.
-			m_WITSML131File.Append("       <" & CIndex & ">" & Format(Depth, "####0.00"))
+			m_WITSML131File.Append("       <" & CIndex & ">" & Depth.ToString("####0.00", Globalization.CultureInfo.InvariantCulture))
 			For Each Curve In Curves
 				'.ExportNumber returns double - due to porosity export format
 				Dim ExportNumber As Double = Curve.ExportNumber(ExpHold, GCEnd)
-				m_WITSML131File.Append(Delim & Format(ExportNumber, "#####0.00"))
+				m_WITSML131File.Append(Delim & ExportNumber.ToString("#####0.00", Globalization.CultureInfo.InvariantCulture))
 			Next Curve
 			m_WITSML131File.AppendLine("</" & CIndex & ">")
 			
@@ -367,9 +367,8 @@ Module ModExportWITSML131
 		Dim st As Double = 0
 		
 		For Depth = StartDepth To EndDepth Step Stepsize
-			' A lithology curve must have been found by InitTextAndLithoTracks, because it is read
-			' at every step.
-			If m_WITSML131Lithology.ContainsDepth(Depth) Then
+			' Without a lithology curve from InitTextAndLithoTracks no interval is written.
+			If Not m_WITSML131Lithology Is Nothing AndAlso m_WITSML131Lithology.ContainsDepth(Depth) Then
 				Record = m_WITSML131Lithology.Item(Depth)
 				' Each sample is split into an upper half (UL 0) and a lower half (UL 1). With
 				' Depth 1000 and step 5, that gives 1000.00 to 1002.50 and 1002.50 to 1005.00. The

@@ -298,8 +298,14 @@ Public Class ExportTests
         Assert.Contains("1020.00  1021.00 'M' 12.5", Gasc)
         Assert.Contains("1000.00  1000.50 'SS' -  'R' '' 'G' -", Gasc)
         Assert.Contains("1003.0  1006.0  'SS: lt gy\nf-m gr'", Gasc)
+        ' Siliceous and silty accessories take the codes the Mineral track header names them by.
+        ModAccessories.UpdateAccessories(Litho.Item(1001.0), 0.1, 1001.2, 0, 1, 1, "sil")
+        ModAccessories.UpdateAccessories(Litho.Item(1002.0), 0.1, 1002.2, 0, 1, 1, "slty")
         ExportGeologDAT(Dir & "d_", Dir & "ExportData/d_", Header, Litho, Curves, Tracks.AllTrackItems, 1, 2)
-        Assert.Contains("SS: lt gy\nf-m gr", File.ReadAllText(Dir & "d_Well.dat"))
+        Dim Dat As String = File.ReadAllText(Dir & "d_Well.dat")
+        Assert.Contains("SS: lt gy\nf-m gr", Dat)
+        Assert.Matches("1001.00   CHOICE_DATUM   4411   [^\r\n]*1626", Dat)
+        Assert.Matches("1002.00   CHOICE_DATUM   4411   [^\r\n]*1625", Dat)
     End Sub
 
     <Fact>
@@ -317,6 +323,29 @@ Public Class ExportTests
             Assert.Equal(40, Mud.GetElementsByTagName("geologyInterval").Count)
             Assert.Equal({"sandstone", "limestone"}, {Mud.GetElementsByTagName("codeLith")(0).InnerText, Mud.GetElementsByTagName("codeLith")(1).InnerText})
             Assert.Equal("SS: lt gy, f-m gr", Mud.GetElementsByTagName("description")(0).InnerText)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub WitsmlOfALogWithoutLithologyInADecimalCommaLocaleIsWritten()
+        ' The whole log is made and exported with a decimal comma; the rows keep points, as the
+        ' comma parts their values.
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Dim NoLitho As New clsTrackObject
+            NoLitho.StepSize = 1
+            Dim Gas As clsDataCurve = TestWell.AddNumericCurve(TestWell.AddTrack(NoLitho, "Gas", New clsDrawLinear, 2, 10, 0.25), "GAS", 0, 100, 1000, 1020)
+            Gas.CurveAttributes.Item("PlotWhich") = 1
+            Gas.Item(1001.0) = 12.5
+            Assert.True(CreateWITSML120(NoLitho, Header, {Gas}, 1, Dir & "n", Dir & "ExportData/n"))
+            Assert.True(CreateWITSML131(NoLitho, Header, {Gas}, 1, Dir & "n", Dir & "ExportData/n"))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
+        For Each Version As String In {"120", "131"}
+            Assert.Equal("1001.00,12.50", Xml("n_log" & Version & ".xml").GetElementsByTagName("data")(0).InnerText)
+            Assert.Equal(0, Xml("n_MudLog" & Version & ".xml").GetElementsByTagName("geologyInterval").Count)
         Next
     End Sub
 
