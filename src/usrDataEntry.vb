@@ -16,8 +16,9 @@ Public Class usrDataEntry
         Set(ByVal value As Double)
             ' Scrollbar units are depth times 100. The 0.001 keeps a depth just below a step
             ' boundary from truncating one step short. For example, 10.4999 with step 0.5 gives
-            ' Fix(20.9998+0.001)=21, so Value is 1050.
-            ScrlData.Value = Fix(value / m_StepSize + 0.001) * m_StepSize * 100
+            ' Fix(20.9998+0.001)=21, so Value is 1050. It is kept from Minimum to the last
+            ' position, Maximum - LargeChange.
+            ScrlData.Value = Math.Max(ScrlData.Minimum, Math.Min(Fix(value / m_StepSize + 0.001) * m_StepSize * 100, ScrlData.Maximum - ScrlData.LargeChange))
         End Set
     End Property
 
@@ -42,6 +43,9 @@ Public Class usrDataEntry
     ''' use them.
     ''' </summary>
     Public Sub Let_DataCurve(ByRef value As clsDataCurve)
+        ' Edits pending on the previous curve are saved to it, so the reset below cannot write them
+        ' into this one.
+        If CurrentPosition > 0 Then UpdateData(CurrentPosition / 100) : CurrentPosition = 0
         m_CurveData = value
         m_StepSize = m_CurveData.Track.StepSize()
         ' A zero step would make Resolution zero, and the snapping divides by it.
@@ -159,7 +163,7 @@ Public Class usrDataEntry
         If Resolution = 0 Then SetResolution(cmbResolution.SelectedIndex)
         ' Snapping re-raises ValueChanged when it moves the value. The nested call saves the old
         ' position and redraws first, so this pass then writes back the values just shown.
-        ScrlData.Value = CInt(ScrlData.Value / Resolution) * Resolution
+        ScrlData.Value = Math.Max(ScrlData.Minimum, CInt(ScrlData.Value / Resolution) * Resolution)
         ' A CurrentPosition of zero means nothing is pending.
         If CurrentPosition > 0 Then UpdateData(CurrentPosition / 100)
         m_LastDepth = ScrlData.Value / 100
@@ -172,7 +176,7 @@ Public Class usrDataEntry
         ' fires ValueChanged, which overwrites m_LastDepth.
         Dim d As Double = m_LastDepth
         SetResolution(cmbResolution.SelectedIndex)
-        If m_LastDepth > 1 Then SetDepth = d
+        If d > 1 Then SetDepth = d
     End Sub
 
     Private Sub SetResolution(ByVal Index As Integer)
@@ -207,7 +211,7 @@ Public Class usrDataEntry
                 SetScrollBarMaximumValue((MaxDepth - 12 * m_StepSize) * 100)
         End Select
 
-        ScrlData.Value = CInt(ScrlData.Value / Resolution) * Resolution
+        ScrlData.Value = Math.Max(ScrlData.Minimum, CInt(ScrlData.Value / Resolution) * Resolution)
         UpdateScreen(ScrlData.Value / 100)
         CurrentPosition = ScrlData.Value
     End Sub

@@ -187,4 +187,26 @@ Public Class CurveDialogTests
             frm.Dispose()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub DataEntryKeepsItsDepthWhenTheResolutionChanges()
+        Dim frm As New frmDataEntry
+        Try
+            ' A log from 0 goes back to the depth it showed.
+            frm.EditThisDataCurve = TestWell.Curve(TestWell.Build(0, 100), "ROP")
+            frm.SetDepth = 50
+            frm.cmbResolution.SelectedIndex = 1
+            Assert.Equal("50.00", frm.lblDepth1.Text)
+            ' A log starting between two steps opens at its start, and from ten points a line at
+            ' its last lines one point a line stops at its last lines.
+            frm.EditThisDataCurve = TestWell.Curve(TestWell.Build(1000.5, 1100.5), "ROP")
+            Assert.Equal("1000.50", frm.lblDepth1.Text)
+            frm.cmbResolution.SelectedIndex = 3
+            frm.ScrlData.Value = frm.ScrlData.Maximum - frm.ScrlData.LargeChange
+            frm.cmbResolution.SelectedIndex = 0
+            Assert.Equal("1100.00", frm.lblDepth13.Text)
+        Finally
+            frm.Dispose()
+        End Try
+    End Sub
 End Class
