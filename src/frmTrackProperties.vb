@@ -25,6 +25,10 @@ Public Class frmTrackProperties
     End Property
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        If Not IsNumeric(txtTrackWidth.Text) Then
+            MsgBox("Needs a numeric track width")
+            Exit Sub
+        End If
         UpdateTrackItem()
         Me.Close()
 

@@ -49,12 +49,25 @@ Public Class CurveToolTests
             If n.Tag Is Track Then Tree.TreeView1.SelectedNode = n
         Next
         Dim WasEnabled As Boolean
+        Dim Refused As New List(Of String)
         Dim Answer As New Timer With {.Interval = 50}
         AddHandler Answer.Tick, Sub()
                                     Answer.Stop()
                                     Dim Dialog As frmTrackProperties = Global.PelleDex.My.MyProject.Forms.frmTrackProperties
                                     WasEnabled = Dialog.Enabled
                                     Dialog.Enabled = True
+                                    ' A width that is no number is refused with a message, and the dialog stays.
+                                    Dialog.txtTrackWidth.Text = "wide"
+                                    Dim Message As New Timer With {.Interval = 50}
+                                    AddHandler Message.Tick, Sub()
+                                                                 For Each f As Form In Application.OpenForms
+                                                                     If f.GetType.Name = "MessageBoxForm" Then Refused.Add(CStr(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))) : f.Close() : Exit For
+                                                                 Next
+                                                             End Sub
+                                    Message.Start()
+                                    Dialog.btnOK.PerformClick()
+                                    Message.Dispose()
+                                    If Dialog.Visible Then Refused.Add("open")
                                     Dialog.txtTrackname.Text = "Remarks"
                                     Dialog.txtTrackWidth.Text = "1.5"
                                     Dialog.cmbTrackType.SelectedIndex = 8
@@ -66,6 +79,7 @@ Public Class CurveToolTests
         Global.PelleDex.My.MyProject.Forms.frmTrackProperties = Nothing
 
         Assert.True(WasEnabled)
+        Assert.Equal({"Needs a numeric track width", "open"}, Refused)
         Assert.IsType(Of clsDrawTextColumn)(Track.Grid)
         Assert.Equal({"Remarks", "1.5"}, {CStr(Track.Item("TrackID")), CStr(Track.Item("Width"))})
     End Sub
