@@ -661,7 +661,7 @@ Partial Module ModShorthandFunctions
         LSType &= "|(?<LT>claystone\s*(:|-)?)" & LSEP & "(?<OP>grey|brown|colored|streaks|laminae|flakes)?"
         LSType &= "|(?<LT>(calcareous|dolomitic)?\s*marlstone\s*(:|-)?)" & LSEP & "(?<OP>calcareous(\s*stringers)?|dolomitic(\s*stringers)?|streaks|laminae|flakes)?"
         LSType &= "|(?<LT>coal\s*(:|-)?)" & LSEP & "(?<OP>interbedded|seams|streaks|laminae|flakes)?"
-        LSType &= "|(?<LT>dolomite\s*(:|-)?)" & LSEP & "(?<OP>primary|seconday|streaks|laminae|flakes)?"
+        LSType &= "|(?<LT>dolomite\s*(:|-)?)" & LSEP & "(?<OP>primary|secondary|streaks|laminae|flakes)?"
         LSType &= "|(?<LT>gypsum\s*(:|-)?)" & LSEP & "(?<OP>streaks|stringers|laminae|flakes)?"
         LSType &= "|(?<LT>igneous\s*(:|-)?|(welded\s*)?tuff\s*(:|-)?|metamorphic\s*(:|-)?)" & LSEP & "(?<OP>acidic|basic|streaks|laminae|flakes)?"
         LSType &= "|(?<LT>limestone\s*(:|-)?)" & LSEP & "(?<OP>mud|grain|streaks|stringers|laminae|flakes)?"
@@ -1482,7 +1482,7 @@ Partial Module ModShorthandFunctions
                     ' 8 and so on. A slot this call already used moves the position on by one. The
                     ' loop gives up after 21 tries in a row without finding an empty slot.
                     Location = (Location + LoopStep) Mod (UB + 1)
-                    If UsedLocations.ContainsKey(Location) Then Location = Location + 1
+                    If UsedLocations.ContainsKey(Location) Then Location = (Location + 1) Mod (UB + 1)
                     ' A slot that already holds text is never overwritten.
                     If Fill(Location).Trim = "" Then
                         Fill(Location) = LS1

@@ -44,12 +44,13 @@ Public Class ShorthandTests
 
     <Fact>
     Public Sub AutoTestFillsEachLithologyIntoItsHalfSteps()
-        AutoTest("1000-1002 Sandstone: fine grained, Shale: grey" & vbCrLf & "1010-1011 Limestone: cryptocrystalline")
+        AutoTest("1000-1002 Sandstone: fine grained, Shale: grey" & vbCrLf & "1010-1011 Limestone: cryptocrystalline" & vbCrLf & "1015-1016 Dolomite: secondary")
         Dim Litho As clsDataCurve = TestWell.Curve(Tracks, "Lithology")
         Assert.Equal("Sandstone", Litho.Item(1001.0).Item("ULitho"))
         Assert.Equal("ShaleLight", Litho.Item(1001.0).Item("LLitho"))
         Assert.Equal("LimestoneMud.", Litho.Item(1010.0).Item("ULitho"))
         Assert.Null(Litho.Item(1005.0).Item("ULitho"))
+        Assert.Equal("DolomiteSecondary", Litho.Item(1015.0).Item("ULitho"))
     End Sub
 
     <Fact>
