@@ -63,10 +63,10 @@ Module ModWitsInterface
         Dim randonnumber As Double
         randonnumber = 40.0 * Rnd(1)
 
-        ' Rnd(1) is in [0, 1), so each chunk is 40 to about 80 characters. The remaining file text
-        ' must be at least that long or Substring throws.
-        tenp = WitsFile.Substring(0, 40 + randonnumber)
-        WitsFile = WitsFile.Substring(40 + randonnumber)
+        ' Rnd(1) is in [0, 1), so each chunk is 40 to about 80 characters, or what remains of the
+        ' file text when that is shorter.
+        tenp = WitsFile.Substring(0, Math.Min(40 + randonnumber, WitsFile.Length))
+        WitsFile = WitsFile.Substring(Math.Min(40 + randonnumber, WitsFile.Length))
 
         'Parses the Wits data and adds them to the Data sorted list
         ParseWitsTextIntoDataBase(tenp)
