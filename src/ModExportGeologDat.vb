@@ -235,9 +235,9 @@ Module ModExportGeologDAT
             If header.Item("txtCoreFrom" & Index.ToString.Trim()) IsNot Nothing Then
                 Dim StartText As String = header.Item("txtCoreFrom" & Index.ToString.Trim())
                 Dim StopText As String = header.Item("txtCoreTo" & Index.ToString.Trim())
-                ' Only the From text is tested, so a To value that is not numeric makes CDbl
-                ' throw. Slots 0 to 20 are read, and a From of 0 or less is skipped.
-                If IsNumeric(StartText) = True Then
+                ' A slot is written only when both From and To are numeric. Slots 0 to 20 are
+                ' read, and a From of 0 or less is skipped.
+                If IsNumeric(StartText) = True And IsNumeric(StopText) = True Then
                     Top = CDbl(StartText)
                     Bottom = CDbl(StopText)
                     If Top <= 0 Then
@@ -254,7 +254,7 @@ Module ModExportGeologDAT
             If header.Item("txtDSTFrom" & Index.ToString.Trim()) IsNot Nothing Then
                 Dim StartText As String = header.Item("txtDSTFrom" & Index.ToString.Trim())
                 Dim StopText As String = header.Item("txtDSTTo" & Index.ToString.Trim())
-                If IsNumeric(StartText) = True Then
+                If IsNumeric(StartText) = True And IsNumeric(StopText) = True Then
                     Top = CDbl(StartText)
                     Bottom = CDbl(StopText)
                     If Top <= 0 Then

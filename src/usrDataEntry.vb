@@ -4,7 +4,8 @@ Public Class usrDataEntry
     Private WithEvents cmbResolution As ComboBox
     Private WithEvents btnOK As Button
 
-    Private CurrentPosition As Integer
+    ' A CurrentPosition of -1 means nothing is pending; a log from depth 0 has a position 0.
+    Private CurrentPosition As Integer = -1
     Private Resolution As Integer
     Private MaxDepth, MinDepth As Double
     Private m_CurveData As clsDataCurve
@@ -45,7 +46,7 @@ Public Class usrDataEntry
     Public Sub Let_DataCurve(ByRef value As clsDataCurve)
         ' Edits pending on the previous curve are saved to it, so the reset below cannot write them
         ' into this one.
-        If CurrentPosition > 0 Then UpdateData(CurrentPosition / 100) : CurrentPosition = 0
+        If CurrentPosition >= 0 Then UpdateData(CurrentPosition / 100) : CurrentPosition = -1
         m_CurveData = value
         m_StepSize = m_CurveData.Track.StepSize()
         ' A zero step would make Resolution zero, and the snapping divides by it.
@@ -135,8 +136,8 @@ Public Class usrDataEntry
         If Index > 0 And Index < 13 Then
             SetFocusToItem(Index + 1)
         ElseIf Index = 13 Then
-            ' At the last position, Enter in box 13 stays put instead of scrolling.
-            If ScrlData.Value = ScrlData.Maximum - ScrlData.LargeChange Then Exit Sub
+            ' At or past the last position, Enter in box 13 stays put instead of scrolling.
+            If ScrlData.Value >= ScrlData.Maximum - ScrlData.LargeChange Then Exit Sub
             ScrlData.Value = ScrlData.Value + Resolution
             Data.SelectAll()
         Else
@@ -164,8 +165,7 @@ Public Class usrDataEntry
         ' Snapping re-raises ValueChanged when it moves the value. The nested call saves the old
         ' position and redraws first, so this pass then writes back the values just shown.
         ScrlData.Value = Math.Max(ScrlData.Minimum, CInt(ScrlData.Value / Resolution) * Resolution)
-        ' A CurrentPosition of zero means nothing is pending.
-        If CurrentPosition > 0 Then UpdateData(CurrentPosition / 100)
+        If CurrentPosition >= 0 Then UpdateData(CurrentPosition / 100)
         m_LastDepth = ScrlData.Value / 100
         UpdateScreen(ScrlData.Value / 100)
         CurrentPosition = ScrlData.Value
@@ -182,9 +182,9 @@ Public Class usrDataEntry
     Private Sub SetResolution(ByVal Index As Integer)
         ' Pending edits are saved and CurrentPosition is cleared before the range changes. This
         ' keeps the ValueChanged raised by the reset from writing the boxes at another depth.
-        If CurrentPosition > 0 Then
+        If CurrentPosition >= 0 Then
             UpdateData(CurrentPosition / 100)
-            CurrentPosition = 0
+            CurrentPosition = -1
         End If
 
         Select Case Index
@@ -217,8 +217,8 @@ Public Class usrDataEntry
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        If CurrentPosition = 0 Then CurrentPosition = ScrlData.Value
-        If CurrentPosition > 0 Then
+        If CurrentPosition < 0 Then CurrentPosition = ScrlData.Value
+        If CurrentPosition >= 0 Then
             UpdateData(CurrentPosition / 100)
         End If
     End Sub
@@ -324,8 +324,8 @@ Loop1:
 
     Private Sub UpdateInterpolate()
         If Resolution = 0 Then SetResolution(cmbResolution.SelectedIndex)
-        ScrlData.Value = CInt(ScrlData.Value / Resolution) * Resolution
-        If CurrentPosition > 0 Then
+        ScrlData.Value = Math.Max(ScrlData.Minimum, CInt(ScrlData.Value / Resolution) * Resolution)
+        If CurrentPosition >= 0 Then
             UpdateData(CurrentPosition / 100)
         End If
 

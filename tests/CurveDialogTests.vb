@@ -1,3 +1,5 @@
+Imports System.Reflection
+
 ''' <summary>
 ''' The numeric-curve dialogs opened the way Edit > Layout opens them (frmTreeView's context menu
 ''' and Add Data Curve), and the rules they apply to the curve.
@@ -205,6 +207,36 @@ Public Class CurveDialogTests
             frm.ScrlData.Value = frm.ScrlData.Maximum - frm.ScrlData.LargeChange
             frm.cmbResolution.SelectedIndex = 0
             Assert.Equal("1100.00", frm.lblDepth13.Text)
+        Finally
+            frm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DataEntryKeepsEditsAtDepthZeroAndStaysInTheBarAtBothEnds()
+        Dim frm As New frmDataEntry
+        Try
+            ' A box edited at depth 0 is saved when the column scrolls.
+            Dim Rop As clsDataCurve = TestWell.Curve(TestWell.Build(0, 100), "ROP")
+            frm.EditThisDataCurve = Rop
+            Dim Column As usrDataEntry = frm.Controls.OfType(Of usrDataEntry).Single
+            Column.txtValue1.Text = "7"
+            frm.ScrlData.Value += 100
+            Assert.Equal(7.0, Rop(0))
+            ' On a log starting between two steps, Interpolate at its top writes the filled box,
+            ' and Enter in the last box at its last lines stops one line on.
+            Rop = TestWell.Curve(TestWell.Build(1000.5, 1100.5), "ROP")
+            frm.EditThisDataCurve = Rop
+            Column = frm.Controls.OfType(Of usrDataEntry).Single
+            Column.txtValue1.Text = "10"
+            Column.txtValue3.Text = "20"
+            GetType(Button).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Column.btnInterpolate, {EventArgs.Empty})
+            Assert.Equal(15.0, Rop(1001.5))
+            frm.SetDepth = 5000
+            For i As Integer = 1 To 12
+                GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Column.txtValue13, {New KeyPressEventArgs(ChrW(13))})
+            Next
+            Assert.Equal("1089.00", frm.lblDepth1.Text)
         Finally
             frm.Dispose()
         End Try

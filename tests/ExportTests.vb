@@ -278,8 +278,13 @@ Public Class ExportTests
         Assert.Contains("1010.00  1010.50 'SH' ", Gasc)
         Assert.Contains("1000.50  12.50" & Environment.NewLine & "1001.00  15.00", Gasc)
         Assert.Contains("1003.0  1006.0  'SS: lt gy, f-m gr'", Gasc)
+        ' A core whose To box is left empty is skipped, and the rest of the file is written.
+        Header.Add("txtCoreFrom1", "1005") : Header.Add("txtCoreTo1", "1008")
+        Header.Add("txtCoreFrom2", "1012") : Header.Add("txtCoreTo2", "")
         ExportGeologDAT(Dir & "d_", Dir & "ExportData/d_", Header, Litho, Curves, Tracks.AllTrackItems, 1, 2)
         Dim Dat As String = File.ReadAllText(Dir & "ExportData/d_Well.dat")
+        Assert.Matches("1005.00   CHOICE_DATUM   4428 +1005.00 +1008.00   2801", Dat)
+        Assert.DoesNotContain("   1012.00   CHOICE_DATUM   4428", Dat)
         Assert.Contains("HEADER_DATUM       TEXT   Well name           Acme Test 7", Dat)
         Assert.Contains("   1001.50   CURVE_DATUM   440101      1001.50            17.50", Dat)
         ' A second export starts its lithology runs at the top again: the run still open at the
